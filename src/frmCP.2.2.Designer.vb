@@ -1,0 +1,4 @@
+Partial Class frmCP
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,4 @@
+Partial Class frmPFD
+    Inherits System.Windows.Forms.Form
+
+End Class
