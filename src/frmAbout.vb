@@ -29,8 +29,6 @@ Public Class frmAbout
     End Sub
 
     Private Sub cmdExit_Click(sender As System.Object, e As System.EventArgs) Handles cmdExit.Click
-        ' Cleared to zero before the form closes.
-        NoOfFormOpen = 0
         Me.Close()
     End Sub
 

@@ -401,6 +401,7 @@ Partial Public Class frmCP
                 ' ShowSelectedPartRecord runs while rsParts is still open on the matching row; the
                 ' Finally block closes it only after that call returns.
                 ShowSelectedPartRecord()
+                gridOPNo.Enabled = True
             Catch ex As Exception
                 MessageBox.Show("An error occurred: " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Finally

@@ -3,15 +3,14 @@ Partial Public Class frmCP
 
     ''' <summary>
     ''' Column 0 of each revision row holds the key. Val reads its leading number, so "12abc" gives
-    ''' 12 and text with no leading digits gives 0. CByte throws OverflowException for values above
-    ''' 255; the Catch below turns that into a message box.
+    ''' 12 and text with no leading digits gives 0.
     ''' </summary>
     Private Sub GridRev_CellClick(sender As Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles GridRev.CellClick
         Try
             If e.RowIndex >= 0 Then
                 Dim cell As DataGridViewCell = GridRev.Rows(e.RowIndex).Cells(0)
                 If cell.Value IsNot Nothing Then
-                    SelecetdCPRevRecord = CByte(Val(cell.Value.ToString()))
+                    SelecetdCPRevRecord = CInt(Val(cell.Value.ToString()))
                     isNewRev = False
                     ShowCMDButtons()
                     lblMsg2.Text = ""
@@ -233,6 +232,10 @@ Partial Public Class frmCP
                 If Not IsDBNull(rsCP.Fields("EPNo").Value) AndAlso rsCP.Fields("EPNo").Value <> "" Then
                     txtEPNo.Text = rsCP.Fields("EPNo").Value
                 End If
+                ' The stored evaluation method and mark are selected in their lists as well, since
+                ' cmdSaveCP_Click saves them from the lists when the row is edited.
+                If Not IsDBNull(rsCP.Fields("EvMethod").Value) Then cmbEMethods.SelectedIndex = cmbEMethods.Items.IndexOf(rsCP.Fields("EvMethod").Value.ToString())
+                If cmbSCMark.Items.Count > 0 Then cmbSCMark.SelectedIndex = 0
                 ' The special-characteristic mark is stored as a type plus a value. Type 1 shows
                 ' the value as text, and type 2 treats it as a character code. Any other type, or
                 ' a missing type, clears the label.
@@ -243,6 +246,10 @@ Partial Public Class frmCP
                     If Not IsDBNull(rsCP.Fields("SCSymbolValue").Value) Then
                         SCValue = rsCP.Fields("SCSymbolValue").Value.ToString()
                     End If
+                    For Each item As Object In cmbSCMark.Items
+                        Dim tagged As ComboBoxItemWithTag = TryCast(item, ComboBoxItemWithTag)
+                        If tagged IsNot Nothing AndAlso tagged.SymbolType + 1 = SCType AndAlso tagged.SymbolValue = SCValue Then cmbSCMark.SelectedItem = item
+                    Next
                     Select Case SCType
                         Case 1
                             lblSCMark.Text = SCValue 'it is a text so display it 
@@ -369,6 +376,7 @@ Partial Public Class frmCP
 
             If rsOPNos.RecordCount = 0 Then
                 lblMsg1.Text = "No record for this PartID"
+                ClearGridOPNO()
             Else
                 ' The grid never drops below 20 rows, and otherwise gets two spare rows. For
                 ' example 5 steps give 20 rows and 25 steps give 27. The unused rows stay blank

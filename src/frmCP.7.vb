@@ -314,7 +314,7 @@ Partial Public Class frmCP
             If isNewRev = True Then
                 lblMsg2.Text = "A new record  saved successfully for Part ID=" & mPartID
                 rsCPRev.MoveLast()
-                SelecetdCPRevRecord = CType(rsCPRev.Fields("AutoRecordNo").Value, Byte)
+                SelecetdCPRevRecord = CType(rsCPRev.Fields("AutoRecordNo").Value, Integer)
             Else
                 lblMsg2.Text = "A  record  edited and saved successfully for Part ID=" & mPartID
             End If

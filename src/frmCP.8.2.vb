@@ -390,16 +390,18 @@ Partial Public Class frmCP
             ' Revisions are sorted by EffDate ascending, so the last record is the latest
             ' revision. Only that revision feeds the header block and the footer.
             rsCPRev.MoveLast()
+            ' The header values go in column O, or P when the Error Proof # column is added.
+            Dim HeadCol As Integer = If(cbPrintEPNo.Checked, 16, 15)
             If Not IsDBNull(rsCPRev.Fields("FormatNo").Value) Then
-                ' In the layout without the EP column, this replaces the bare label written
-                ' earlier in O1 with the label plus its value.
-                If rsCPRev.Fields("FormatNo").Value <> "" Then ExcelWS1.Cells(1, 15) = "Format No.:" & rsCPRev.Fields("FormatNo").Value
+                ' This replaces the bare label written earlier in O1 (P1) with the label plus
+                ' its value.
+                If rsCPRev.Fields("FormatNo").Value <> "" Then ExcelWS1.Cells(1, HeadCol) = "Format No.:" & rsCPRev.Fields("FormatNo").Value
             End If
             If Not IsDBNull(rsCPRev.Fields("FormatRevNo").Value) Then
-                If rsCPRev.Fields("FormatRevNo").Value <> "" Then ExcelWS1.Cells(2, 15) = "Rev No.:" & rsCPRev.Fields("FormatRevNo").Value
+                If rsCPRev.Fields("FormatRevNo").Value <> "" Then ExcelWS1.Cells(2, HeadCol) = "Rev No.:" & rsCPRev.Fields("FormatRevNo").Value
             End If
-            If Not IsDBNull(rsCPRev.Fields("FormatRevNo").Value) Then
-                If rsCPRev.Fields("FormatRevNo").Value <> "" Then ExcelWS1.Cells(3, 15) = "Eff Date.:" & rsCPRev.Fields("FormatRevNo").Value
+            If Not IsDBNull(rsCPRev.Fields("FormatEffDate").Value) Then
+                If rsCPRev.Fields("FormatEffDate").Value <> "" Then ExcelWS1.Cells(3, HeadCol) = "Eff Date.:" & rsCPRev.Fields("FormatEffDate").Value
             End If
 
             ' These cells sit just right of the stage labels in C3, F3, H3 and K3. CB1 to CB4 map
@@ -436,27 +438,27 @@ Partial Public Class frmCP
                 ExcelWS1.Cells(8, 9).Value = rsCPRev.Fields("OtherAppDate").Value
             End If
             If Not IsDBNull(rsCPRev.Fields("CPNO").Value) Then
-                If rsCPRev.Fields("CPNO").Value <> "" Then ExcelWS1.Cells(4, 15).Value = rsCPRev.Fields("CPno").Value
+                If rsCPRev.Fields("CPNO").Value <> "" Then ExcelWS1.Cells(4, HeadCol).Value = rsCPRev.Fields("CPno").Value
             End If
             If Not IsDBNull(rsCPRev.Fields("CPOrigDate").Value) Then
                 CPEffDate = rsCPRev.Fields("CPOrigDate").Value
-                ExcelWS1.Cells(5, 15).Value = Format(CPEffDate, DateForm)
+                ExcelWS1.Cells(5, HeadCol).Value = Format(CPEffDate, DateForm)
             End If
             ' AndAlso stops the empty-string test from running on a null RevNo. When RevNo is null
             ' or empty, the "<Rev No>" placeholder is shown with the date.
             If Not IsDBNull(rsCPRev.Fields("RevNo").Value) AndAlso rsCPRev.Fields("RevNo").Value <> "" Then
                 MyRevNo = rsCPRev.Fields("RevNo").Value
                 myEffDate = rsCPRev.Fields("EffDate").Value
-                ExcelWS1.Cells(6, 15).Value = MyRevNo & " / " & Format(myEffDate, DateForm)
+                ExcelWS1.Cells(6, HeadCol).Value = MyRevNo & " / " & Format(myEffDate, DateForm)
             Else
                 MyRevDate = rsCPRev.Fields("EffDate").Value
-                ExcelWS1.Cells(6, 15).Value = "<Rev No> / " & Format(MyRevDate, DateForm)
+                ExcelWS1.Cells(6, HeadCol).Value = "<Rev No> / " & Format(MyRevDate, DateForm)
             End If
             If Not IsDBNull(rsCPRev.Fields("CustEnggAppDate").Value) Then
-                ExcelWS1.Cells(8, 15).Value = rsCPRev.Fields("CustEnggAppDate").Value
+                ExcelWS1.Cells(8, HeadCol).Value = rsCPRev.Fields("CustEnggAppDate").Value
             End If
             If Not IsDBNull(rsCPRev.Fields("CustQualApvlDate").Value) Then
-                ExcelWS1.Cells(7, 15).Value = rsCPRev.Fields("CustQualApvlDate").Value
+                ExcelWS1.Cells(7, HeadCol).Value = rsCPRev.Fields("CustQualApvlDate").Value
             End If
 
             'Pick up the EC No. if the last reason is an engineering change, else N/a

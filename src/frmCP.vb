@@ -86,10 +86,9 @@ Partial Public Class frmCP
     ''' </summary>
     Dim SelectedCPRecord As Integer
     ''' <summary>
-    ''' A Byte holds only 0 to 255. With VB's default integer overflow checking, assigning 256 or -1
-    ''' raises an OverflowException instead of wrapping around.
+    ''' Holds cpRev.AutoRecordNo, so it is an Integer like the other record keys.
     ''' </summary>
-    Dim SelecetdCPRevRecord As Byte
+    Dim SelecetdCPRevRecord As Integer
     ''' <summary>
     ''' A Boolean field starts as False until code assigns it.
     ''' </summary>

@@ -6,6 +6,7 @@ Partial Public Class frmFMEA4
     ''' second language, then refreshes the RPN.
     ''' </summary>
     Private Sub cmbORating_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbORatingVer4.SelectedIndexChanged
+        englishText = "" : hindiText = "" : tamilText = "" : punjabiText = ""
         ' SelectedIndex is -1 when nothing is selected. Otherwise the index is the rating itself,
         ' so the item at index 0 gives 0 and counts as unrated.
         If cmbORatingVer4.SelectedIndex >= 0 Then
@@ -15,8 +16,7 @@ Partial Public Class frmFMEA4
             lblRatingCause1.Text = ""
             lblRatingCause2.Text = ""
         End If
-        ' Only ratings 1 to 10 have texts. With 0, no case runs and the labels show the text left
-        ' over from earlier.
+        ' Only ratings 1 to 10 have texts. With 0, no case runs and the labels are left blank.
         Select Case Occurrence
             Case 1
                 englishText &= "Error prevention through design features in fixtures, machines, or parts. No non-conforming items can be produced due to inherent process/product design."
@@ -96,6 +96,7 @@ Partial Public Class frmFMEA4
     ''' occurrence text, then refreshes the RPN.
     ''' </summary>
     Private Sub cmbDRating_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbDratingVer4.SelectedIndexChanged
+        englishText = "" : hindiText = "" : tamilText = "" : punjabiText = ""
         If cmbDratingVer4.SelectedIndex > 0 Then
             Detection = cmbDratingVer4.SelectedIndex
         Else

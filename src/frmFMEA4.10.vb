@@ -234,16 +234,16 @@ Partial Public Class frmFMEA4
             ConnectCN8()
             ' Open the Recordset
             rsSCMark.Open("select * from SpChr", CN8, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
-            ' Check if the Recordset contains any records
-            If rsSCMark.RecordCount = 0 Then Return
-            ' Move to the first record
-            rsSCMark.MoveFirst()
-            ' The list is cleared only once at least one row exists; an empty table returns
-            ' earlier and leaves the previous items in place.
+            ' The list is cleared and "None" added even for an empty table, so index 0 always
+            ' exists for the resets that select it.
             cmbSCMark.Items.Clear()
             ' "None" sits at index 0, which cmbSCMark_SelectedIndexChanged treats as no mark;
             ' every later item is a ComboBoxItemWithTag.
             cmbSCMark.Items.Add("None")
+            ' Check if the Recordset contains any records
+            If rsSCMark.RecordCount = 0 Then Return
+            ' Move to the first record
+            rsSCMark.MoveFirst()
             ' Loop through the records and add to ComboBox
             Do While Not rsSCMark.EOF
                 ' Rows with a null Description are skipped. In a row that is kept, a null

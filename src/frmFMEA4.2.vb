@@ -28,9 +28,9 @@ Partial Public Class frmFMEA4
     Private punjabiText As String = ""
 
     ''' <summary>
-    ''' As a Byte, this holds only values from 0 to 255.
+    ''' As an Integer, this holds every product of three ratings, 1 to 1000.
     ''' </summary>
-    Private RPN As Byte = 0       'Risk Priority No (RPN)
+    Private RPN As Integer = 0       'Risk Priority No (RPN)
     Private StrElement As String = ""
     Private AllElements As String = ""
     Private QueryString As String = ""

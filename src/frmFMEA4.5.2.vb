@@ -85,6 +85,11 @@ Partial Public Class frmFMEA4
                     Case Else
                         lblSCMark.Text = ""
                 End Select
+                ' The list shows the stored mark too, so a save of this record keeps it.
+                For i As Integer = 1 To cmbSCMark.Items.Count - 1
+                    Dim item As ComboBoxItemWithTag = CType(cmbSCMark.Items(i), ComboBoxItemWithTag)
+                    If item.SymbolType + 1 = scType AndAlso item.SymbolValue = scValue Then cmbSCMark.SelectedIndex = i
+                Next
             Else
                 lblSCMark.Text = ""
             End If
@@ -102,7 +107,7 @@ Partial Public Class frmFMEA4
 
     End Sub
 
-    Private Sub cmbSeverity1_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub cmbSeverity1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbSeverityV4.SelectedIndexChanged
         ' The index goes into the message before the check below, so a cleared combo reads
         ' "Severity -1".
         Dim Msg As String = "At plant; Severity " & cmbSeverityV4.SelectedIndex & Chr(13) & Chr(10)

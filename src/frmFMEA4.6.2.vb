@@ -189,6 +189,7 @@ Partial Public Class frmFMEA4
         ConnectCN100()
         QueryString = "SELECT * FROM FModes WHERE AutoRecordNo=" & SelectedFMRecord2
         rsFModes2.Open(QueryString, CN100, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
+        MaxSeverity = Val(rsFModes2.Fields("SRatingV4").Value & "")
         Dim SCType As Byte = 0 'classification type -->SC, CC, and etc. This SCType is byte
         Dim FMSC As String = ""  'classification symbol --> Must use string because CC = chain(210) in wingdings
         '                         but if this symbol is used as a Font Wingdings, use string

@@ -572,10 +572,10 @@ Partial Public Class frmFMEA4
 
                                         ' End of Current Risk priority
                                         'Revised..
-                                        MaxSeverity = 0 : Occurrence = 0 : Detection = 0
+                                        RevisedSeverity = 0 : Occurrence = 0 : Detection = 0
                                         If Not IsDBNull(rsFMCauses.Fields("NewSRatingVer4").Value) AndAlso Val(rsFMCauses.Fields("NewSRatingVer4").Value) >= 0 Then
-                                            MaxSeverity = Val(rsFMCauses.Fields("NewSRatingVer4").Value)
-                                        Else : MaxSeverity = 0
+                                            RevisedSeverity = Val(rsFMCauses.Fields("NewSRatingVer4").Value)
+                                        Else : RevisedSeverity = 0
                                         End If
                                         If Not IsDBNull(rsFMCauses.Fields("NewORatingVer4").Value) AndAlso Val(rsFMCauses.Fields("NewORatingVer4").Value) >= 0 Then
                                             Occurrence = Val(rsFMCauses.Fields("NewORatingVer4").Value)
@@ -585,8 +585,8 @@ Partial Public Class frmFMEA4
                                             Detection = Val(rsFMCauses.Fields("NewDRatingVer4").Value)
                                         Else : Detection = 0
                                         End If
-                                        RPNValue = Val(MaxSeverity) * Val(Occurrence) * Val(Detection)
-                                        ExcelWS1.Cells(MyRowNo + MaxRows, 16).Value = MaxSeverity
+                                        RPNValue = Val(RevisedSeverity) * Val(Occurrence) * Val(Detection)
+                                        ExcelWS1.Cells(MyRowNo + MaxRows, 16).Value = RevisedSeverity
                                         ExcelWS1.Cells(MyRowNo + MaxRows, 17).Value = Occurrence
                                         ExcelWS1.Cells(MyRowNo + MaxRows, 18).Value = Detection
                                         ExcelWS1.Cells(MyRowNo + MaxRows, 19).Value = RPNValue

@@ -81,11 +81,11 @@ Partial Public Class frmFMEA4
     Private Severity1, Severity2, Severity3, MaxSeverity, Occurrence, _
         Detection, RevisedSeverity, RevisedOccurrence, RevisedDetection As Byte
     ''' <summary>
-    ''' RPN and the My rating fields are Byte as well and start at 0. A rating that was never
+    ''' The My rating fields are Byte as well and start at 0. A rating that was never
     ''' assigned therefore reads the same as a stored 0.
     ''' </summary>
     Private MySeverityRating, MyORating, MyDRating, _
-        MyNewORating, MyNewDRating, RPN As Byte 'To store existing ratings (if any)
+        MyNewORating, MyNewDRating As Byte 'To store existing ratings (if any)
     ''' <summary>
     ''' isOptimisationRating and isCalculateforExcel both start False and keep whatever value was
     ''' last assigned across calls.

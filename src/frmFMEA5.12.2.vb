@@ -430,16 +430,16 @@ Partial Public Class frmFMEA5
                     ExcelWS1.Cells(3, 18) = rsFMEARev.Fields("CFT").Value
                 End If
 
-                ' Header mapping: 0 is Business(Use), 1 Proprietary, 2 Confidential. Any other
-                ' number leaves the cell blank.
+                ' Header mapping (stored one-based, as on the Revision History sheet): 1 is
+                ' Business(Use), 2 Proprietary, 3 Confidential. Any other number leaves the cell blank.
                 If IsDBNull(rsFMEARev.Fields("ConfiLevel").Value) = False AndAlso rsFMEARev.Fields("ConfiLevel").Value <> "" Then
                     tempDbl = Val(rsFMEARev.Fields("ConfiLevel").Value)
                     Select Case tempDbl
-                        Case 0
-                            ExcelWS1.Cells(5, 18) = " Business(Use)"
                         Case 1
-                            ExcelWS1.Cells(5, 18) = " Proprietary"
+                            ExcelWS1.Cells(5, 18) = " Business(Use)"
                         Case 2
+                            ExcelWS1.Cells(5, 18) = " Proprietary"
+                        Case 3
                             ExcelWS1.Cells(5, 18) = " Confidential"
                     End Select
                 End If

@@ -22,7 +22,7 @@ Partial Public Class frmFMEA5
     Dim StrElement As String = ""
     Dim AllElements As String = ""
     Dim QueryString As String = ""
-    Dim scSymbol As String = ""
+    Dim strSCSymbol As String = ""
 
     Public Sub New()
         InitializeComponent()

@@ -242,9 +242,11 @@ Partial Public Class frmFMEA5
         If isNewFC Then
             lblNECause.Text = "New Cause"
             cmdDeleteFC.Enabled = False
+            cmdDuplicateFC.Enabled = False
         Else
             lblNECause.Text = "Edit Mode"
             cmdDeleteFC.Enabled = True
+            cmdDuplicateFC.Enabled = True
         End If
 
 
@@ -516,14 +518,15 @@ Partial Public Class frmFMEA5
                 gridRev.Rows(RowCounter).Cells(9).Value = rsFMEARev.Fields("Details").Value
             End If
             If Not IsDBNull(rsFMEARev.Fields("ConfiLevel").Value) Then
-                ' The confidentiality code maps 0, 1 and 2 to Business(Use), Proprietary and
-                ' Confidential. The myReason variable is reused to carry this text into column 10.
+                ' The confidentiality code, stored one-based by cmdRevSave, maps 1, 2 and 3 to
+                ' Business(Use), Proprietary and Confidential. The myReason variable is reused to
+                ' carry this text into column 10.
                 Select Case Val(rsFMEARev.Fields("ConfiLevel").Value)
-                    Case 0
-                        myReason = "Business(Use)"
                     Case 1
-                        myReason = "Proprietary"
+                        myReason = "Business(Use)"
                     Case 2
+                        myReason = "Proprietary"
+                    Case 3
                         myReason = "Confidential"
                 End Select
                 gridRev.Rows(RowCounter).Cells(10).Value = myReason

@@ -82,6 +82,9 @@ Partial Public Class frmFMEA5
         lblRatingCause2.Left = lblElements.Left
         lblRatingCause2.BorderStyle = BorderStyle.None
 
+        cmdDuplicateFC.Top = cmdSaveFC.Top
+        cmdDuplicateFC.Left = cmdSaveFC.Left + cmdSaveFC.Width + 2
+
         lstFM2.Top = lstOP3.Top + lstOP3.Height + 50
         lstFM2.Height = TC1.TabPages(4).Height - Panel41.Height - 5
         lstFM2.Left = lstOP3.Left

@@ -54,11 +54,11 @@ Public Class frmMain
             ' therefore does not stop the licence check that follows.
             GetValues()
 
-            ' 3. Check licensing status
-            CheckLicense()
-
-            ' 4. Reset form count
+            ' 3. Reset form count
             NoOfFormOpen = 0
+
+            ' 4. Check licensing status (a welcome window it opens counts as the open child)
+            CheckLicense()
 
         Catch ex As Exception
             ' Error Handling
@@ -489,8 +489,8 @@ Public Class frmMain
                 'Record the installation date if it is not set
                 If CDate(My.Settings.InstallationDate) = Date.MinValue Then My.Settings.InstallationDate = Date.Today
 
-                'Update LastRundate
-                My.Settings.LastRunDate = Date.Today
+                'Update LastRundate (kept when the clock is behind it, so the trial check below sees it)
+                If Date.Today >= CDate(My.Settings.LastRunDate) Then My.Settings.LastRunDate = Date.Today
                 ' Saves the installation date and the last-run date to disk before the key checks.
                 ' The later assignments in this method only change the in-memory settings.
                 My.Settings.Save()
@@ -625,6 +625,7 @@ Public Class frmMain
             IsStudent = False
             IsExpired = False
             IsFullVersion = False
+            thresholdDate = Date.Today.AddDays(15)
 
             ' Show the WELCOME message  for trial period and expiry
             ' Create a new instance of the frmWelcome form
@@ -635,6 +636,7 @@ Public Class frmMain
 
             ' Handle the child form's closure event to restore UI elements
             AddHandler childForm.FormClosed, AddressOf ChildForm_FormClosed
+            NoOfFormOpen = NoOfFormOpen + 1
 
             ' Set the starting position of the child form
             childForm.StartPosition = FormStartPosition.CenterParent

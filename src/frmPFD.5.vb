@@ -4,7 +4,6 @@ Imports ADODB
 Imports Utils
 Imports Microsoft.Office.Core
 Imports Excel = Microsoft.Office.Interop.Excel
-<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class frmPFD
     Inherits System.Windows.Forms.Form
 

@@ -49,17 +49,6 @@ Partial Public Class frmPFD
     Friend WithEvents chkManu As System.Windows.Forms.CheckBox
 
     ''' <summary>
-    ''' The ADODB Recordset fields are Nothing until assigned, so code that reads one must run after
-    ''' the code that opens it. An open Recordset holds its cursor until Close is called or the
-    ''' object is released.
-    ''' </summary>
-    Private rsParts As Recordset
-    Private rsPFDRev As Recordset
-    Private rsOPNos As Recordset
-    Private rsElements As Recordset
-    Private rsMachines As Recordset
-    Private RSCount As Recordset
-    ''' <summary>
     ''' Integer fields start at 0 and Boolean fields at False when the form is created, so those are
     ''' the values read before any assignment.
     ''' </summary>
@@ -72,12 +61,6 @@ Partial Public Class frmPFD
     ''' </summary>
     Private IsNewRev As Boolean
     Private isNewOP As Boolean
-    ''' <summary>
-    ''' totalRecords and currentRecordIndex are plain Integers. They hold only what code last stored
-    ''' in them and do not follow any Recordset's position or count by themselves.
-    ''' </summary>
-    Private totalRecords As Integer
-    Private currentRecordIndex As Integer
     ''' <summary>
     ''' The Excel fields hold COM objects from the Excel interop assembly. They stay Nothing until
     ''' assigned, and each held reference keeps its Excel object alive until it is released or
@@ -99,10 +82,5 @@ Partial Public Class frmPFD
     Private startCell As Excel.Range
     Private endCell As Excel.Range
     Private SelectedRange As Excel.Range
-    ''' <summary>
-    ''' selectedShape is an Integer, not a Shape reference, so any shape it stands for has to be
-    ''' looked up again from a Shapes collection before use.
-    ''' </summary>
-    Private selectedShape As Integer
 
 End Class

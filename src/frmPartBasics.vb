@@ -701,8 +701,13 @@ Public Class frmPartBasics
                 mPartID = Trim(txtPartID.Text)
             ElseIf isNewPart Then ' Adding new part
                 mPartID = Trim(txtPartID.Text)
-                rsParts.Find("AutoRecordNo=" & CStr(SelectedPartRecord))
-                If Not rsParts.EOF Then
+                Dim cmdCheck As New ADODB.Command
+                cmdCheck.ActiveConnection = CN1
+                cmdCheck.CommandText = "SELECT * FROM PartBasicData WHERE PartID = ?"
+                cmdCheck.Parameters.Append(cmdCheck.CreateParameter("PartID", DataTypeEnum.adVarWChar, ParameterDirectionEnum.adParamInput, Math.Max(1, Len(mPartID)), mPartID))
+                Dim rsCheck As New ADODB.Recordset
+                rsCheck.Open(cmdCheck, , CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
+                If Not rsCheck.EOF Then
                     ' A record found. So this part already exists.
                     MsgBox("This part ID already exists. Pl enter different part ID (Note: Part ID is unique)")
                     Exit Sub
@@ -942,8 +947,8 @@ Public Class frmPartBasics
     End Sub
 
     ''' <summary>
-    ''' Empties only the TextBoxes placed directly in Panel2. txtF1 to txtF3 sit in Panel3 and keep
-    ''' their text. The combo and lbl8 are also untouched. Both dates are reset to
+    ''' Empties the TextBoxes placed directly in Panel2 and txtF1 to txtF3, which sit in Panel3. The
+    ''' combo and lbl8 are untouched. Both dates are reset to
     ''' KeyGenerator.today without time.
     ''' </summary>
     Sub ClearBoxes()
@@ -957,6 +962,7 @@ Public Class frmPartBasics
             End If
 
         Next
+        txtF1.Text = "" : txtF2.Text = "" : txtF3.Text = ""
         dtKeyDate.Value = KeyGenerator.today.Date
         dtOriginDate.Value = KeyGenerator.today.Date
     End Sub
@@ -1113,6 +1119,7 @@ Public Class frmPartBasics
 
             ' Close APS DB connection
             If CN2.State = 1 Then CN2.Close()
+            FilllstParts() ' Refresh the parts list on the main form.
 
             Exit Sub
         End If

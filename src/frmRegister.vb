@@ -58,7 +58,6 @@ Public Class frmRegister
     End Sub
 
     Private Sub cmdExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdExit.Click
-        NoOfFormOpen = 0
         Me.Close()
     End Sub
 

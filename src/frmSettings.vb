@@ -267,11 +267,9 @@ Public Class frmSettings
     End Sub
 
     Private Sub cmdExit_Click(sender As Object, e As EventArgs) Handles cmdExit.Click
-        ' The shared recordset and connection are closed before NoOfFormOpen is reset and the form
-        ' goes away.
+        ' The shared recordset and connection are closed before the form goes away.
         If rsOrg.State = ADODB.ObjectStateEnum.adStateOpen Then rsOrg.Close()
         If CN1.State = ADODB.ObjectStateEnum.adStateOpen Then CN1.Close()
-        NoOfFormOpen = 0
         Me.Close()
 
     End Sub

@@ -103,10 +103,10 @@ Public Class frmSymbols
         Try
             Open_rsSymbols()
             lblTotalRecords.Text = "Total Symbols in Symbols=" & rsSymbols.RecordCount
+            lstSymbols.Items.Clear()
             If rsSymbols.RecordCount = 0 Then
                 Exit Sub
             End If
-            lstSymbols.Items.Clear()
             rsSymbols.MoveFirst()
             Dim AutoRecordNo As Integer
             Dim DisplayText As String
