@@ -79,7 +79,7 @@ Public Class frmCMethods
             ' Only an empty box is rejected. A name made only of spaces passes this check and is
             ' then stored trimmed.
             If txtName.Text = "" Then
-                lblStatus.Text = "Pl enter CFT Member name."
+                lblStatus.Text = "Pl enter Control Method name."
                 Exit Sub
             End If
 

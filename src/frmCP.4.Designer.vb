@@ -590,7 +590,7 @@ Partial Class frmCP
         Me.lblInteger.ForeColor = System.Drawing.Color.Red
         Me.lblInteger.Location = New System.Drawing.Point(352, 8)
         Me.lblInteger.Name = "lblInteger"
-        Me.lblInteger.Size = New System.Drawing.Size(45, 40)
+        Me.lblInteger.Size = New System.Drawing.Size(45, 48)
         Me.lblInteger.Text = "Only integer values"
         'Label22
         Me.Label22.AutoSize = True

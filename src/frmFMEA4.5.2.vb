@@ -369,8 +369,8 @@ Partial Public Class frmFMEA4
             For Each ctrl As Control In Panel31.Controls
                 If TypeOf ctrl Is System.Windows.Forms.TextBox Then
                     DirectCast(ctrl, System.Windows.Forms.TextBox).Text = String.Empty
-                ElseIf TypeOf ctrl Is Label Then
-                    ' Every Label in Panel31 is blanked, not only the value labels.
+                ElseIf ctrl Is lblSCMark OrElse ctrl Is lblSevRating1 OrElse ctrl Is lblSevRating2 Then
+                    ' Only the value labels are blanked; the captions stay.
                     DirectCast(ctrl, System.Windows.Forms.Label).Text = String.Empty
                 End If
 

@@ -48,6 +48,9 @@ Partial Public Class frmFMEA5
             ' N0 drops the decimals that N3 would add to the record number, so 17 shows as 17
             ' rather than 17.000, even though the column is hidden below.
             gridCauses.Columns(0).DefaultCellStyle.Format = "N0"  'The RecordID
+            ' The two date columns get the date format; under N3 a date would show as "N3".
+            .Columns(8).DefaultCellStyle.Format = DateForm
+            .Columns(11).DefaultCellStyle.Format = DateForm
             .Columns(0).Visible = False ' Hide the autonumber field
             .Columns(1).Width = 120
             .Columns(2).Width = 150
@@ -209,6 +212,15 @@ Partial Public Class frmFMEA5
                 If rsFMCauses.Fields("DC").Value <> "" Then
                     txtDC.Text = rsFMCauses.Fields("DC").Value
                 End If
+            End If
+
+            ' The cause's mark list is set back to the stored mark (stored type = item type + 1),
+            ' so a later Save keeps it.
+            If Not IsDBNull(rsFMCauses.Fields("SCSymbolType").Value) AndAlso Not IsDBNull(rsFMCauses.Fields("SCSymbolValue").Value) Then
+                For Each item As Object In cmbSCMark3.Items
+                    Dim mark As ComboBoxItemWithTag = TryCast(item, ComboBoxItemWithTag)
+                    If mark IsNot Nothing AndAlso mark.SymbolType + 1 = Val(rsFMCauses.Fields("SCSymbolType").Value) AndAlso mark.SymbolValue = rsFMCauses.Fields("SCSymbolValue").Value.ToString Then cmbSCMark3.SelectedItem = mark
+                Next
             End If
 
             ' Occurrence and Detection are class fields and are not reset here, so a DBNull or

@@ -925,10 +925,13 @@ Partial Public Class frmFMEA5
                                                 ExcelWS1.Cells(rowcntr + rowctr, 24).Value = RevisedDetection
 
                                             End If
-                                            ' AP is computed again after the revised ratings are
-                                            ' loaded, and this result goes into column Z.
+                                            ' AP is computed again from the revised ratings, and
+                                            ' this result goes into column Z. CalMaxSeverity then
+                                            ' gives MaxSeverity back to the mode's next cause.
+                                            MaxSeverity = RevisedSeverity : Occurrence = RevisedOccurrence : Detection = RevisedDetection
                                             isCalculateforExcel = True
                                             CalculateAP()
+                                            CalMaxSeverity()
 
                                             ExcelRng = ExcelWS1.Cells(rowcntr + rowctr, 26)
                                             If RB3.Checked = True Then

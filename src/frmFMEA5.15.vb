@@ -91,8 +91,6 @@ Partial Public Class frmFMEA5
         Else
             Me.Occurrence = 0
         End If
-        ' Detection is taken from its own list, as the shared field may hold a revised rating.
-        If cmbDrating.SelectedIndex > 0 Then Me.Detection = cmbDrating.SelectedIndex Else Me.Detection = 0
 
         Select Case Occurrence
             Case 1

@@ -174,6 +174,10 @@ Partial Public Class frmFMEA5
         If (TC1.SelectedIndex = 1) Then     '= select variables Tab
             Layout_TabPage1()
             Defaults_Tabpage1()
+            ' Defaults_Tabpage1 blanks the customer lines, so a chosen part is shown again.
+            If (SelectedPartRecord > 0) Then
+                ShowSelectedPartRecord()
+            End If
         ElseIf (TC1.SelectedIndex = 2) Then      '= select Operations Tab
             Layout_TabPage2()
             Defaults_Tabpage2()

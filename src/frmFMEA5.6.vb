@@ -257,7 +257,7 @@ Partial Public Class frmFMEA5
                 SelectedOPRecord1 = Val(cell.Value.ToString())
                 Panel22.Enabled = True
                 GroupBox1.Enabled = True
-                lblMsgPanel21.Text = "OP: " & SelectedOPNo2 & " for Part ID: " & mPartID
+                lblMsgPanel21.Text = "OP: " & gridOPNo.Rows(e.RowIndex).Cells(1).Value & " for Part ID: " & mPartID
                 ShowSelectedOPRecord1()
                 lblmessage1.Text = "."
                 Panel22.Enabled = True

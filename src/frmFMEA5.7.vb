@@ -279,6 +279,12 @@ Partial Public Class frmFMEA5
                 If Not IsDBNull(rsFModes1.Fields("SCSymbolValue").Value) Then
                     strSymbolType = rsFModes1.Fields("SCSymbolValue").Value.ToString
                 End If
+                ' The mark list is set back to the stored mark (stored type = item type + 1), so a
+                ' later Save keeps it.
+                For Each item As Object In cmbSCMark.Items
+                    Dim mark As ComboBoxItemWithTag = TryCast(item, ComboBoxItemWithTag)
+                    If mark IsNot Nothing AndAlso mark.SymbolType + 1 = bSymbolType AndAlso mark.SymbolValue = strSymbolType Then cmbSCMark.SelectedItem = mark
+                Next
 
                 ' For example, type 2 with value "65" parses to 65, and ChrW(65) shows "A". Text
                 ' that doesn't parse as an integer blanks the label.

@@ -531,13 +531,9 @@ Partial Public Class frmFMEA5
 
         textConversion &= "</body></html>"
 
-        ' Navigating to about:blank gives wb1 an empty Document. OpenNew and Write then replace
-        ' that document's content with the built string.
-        wb1.Navigate("about:blank")
-        wb1.Document.OpenNew(True)
-        wb1.Document.Write(textConversion)
-        ' Refresh is called after writing so that the browser redraws with the new content.
-        wb1.Refresh()
+        ' DocumentText loads the built string as the page; wb1.Document stays Nothing until a
+        ' navigation completes, so it cannot be written to straight after Navigate.
+        wb1.DocumentText = textConversion
     End Sub
 
 End Class

@@ -76,7 +76,7 @@ Partial Class frmMachines
         '
         'lblStatus
         '
-        Me.lblStatus.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.lblStatus.AutoSize = True
         Me.lblStatus.Font = New System.Drawing.Font("Verdana", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblStatus.ForeColor = System.Drawing.Color.Red
         Me.lblStatus.Location = New System.Drawing.Point(351, 174)

@@ -280,6 +280,9 @@ Partial Public Class frmPFD
             rsPFDRev.Fields("RevNo").Value = Trim(txtPFDRevNo.Text)
             rsPFDRev.Fields("EffDate").Value = dtPFDRevDate.Value.Date
             rsPFDRev.Fields("Details").Value = Trim(txtDetails.Text)
+            rsPFDRev.Fields("FormatNo").Value = Trim(txtFormatNo.Text)
+            rsPFDRev.Fields("FormatRevNo").Value = Trim(txtFormatRevNo.Text)
+            rsPFDRev.Fields("FormatEffDate").Value = Trim(txtFormatEffDate.Text)
             rsPFDRev.UpdateBatch()
             ' The grid is enabled whenever the recordset holds rows after the save and disabled
             ' when it holds none.
@@ -290,7 +293,7 @@ Partial Public Class frmPFD
             End If
 
 
-            lblMessage1.Text = "A  record with Rev.#  " & Trim(txtPFDRevNo.Text) & " edited and saved successfully for Part ID" & mPartID
+            lblMessage2.Text = "A  record with Rev.#  " & Trim(txtPFDRevNo.Text) & " edited and saved successfully for Part ID" & mPartID
             Me.IsNewRev = False
             ShowCMDButtons()
             ' Recordset and CN3 are closed before FillgridPFDRev runs.

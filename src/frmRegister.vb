@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Shows the license state held in KeyGenerator and lets the user register. On load it reads the
-''' stored installation date, sets a 30-day threshold and picks the status message; a full version
+''' stored installation date, sets a 15-day threshold and picks the status message; a full version
 ''' hides the key controls. The user generates a hardware key into RTB1 and copies it out, then
 ''' pastes a key into RTB2 and validates it against KeyGenerator's license and student keys, saving
 ''' any match to the settings. Clicking Label1 reveals a passcode box whose Reset button clears all
@@ -21,9 +21,9 @@ Public Class frmRegister
         L5.Height = 20
         L5.Text = "Registration"
         KeyGenerator.installationDate = Convert.ToDateTime(My.Settings.InstallationDate)
-        ' The trial ends 30 days after installation, so an installation on day 5 gives a threshold
-        ' of day 35.
-        KeyGenerator.thresholdDate = KeyGenerator.installationDate.AddDays(30)
+        ' The trial ends 15 days after installation, so an installation on day 5 gives a threshold
+        ' of day 20.
+        KeyGenerator.thresholdDate = KeyGenerator.installationDate.AddDays(15)
         ' Tested in this order, so a full key wins over a student key and both win over the trial;
         ' anything else shows the threshold as the expiry date.
         If KeyGenerator.IsFullVersion = True Then
@@ -31,7 +31,7 @@ Public Class frmRegister
         ElseIf KeyGenerator.IsStudent = True Then
             lblFirstMessage.Text = "At present, you are using Student Version with lifetime validity with limited features"
         ElseIf KeyGenerator.isTrial Then
-            lblFirstMessage.Text = "At present, you are using 30-days trial Version upto " & KeyGenerator.thresholdDate
+            lblFirstMessage.Text = "At present, you are using 15-days trial Version upto " & KeyGenerator.thresholdDate
         Else
             lblFirstMessage.Text = "Expired on " & KeyGenerator.thresholdDate
         End If

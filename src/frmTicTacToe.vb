@@ -76,19 +76,19 @@ Public Class frmTicTacToe
         For i As Integer = 0 To 2
             ' Row i is walked with step (0, 1) and column i with (1, 0); for example X, empty, X
             ' in row 1 counts 2 and FillEmpty puts O at (1, 1).
-            If CountMarks(i, 0, 0, 1, mark) = 2 Then
-                Return FillEmpty(i, 0, 0, 1)
+            If CountMarks(i, 0, 0, 1, mark) = 2 AndAlso FillEmpty(i, 0, 0, 1) Then
+                Return True
             End If
 
-            If CountMarks(0, i, 1, 0, mark) = 2 Then
-                Return FillEmpty(0, i, 1, 0)
+            If CountMarks(0, i, 1, 0, mark) = 2 AndAlso FillEmpty(0, i, 1, 0) Then
+                Return True
             End If
         Next
 
-        If CountMarks(0, 0, 1, 1, mark) = 2 Then
-            Return FillEmpty(0, 0, 1, 1)
-        ElseIf CountMarks(0, 2, 1, -1, mark) = 2 Then
-            Return FillEmpty(0, 2, 1, -1)
+        If CountMarks(0, 0, 1, 1, mark) = 2 AndAlso FillEmpty(0, 0, 1, 1) Then
+            Return True
+        ElseIf CountMarks(0, 2, 1, -1, mark) = 2 AndAlso FillEmpty(0, 2, 1, -1) Then
+            Return True
         Else
             Return False
         End If

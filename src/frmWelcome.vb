@@ -32,7 +32,7 @@ Public Class frmWelcome
         Label1.Width = Me.Width - (lblWelcome.Left + lblWelcome.Width) - 50
         Label1.Text = "SolnoRio Software is programmed for crerating PFD, Control plan and Process FMEA." & vbCrLf & vbCrLf
         ' Date.Today is formatted with the current culture's date pattern.
-        Label1.Text = Label1.Text & "Without registration, you can use full features of this softwar for next 30 days from today (" & Date.Today & ")." & vbCrLf & vbCrLf
+        Label1.Text = Label1.Text & "Without registration, you can use full features of this softwar for next 15 days from today (" & Date.Today & ")." & vbCrLf & vbCrLf
         Label1.Text = Label1.Text & "For registering, you have options to register as Student verion or Full version." & vbCrLf & vbCrLf
         Label1.Text = Label1.Text & "While Full version has all features enabled, Student version has limited features and may be used for learning purpose." & "'" & vbCrLf & vbCrLf
         Label1.Text = Label1.Text & "Your computer's unique HKey Captured and saved in database." & vbCrLf & vbCrLf

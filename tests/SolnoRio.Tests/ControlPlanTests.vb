@@ -32,20 +32,8 @@ Public Class ControlPlanTests
     End Function
 
     Private Shared Function OpenCP() As frmCP
-        ' An MDI child is shown only inside a shown frmMain, as when the program runs.
-        Dim main = SolnoRio.My.MyProject.Forms.frmMain
-        If Not main.Visible Then
-            Using answerer As New DialogAnswerer()
-                main.Show()
-                Pump()
-            End Using
-        End If
-        For Each child In main.MdiChildren
-            child.Close()
-        Next
-        NoOfFormOpen = 0
         Dim f As New frmCP
-        main.OpenChildForm(f)
+        StartMain().OpenChildForm(f)
         Pump()
         Return f
     End Function

@@ -217,7 +217,8 @@ Public Class PFDTests
 
             f.txtPFDRevNo.Text = "2" : f.dtPFDRevDate.Value = #12/1/2024#
             f.cmdDuplicateRev.PerformClick()
-            Assert.Equal(3, Column(f.gridPFDRev, 2).Count)
+            Assert.Equal({"0", "1", "2"}, Column(f.gridPFDRev, 2))
+            Assert.Equal({"F-7", "", "F-7"}, Query("03.Revision.mdb", "SELECT FormatNo FROM PFDRev ORDER BY EffDate"))
 
             ClickCell(f.gridPFDRev, 2)
             Using answerer As New DialogAnswerer("Yes")

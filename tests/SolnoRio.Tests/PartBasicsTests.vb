@@ -260,7 +260,7 @@ Public Class PartBasicsTests
     End Sub
 
     <Fact>
-    Public Sub DuplicatePartOnly_CopiesNoDocumentsAndAnExistingIDIsRefused()
+    Public Sub DuplicatePartOnlyOrAPartWithoutSteps_CopiesNoDocumentsAndAnExistingIDIsRefused()
         FreshFolder()
         PartWithDocuments()
         Dim f = Open()
@@ -273,12 +273,22 @@ Public Class PartBasicsTests
                 Assert.StartsWith("The part ID (A-1) already exist", answerer.Messages(1))
             End Using
             Assert.Equal({"A-1"}, Items(f))
+            f.cmdShowPanel.PerformClick()
             Using answerer As New DialogAnswerer() With {.Input = "A-3"}
                 f.cmdDuplicate.PerformClick()
             End Using
             Assert.Equal({"A-1", "A-3"}, Items(f))
             Assert.Equal({"Bracket", "Bracket"}, Query("01.PartBasics.mdb", "SELECT PartName FROM PartBasicData"))
             Assert.Equal(2, Query("02.PFD.mdb", "SELECT * FROM ProcessSteps").Count)
+
+            ' All documents of a part that has no process steps: only the part is copied, and listed.
+            f.lstParts.SelectedIndex = 1
+            f.cmdShowPanel.PerformClick()
+            f.RB2.Checked = True
+            Using answerer As New DialogAnswerer() With {.Input = "A-4"}
+                f.cmdDuplicate.PerformClick()
+            End Using
+            Assert.Equal({"A-1", "A-3", "A-4"}, Items(f))
         Finally
             f.Close()
         End Try
@@ -298,7 +308,7 @@ Public Class PartBasicsTests
             Assert.Equal("[List of Parts]", lines(0))
             Assert.Equal("Sr. No.|PartID|PlantLocation|Customer|PartName|PartNo|Model|ModelYear|Platform|DrgNo|DrgRevNo|Drg Rev Date|F1|F2|F3", lines(2).Replace(vbTab, "|"))
             Assert.Equal("1|P-1||Acme|Bracket|||||||2024-03-15|||Safe", lines(3).Replace(vbTab, "|"))
-            Assert.Equal("2|P-2|||Housing|H-2||||||||||", lines(4).Replace(vbTab, "|"))
+            Assert.Equal("2|P-2|||Housing|H-2|||||||||", lines(4).Replace(vbTab, "|"))
             Assert.Contains("(Total : 2 parts)", lines(6))
         Finally
             f.Close()

@@ -70,7 +70,7 @@ End Module
 ''' <summary>
 ''' While it lives, answers each message box or input box that opens: it records the message,
 ''' types Input into an input box and presses the button whose text is the next of Answers
-''' (the last one repeats).
+''' (the last one repeats). Mono's InputBox is a plain Form.
 ''' </summary>
 Public Class DialogAnswerer
     Implements IDisposable
@@ -89,7 +89,7 @@ Public Class DialogAnswerer
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
             Dim typeName As String = f.GetType().FullName
             If f.GetType().Assembly Is GetType(DialogAnswerer).Assembly Then Continue For
-            If Not (typeName.EndsWith("MessageBoxForm") OrElse typeName.Contains("InputBox")) Then Continue For
+            If Not (typeName.EndsWith("MessageBoxForm") OrElse typeName.Contains("InputBox") OrElse f.GetType() Is GetType(Form)) Then Continue For
             If Not f.Visible Then Continue For
             Messages.Add(DialogText(f))
             Dim wanted As String = Answers(Math.Min(answered, Answers.Length - 1))
