@@ -68,7 +68,7 @@ Public Class frmAbout
     Private Sub frmAbout_Resize(sender As System.Object, e As System.EventArgs) Handles Me.Resize
         Me.Top = MyScreenH / 5
         Me.Left = MyScreenW / 5
-        Me.Width = MyScreenW * 0.25
+        Me.Width = MyScreenW * If(WB1.Visible, 0.61, 0.25)
         Me.Height = MyScreenH * 0.5
         ' Set again here, so the title-bar buttons stay hidden after each resize.
         Me.ControlBox = False
