@@ -4,10 +4,6 @@
 ' X.sql, taken from the current folder or from the running program's folder (or its Data subfolder).
 ' The Jet password is ignored. SQL is passed to SQLite as it is. Only the members the program calls
 ' are here, and the enum values are ADO's own.
-Imports System.Globalization
-Imports System.IO
-Imports System.Text.RegularExpressions
-Imports Mono.Data.Sqlite
 
 Namespace ADODB
     Public Enum ObjectStateEnum

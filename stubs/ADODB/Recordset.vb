@@ -5,8 +5,6 @@
 ' table has none. Values come back as their column's declared type (Jet's types: a Long is an
 ' Integer, a DATE column gives a Date) and a NULL comes back as DBNull.Value. Field names are
 ' matched without regard to case, as in Jet.
-Imports System.Collections
-Imports System.Text.RegularExpressions
 
 Namespace ADODB
     Public Class Recordset

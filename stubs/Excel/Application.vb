@@ -8,9 +8,6 @@
 ' text is. A sheet with shapes ends with "[sheet name: shapes]" and a line per shape: its kind, a
 ' tab and its text. Sheets are separated by a blank line.
 
-Imports System.Globalization
-Imports System.IO
-Imports System.Text
 
 Namespace Microsoft.Office.Interop.Excel
 

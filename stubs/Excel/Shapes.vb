@@ -3,7 +3,6 @@
 ' This file holds a sheet's drawn shapes. Each shape keeps its kind and text, which the text export
 ' lists under the sheet. Its position is not kept; fill and line settings are kept on the shape only.
 
-Imports Microsoft.Office.Core
 
 Namespace Microsoft.Office.Interop.Excel
 
