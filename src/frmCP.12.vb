@@ -209,29 +209,8 @@ Partial Public Class frmCP
         pnlCM.BringToFront()
     End Sub
 
-    ''' <summary>
-    ''' Appends the ticked control methods to txtControlMethod, unticks them and hides the panel.
-    ''' </summary>
     Private Sub cmdClosepnlCM_Click(sender As Object, e As EventArgs) Handles cmdClosepnlCM.Click
-        Try
-            Dim selected As String = ""
-            For i As Integer = 1 To 22
-                Dim cb As CheckBox = CType(pnlCM.Controls.Find("cbCM" & i, True).FirstOrDefault(), CheckBox)
-                If cb IsNot Nothing AndAlso cb.Checked Then
-                    If selected <> "" Then selected &= ", "
-                    selected &= cb.Text
-                    cb.Checked = False
-                End If
-            Next
-            If txtControlMethod.Text = "" Then
-                txtControlMethod.Text = selected
-            ElseIf selected <> "" Then
-                txtControlMethod.Text &= ", " & selected
-            End If
-            pnlCM.Visible = False
-        Catch ex As Exception
-            MsgBox("An error occurred: " & ex.Message, vbExclamation, "Error")
-        End Try
+        AppendTicked(pnlCM, "cbCM", 22, txtControlMethod)
     End Sub
 
     Private Sub cmdClean1_Click(sender As Object, e As EventArgs) Handles cmdClean1.Click
@@ -245,26 +224,31 @@ Partial Public Class frmCP
         pnlRP.BringToFront()
     End Sub
 
-    ''' <summary>
-    ''' Appends the ticked reaction plans to txtRP, unticks them and hides the panel.
-    ''' </summary>
     Private Sub cmdClosepnlRP_Click(sender As Object, e As EventArgs) Handles cmdClosepnlRP.Click
+        AppendTicked(pnlRP, "cbRP", 20, txtRP)
+    End Sub
+
+    ''' <summary>
+    ''' Appends the ticked boxes' texts (prefix1 to prefix + count) to the text box, unticks them and
+    ''' hides the pick-list panel.
+    ''' </summary>
+    Private Sub AppendTicked(panel As Panel, prefix As String, count As Integer, box As TextBox)
         Try
             Dim selected As String = ""
-            For i As Integer = 1 To 20
-                Dim cb As CheckBox = CType(pnlRP.Controls.Find("cbRP" & i, True).FirstOrDefault(), CheckBox)
+            For i As Integer = 1 To count
+                Dim cb As CheckBox = CType(panel.Controls.Find(prefix & i, True).FirstOrDefault(), CheckBox)
                 If cb IsNot Nothing AndAlso cb.Checked Then
                     If selected <> "" Then selected &= ", "
                     selected &= cb.Text
                     cb.Checked = False
                 End If
             Next
-            If txtRP.Text = "" Then
-                txtRP.Text = selected
+            If box.Text = "" Then
+                box.Text = selected
             ElseIf selected <> "" Then
-                txtRP.Text &= ", " & selected
+                box.Text &= ", " & selected
             End If
-            pnlRP.Visible = False
+            panel.Visible = False
         Catch ex As Exception
             MsgBox("An error occurred: " & ex.Message, vbExclamation, "Error")
         End Try
