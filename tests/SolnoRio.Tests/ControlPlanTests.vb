@@ -2,23 +2,6 @@
 ' own buttons, grids and keys; results are read from the window, the database and the export.
 Public Class ControlPlanTests
 
-    Private Shared Function AddRow(mdb As String, table As String, ParamArray values As Object()) As Integer
-        Dim cn As New ADODB.Connection
-        cn.ConnectionString = "Provider=Microsoft.jet.OLEDB.4.0;Data Source=" & mdb
-        cn.CursorLocation = ADODB.CursorLocationEnum.adUseClient
-        cn.Open()
-        Dim rs As New ADODB.Recordset
-        rs.Open("SELECT * FROM " & table & " WHERE 1=0", cn, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
-        rs.AddNew()
-        For i = 0 To values.Length - 1 Step 2
-            rs.Fields(values(i)).Value = values(i + 1)
-        Next
-        rs.Update()
-        AddRow = rs.Fields("AutoRecordNo").Value
-        rs.Close()
-        cn.Close()
-    End Function
-
     ''' <summary>A part with a customer, two steps and two revisions, plus a second part with nothing.</summary>
     Private Shared Function AddPart() As Integer()
         AddRow("08.Define.mdb", "Customers", "Name", "Acme Motors", "Location", "Pune", "SCode", "AM-101")
@@ -31,21 +14,10 @@ Public Class ControlPlanTests
         Return {part, op10, op20}
     End Function
 
-    Private Shared Function OpenCP() As frmCP
-        Dim f As New frmCP
-        StartMain().OpenChildForm(f)
-        Pump()
-        Return f
-    End Function
-
     ''' <summary>Raises a control's event as a user's action would, through its protected On... method.</summary>
     Private Shared Sub Raise(target As Control, method As String, e As EventArgs)
         Dim m = target.GetType().GetMethod(method, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public, Nothing, {e.GetType()}, Nothing)
         m.Invoke(target, {e})
-    End Sub
-
-    Private Shared Sub ClickCell(grid As DataGridView, row As Integer, Optional col As Integer = 1)
-        Raise(grid, "OnCellClick", New DataGridViewCellEventArgs(col, row))
     End Sub
 
     Private Shared Sub Key(box As Control, c As Char)
@@ -76,7 +48,7 @@ Public Class ControlPlanTests
     Public Sub Part_IsChosenFromTheListOrByPartID()
         FreshFolder()
         AddPart()
-        Dim f = OpenCP()
+        Dim f = OpenChild(Of frmCP)()
         Try
             Assert.Equal({"BRK-01", "ZZ-09"}, Column(f.gridParts, 1))
             ChooseBracket(f)
@@ -111,7 +83,7 @@ Public Class ControlPlanTests
     Public Sub Revisions_AreAddedEditedDuplicatedAndDeleted()
         FreshFolder()
         AddPart()
-        Dim f = OpenCP()
+        Dim f = OpenChild(Of frmCP)()
         Try
             ChooseBracket(f)
             f.TC1.SelectedTab = f.Revision
@@ -152,7 +124,7 @@ Public Class ControlPlanTests
     Public Sub ControlPlanRows_AreSavedInOrderDuplicatedAndDeleted()
         FreshFolder()
         AddPart()
-        Dim f = OpenCP()
+        Dim f = OpenChild(Of frmCP)()
         Try
             ChooseBracket(f)
             ClickCell(f.gridOPNo, 0)
@@ -202,7 +174,7 @@ Public Class ControlPlanTests
         AddRow("08.Define.mdb", "SpChr", "Description", "Critical", "SymbolType", 1, "SymbolValue", "9670")
         AddRow("08.Define.mdb", "EvaluationMethods", "Name", "Vernier")
         AddRow("08.Define.mdb", "EvaluationMethods", "Name", "CMM")
-        Dim f = OpenCP()
+        Dim f = OpenChild(Of frmCP)()
         Try
             Assert.Equal({"None", "Safety", "Critical"}, f.cmbSCMark.Items.Cast(Of Object)().Select(Function(i) i.ToString()))
             Assert.Equal({"Vernier", "CMM"}, f.cmbEMethods.Items.Cast(Of Object)().Select(Function(i) i.ToString()))
@@ -236,7 +208,7 @@ Public Class ControlPlanTests
         For Each name In {"SPC", "Poka-yoke", "Visual"}
             AddRow("08.Define.mdb", "ControlMethods", "Name", name)
         Next
-        Dim f = OpenCP()
+        Dim f = OpenChild(Of frmCP)()
         Try
             ChooseBracket(f)
             ClickCell(f.gridOPNo, 0)
@@ -268,7 +240,7 @@ Public Class ControlPlanTests
     Public Sub SymbolKeys_GoIntoTheSpecificationAtTheCursor()
         FreshFolder()
         AddPart()
-        Dim f = OpenCP()
+        Dim f = OpenChild(Of frmCP)()
         Try
             ChooseBracket(f)
             ClickCell(f.gridOPNo, 0)
@@ -306,7 +278,7 @@ Public Class ControlPlanTests
     Public Sub ExportCP_WritesThePlanAndItsRevisionHistory()
         FreshFolder()
         AddChars()
-        Dim f = OpenCP()
+        Dim f = OpenChild(Of frmCP)()
         Try
             ChooseBracket(f)
             f.TC1.SelectedTab = f.Revision
@@ -331,7 +303,7 @@ Public Class ControlPlanTests
     Public Sub ExportCAidsAndProductAudit_ListTheCharacteristics()
         FreshFolder()
         AddChars()
-        Dim f = OpenCP()
+        Dim f = OpenChild(Of frmCP)()
         Try
             ChooseBracket(f)
             f.TC1.SelectedTab = f.Revision

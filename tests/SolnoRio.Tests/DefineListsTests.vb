@@ -2,13 +2,6 @@
 ' through its own buttons; results are read from the window and from 08.Define.mdb.
 Public Class DefineListsTests
 
-    Private Shared Function Open(Of T As {Form, New})() As T
-        Dim f As New T
-        StartMain().OpenChildForm(f)
-        Pump()
-        Return f
-    End Function
-
     Private Shared Function Control(f As Form, name As String) As Control
         Return f.Controls.Find(name, True)(0)
     End Function
@@ -49,7 +42,7 @@ Public Class DefineListsTests
     <Fact>
     Public Sub Customers_AreSavedEditedAndDeleted()
         FreshFolder()
-        Dim f = Open(Of frmCustomers)()
+        Dim f = OpenChild(Of frmCustomers)()
         Try
             f.txtName.Text = "Acme Motors" : f.txtLocation.Text = "Pune" : f.txtSCode.Text = "AM-101"
             f.cmdSave.PerformClick()
@@ -79,7 +72,7 @@ Public Class DefineListsTests
     <Fact>
     Public Sub CFT_MembersAreAddedRenamedAndDeleted()
         FreshFolder()
-        Dim f = Open(Of frmCFT)()
+        Dim f = OpenChild(Of frmCFT)()
         Try
             AddRenameDelete(f, "lstCFT", "txtName", "CFT", "Name")
         Finally
@@ -90,7 +83,7 @@ Public Class DefineListsTests
     <Fact>
     Public Sub Machines_AreAddedRenamedAndDeleted()
         FreshFolder()
-        Dim f = Open(Of frmMachines)()
+        Dim f = OpenChild(Of frmMachines)()
         Try
             AddRenameDelete(f, "lstMachines", "txtMCName", "MachineList", "MachineName")
         Finally
@@ -101,7 +94,7 @@ Public Class DefineListsTests
     <Fact>
     Public Sub ControlMethods_AreAddedRenamedAndDeleted()
         FreshFolder()
-        Dim f = Open(Of frmCMethods)()
+        Dim f = OpenChild(Of frmCMethods)()
         Try
             AddRenameDelete(f, "lstCMethods", "txtName", "ControlMethods", "Name")
         Finally
@@ -112,7 +105,7 @@ Public Class DefineListsTests
     <Fact>
     Public Sub EvaluationMethods_AreAddedRenamedAndDeleted()
         FreshFolder()
-        Dim f = Open(Of frmEMethods)()
+        Dim f = OpenChild(Of frmEMethods)()
         Try
             AddRenameDelete(f, "lstEMethods", "txtName", "EvaluationMethods", "Name")
         Finally
@@ -123,7 +116,7 @@ Public Class DefineListsTests
     <Fact>
     Public Sub Symbols_CharacterAndCodeAreSavedPreviewedAndDeleted()
         FreshFolder()
-        Dim f = Open(Of frmSymbols)()
+        Dim f = OpenChild(Of frmSymbols)()
         Try
             f.txtDesription.Text = "Critical" : f.txtChrW.Text = "C"
             f.cmdSave.PerformClick()
@@ -151,7 +144,7 @@ Public Class DefineListsTests
     <Fact>
     Public Sub ControlMethods_DefaultValuesWriteThe22Names()
         FreshFolder()
-        Dim f = Open(Of frmCMethods)()
+        Dim f = OpenChild(Of frmCMethods)()
         Try
             AddByName(f, "txtName", "My own method")
             Using answerer As New DialogAnswerer("Yes", "OK")

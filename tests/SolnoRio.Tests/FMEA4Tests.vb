@@ -2,48 +2,19 @@
 ' controls; results are read from the window, the databases and the text the Excel stand-in writes.
 Public Class FMEA4Tests
 
-    Private Shared Function Open() As frmFMEA4
-        Dim f As New frmFMEA4
-        StartMain().OpenChildForm(f)
-        Pump()
-        Return f
-    End Function
-
-    ''' <summary>Adds one row through ADODB and returns its AutoRecordNo.</summary>
-    Private Shared Function Insert(mdb As String, table As String, ParamArray pairs As Object()) As Integer
-        Dim cn As New ADODB.Connection With {.ConnectionString = "Provider=Microsoft.jet.OLEDB.4.0;Data Source=" & mdb}
-        cn.Open()
-        Dim rs As New ADODB.Recordset
-        rs.Open("SELECT * FROM " & table & " WHERE 1=0", cn, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
-        rs.AddNew()
-        For i = 0 To pairs.Length - 1 Step 2
-            rs.Fields(pairs(i)).Value = pairs(i + 1)
-        Next
-        rs.UpdateBatch()
-        Dim key As Integer = rs.Fields(0).Value
-        cn.Close()
-        Return key
-    End Function
-
     ''' <summary>Part SHAFT-7 of customer Orbit Motors with steps OP 20 and OP 10 (inserted in that order); returns {part, OP10, OP20}.</summary>
     Private Shared Function Part() As Integer()
-        Dim p = Insert("01.PartBasics.mdb", "PartBasicData", "PartID", "SHAFT-7", "PartName", "Drive shaft", "PartNo", "DS-700",
+        Dim p = AddRow("01.PartBasics.mdb", "PartBasicData", "PartID", "SHAFT-7", "PartName", "Drive shaft", "PartNo", "DS-700",
                        "DrgNo", "DRG-77", "Customer", "Orbit Motors", "custPlantLocation", "Chennai", "PlantLocation", "Pune")
-        Insert("08.Define.mdb", "Customers", "Name", "Orbit Motors", "Location", "Chennai", "SCode", "ORB-C")
-        Dim op20 = Insert("02.PFD.mdb", "ProcessSteps", "PartIDRecord", p, "OPNo", 20, "OPName", "Grinding", "Function", "Grind journal")
-        Dim op10 = Insert("02.PFD.mdb", "ProcessSteps", "PartIDRecord", p, "OPNo", 10, "OPName", "Turning", "Function", "Turn OD")
+        AddRow("08.Define.mdb", "Customers", "Name", "Orbit Motors", "Location", "Chennai", "SCode", "ORB-C")
+        Dim op20 = AddRow("02.PFD.mdb", "ProcessSteps", "PartIDRecord", p, "OPNo", 20, "OPName", "Grinding", "Function", "Grind journal")
+        Dim op10 = AddRow("02.PFD.mdb", "ProcessSteps", "PartIDRecord", p, "OPNo", 10, "OPName", "Turning", "Function", "Turn OD")
         Return {p, op10, op20}
     End Function
 
     Private Shared Sub ChoosePart(f As frmFMEA4, id As String)
         f.txtPartID.Text = id
-        GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).
-            Invoke(f.txtPartID, {New KeyPressEventArgs(ChrW(13))})
-    End Sub
-
-    Private Shared Sub ClickCell(grid As DataGridView, row As Integer)
-        GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).
-            Invoke(grid, {New DataGridViewCellEventArgs(1, row)})
+        PressKey(f.txtPartID, ChrW(13))
     End Sub
 
     ''' <summary>Opens the causes tab on the given step and failure mode (list positions).</summary>
@@ -58,8 +29,8 @@ Public Class FMEA4Tests
     Public Sub ChoosingAPart_ByIdOrFromTheList_ShowsHeaderCustomerRevisionsAndSteps()
         FreshFolder()
         Dim ids = Part()
-        Insert("03.Revision.mdb", "FMEARev5", "PartIDRecord", ids(0), "DocNo", "PF-SH7", "Reason", "0", "RevNo", "00", "EffDate", #1/5/2026#)
-        Dim f = Open()
+        AddRow("03.Revision.mdb", "FMEARev5", "PartIDRecord", ids(0), "DocNo", "PF-SH7", "Reason", "0", "RevNo", "00", "EffDate", #1/5/2026#)
+        Dim f = OpenChild(Of frmFMEA4)()
         Try
             Using answerer As New DialogAnswerer()
                 ChoosePart(f, "NO-SUCH")
@@ -88,9 +59,9 @@ Public Class FMEA4Tests
         FreshFolder()
         Part()
         For Each name In {"Quality", "Production", "Maintenance"}
-            Insert("08.Define.mdb", "CFT", "Name", name)
+            AddRow("08.Define.mdb", "CFT", "Name", name)
         Next
-        Dim f = Open()
+        Dim f = OpenChild(Of frmFMEA4)()
         Try
             ChoosePart(f, "SHAFT-7")
             f.cmdRevNew.PerformClick()
@@ -129,9 +100,9 @@ Public Class FMEA4Tests
     Public Sub FailureModes_AreCheckedSavedChosenDuplicatedAndDeletedWithTheirCauses()
         FreshFolder()
         Dim ids = Part()
-        Insert("08.Define.mdb", "SpChr", "Description", "Critical", "SymbolType", 0, "SymbolValue", "CC")
-        Insert("08.Define.mdb", "SpChr", "Description", "Diamond", "SymbolType", 1, "SymbolValue", "9670")
-        Dim f = Open()
+        AddRow("08.Define.mdb", "SpChr", "Description", "Critical", "SymbolType", 0, "SymbolValue", "CC")
+        AddRow("08.Define.mdb", "SpChr", "Description", "Diamond", "SymbolType", 1, "SymbolValue", "9670")
+        Dim f = OpenChild(Of frmFMEA4)()
         Try
             ChoosePart(f, "SHAFT-7")
             f.TC1.SelectedIndex = 1
@@ -164,7 +135,7 @@ Public Class FMEA4Tests
             f.cmdDuplicateFM.PerformClick()
             Assert.Equal({"Journal undersize", "Journal undersize[Duplicate]"}, f.lstFM1.Items.Cast(Of Object).Select(Function(i) i.ToString()))
             Dim copy = CInt(Query("05.PFMEA1.mdb", "SELECT AutoRecordNo FROM FModes WHERE FM LIKE '%[Duplicate]'").Single())
-            Insert("06.PFMEA2.mdb", "FMCauses", "OPRecordID", ids(2), "FMRecordID", copy, "FC", "Gauge not mastered")
+            AddRow("06.PFMEA2.mdb", "FMCauses", "OPRecordID", ids(2), "FMRecordID", copy, "FC", "Gauge not mastered")
             f.lstFM1.SelectedIndex = 1
             Using answerer As New DialogAnswerer("Yes", "OK")
                 f.cmdDeleteFM.PerformClick()
@@ -183,8 +154,8 @@ Public Class FMEA4Tests
     Public Sub Causes_AreCheckedSavedChosenDuplicatedAndDeleted_WithTheirRatingsAndRPNs()
         FreshFolder()
         Dim ids = Part()
-        Dim fm = Insert("05.PFMEA1.mdb", "FModes", "OPRecordID", ids(2), "FM", "Journal undersize", "SRatingV4", 9)
-        Dim f = Open()
+        Dim fm = AddRow("05.PFMEA1.mdb", "FModes", "OPRecordID", ids(2), "FM", "Journal undersize", "SRatingV4", 9)
+        Dim f = OpenChild(Of frmFMEA4)()
         Try
             ChoosePart(f, "SHAFT-7")
             ChooseMode(f, 1, 0)
@@ -227,14 +198,14 @@ Public Class FMEA4Tests
     Public Sub ExportToExcel_WritesTheModesCausesRatingsRPNsAndRevisions()
         FreshFolder()
         Dim ids = Part()
-        Insert("03.Revision.mdb", "FMEARev5", "PartIDRecord", ids(0), "DocNo", "PF-SH7", "Reason", "0", "RevNo", "00", "EffDate", #1/5/2026#, "CFT", "Quality")
-        Insert("03.Revision.mdb", "FMEARev5", "PartIDRecord", ids(0), "DocNo", "PF-SH7", "Reason", "4", "RevNo", "01", "EffDate", #3/5/2026#, "CFT", "Quality")
-        Dim fm1 = Insert("05.PFMEA1.mdb", "FModes", "OPRecordID", ids(2), "FM", "Journal undersize", "FEPlant", "Scrap", "SRatingV4", 9, "SCSymbolType", "1", "SCSymbolValue", "CC")
-        Dim fm2 = Insert("05.PFMEA1.mdb", "FModes", "OPRecordID", ids(1), "FM", "OD oversize", "SRatingV4", 7)
-        Insert("06.PFMEA2.mdb", "FMCauses", "FMRecordID", fm1, "FC", "Wheel wear", "ORatingVer4", 7, "DRatingVer4", 6, "NewSRatingVer4", 8, "NewORatingVer4", 3, "NewDRatingVer4", 4)
-        Insert("06.PFMEA2.mdb", "FMCauses", "FMRecordID", fm1, "FC", "Coolant drift", "ORatingVer4", 4, "DRatingVer4", 5)
-        Insert("06.PFMEA2.mdb", "FMCauses", "FMRecordID", fm2, "FC", "Insert worn", "ORatingVer4", 10, "DRatingVer4", 10)
-        Dim f = Open()
+        AddRow("03.Revision.mdb", "FMEARev5", "PartIDRecord", ids(0), "DocNo", "PF-SH7", "Reason", "0", "RevNo", "00", "EffDate", #1/5/2026#, "CFT", "Quality")
+        AddRow("03.Revision.mdb", "FMEARev5", "PartIDRecord", ids(0), "DocNo", "PF-SH7", "Reason", "4", "RevNo", "01", "EffDate", #3/5/2026#, "CFT", "Quality")
+        Dim fm1 = AddRow("05.PFMEA1.mdb", "FModes", "OPRecordID", ids(2), "FM", "Journal undersize", "FEPlant", "Scrap", "SRatingV4", 9, "SCSymbolType", "1", "SCSymbolValue", "CC")
+        Dim fm2 = AddRow("05.PFMEA1.mdb", "FModes", "OPRecordID", ids(1), "FM", "OD oversize", "SRatingV4", 7)
+        AddRow("06.PFMEA2.mdb", "FMCauses", "FMRecordID", fm1, "FC", "Wheel wear", "ORatingVer4", 7, "DRatingVer4", 6, "NewSRatingVer4", 8, "NewORatingVer4", 3, "NewDRatingVer4", 4)
+        AddRow("06.PFMEA2.mdb", "FMCauses", "FMRecordID", fm1, "FC", "Coolant drift", "ORatingVer4", 4, "DRatingVer4", 5)
+        AddRow("06.PFMEA2.mdb", "FMCauses", "FMRecordID", fm2, "FC", "Insert worn", "ORatingVer4", 10, "DRatingVer4", 10)
+        Dim f = OpenChild(Of frmFMEA4)()
         Try
             ChoosePart(f, "SHAFT-7")
             f.cmdExcel.PerformClick()
@@ -260,10 +231,10 @@ Public Class FMEA4Tests
     Public Sub RPN_IsSeverityTimesOccurrenceTimesDetection_OverTheWholeRange_AndQuestionMarkWhileARatingIsMissing()
         FreshFolder()
         Dim ids = Part()
-        Insert("05.PFMEA1.mdb", "FModes", "OPRecordID", ids(2), "FM", "Unrated", "SRatingV4", 0)
-        Insert("05.PFMEA1.mdb", "FModes", "OPRecordID", ids(2), "FM", "Worst", "SRatingV4", 10)
-        Insert("05.PFMEA1.mdb", "FModes", "OPRecordID", ids(2), "FM", "Mild", "SRatingV4", 4)
-        Dim f = Open()
+        AddRow("05.PFMEA1.mdb", "FModes", "OPRecordID", ids(2), "FM", "Unrated", "SRatingV4", 0)
+        AddRow("05.PFMEA1.mdb", "FModes", "OPRecordID", ids(2), "FM", "Worst", "SRatingV4", 10)
+        AddRow("05.PFMEA1.mdb", "FModes", "OPRecordID", ids(2), "FM", "Mild", "SRatingV4", 4)
+        Dim f = OpenChild(Of frmFMEA4)()
         Try
             ChoosePart(f, "SHAFT-7")
             ChooseMode(f, 1, 1)
@@ -290,8 +261,8 @@ Public Class FMEA4Tests
     Public Sub RevisedRPN_FollowsTheRevisedRatings_AndShowsQuestionMarkWhileOneIsMissing()
         FreshFolder()
         Dim ids = Part()
-        Insert("05.PFMEA1.mdb", "FModes", "OPRecordID", ids(2), "FM", "Journal undersize", "SRatingV4", 9)
-        Dim f = Open()
+        AddRow("05.PFMEA1.mdb", "FModes", "OPRecordID", ids(2), "FM", "Journal undersize", "SRatingV4", 9)
+        Dim f = OpenChild(Of frmFMEA4)()
         Try
             ChoosePart(f, "SHAFT-7")
             ChooseMode(f, 1, 0)
@@ -309,8 +280,8 @@ Public Class FMEA4Tests
     Public Sub ChoosingAFailureMode_WithNoSymbolsDefined_ShowsItWithNoMark()
         FreshFolder()
         Dim ids = Part()
-        Insert("05.PFMEA1.mdb", "FModes", "OPRecordID", ids(1), "FM", "OD oversize", "FEPlant", "Rework", "SRatingV4", 7)
-        Dim f = Open()
+        AddRow("05.PFMEA1.mdb", "FModes", "OPRecordID", ids(1), "FM", "OD oversize", "FEPlant", "Rework", "SRatingV4", 7)
+        Dim f = OpenChild(Of frmFMEA4)()
         Try
             ChoosePart(f, "SHAFT-7")
             f.TC1.SelectedIndex = 1

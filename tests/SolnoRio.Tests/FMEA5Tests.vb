@@ -2,52 +2,24 @@
 ' results are read from the window, the databases and the text the Excel stand-in writes.
 Public Class FMEA5Tests
 
-    Private Shared Function Open() As frmFMEA5
-        Dim f As New frmFMEA5
-        StartMain().OpenChildForm(f)
-        Pump()
-        Return f
-    End Function
-
-    ''' <summary>Adds one row through ADODB and returns its AutoRecordNo.</summary>
-    Private Shared Function Insert(mdb As String, table As String, ParamArray pairs As Object()) As Integer
-        Dim cn As New ADODB.Connection With {.ConnectionString = "Provider=Microsoft.jet.OLEDB.4.0;Data Source=" & mdb}
-        cn.Open()
-        Dim rs As New ADODB.Recordset
-        rs.Open("SELECT * FROM " & table & " WHERE 1=0", cn, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
-        rs.AddNew()
-        For i = 0 To pairs.Length - 1 Step 2
-            rs.Fields(pairs(i)).Value = pairs(i + 1)
-        Next
-        rs.UpdateBatch()
-        Dim key As Integer = rs.Fields(0).Value
-        cn.Close()
-        Return key
-    End Function
-
     ''' <summary>Part "SHAFT-7" of customer Acme (Pune) with steps 10 Turning and 20 Grinding; returns part, step 10, step 20.</summary>
     Private Shared Function PartWithSteps() As Integer()
-        Dim part = Insert("01.PartBasics.mdb", "PartBasicData", "PartID", "SHAFT-7", "PartName", "Drive shaft", "PartNo", "DS-700",
+        Dim part = AddRow("01.PartBasics.mdb", "PartBasicData", "PartID", "SHAFT-7", "PartName", "Drive shaft", "PartNo", "DS-700",
                           "Customer", "Acme", "custPlantLocation", "Pune", "F1", "Transmit torque")
-        Insert("08.Define.mdb", "Customers", "Name", "Acme", "Location", "Pune", "SCode", "AC-9")
-        Dim turning = Insert("02.PFD.mdb", "ProcessSteps", "PartIDRecord", part, "OPNo", 10, "OPName", "Turning", "Machine", "Lathe", "Function", "Turn OD")
-        Dim grinding = Insert("02.PFD.mdb", "ProcessSteps", "PartIDRecord", part, "OPNo", 20, "OPName", "Grinding", "Machine", "Grinder", "Function", "Grind seat")
+        AddRow("08.Define.mdb", "Customers", "Name", "Acme", "Location", "Pune", "SCode", "AC-9")
+        Dim turning = AddRow("02.PFD.mdb", "ProcessSteps", "PartIDRecord", part, "OPNo", 10, "OPName", "Turning", "Machine", "Lathe", "Function", "Turn OD")
+        Dim grinding = AddRow("02.PFD.mdb", "ProcessSteps", "PartIDRecord", part, "OPNo", 20, "OPName", "Grinding", "Machine", "Grinder", "Function", "Grind seat")
         Return {part, turning, grinding}
     End Function
 
     ''' <summary>PartWithSteps plus an element and a failure mode (severities 6, 5, 8) on step 10; returns part, step 10, mode.</summary>
     Private Shared Function PartWithMode() As Integer()
         Dim ids = PartWithSteps()
-        Insert("02.PFD.mdb", "Elements", "OPRecordID", ids(1), "ElementType", 1, "EleName", "Operator", "EleFunction", "Load bar")
-        Dim mode = Insert("05.PFMEA1.mdb", "FModes", "OPRecordID", ids(1), "FM", "OD oversize", "FEPlant", "Rework", "FECustomer", "Fit problem",
+        AddRow("02.PFD.mdb", "Elements", "OPRecordID", ids(1), "ElementType", 1, "EleName", "Operator", "EleFunction", "Load bar")
+        Dim mode = AddRow("05.PFMEA1.mdb", "FModes", "OPRecordID", ids(1), "FM", "OD oversize", "FEPlant", "Rework", "FECustomer", "Fit problem",
                           "FEEndUser", "Noise", "S1", 6, "S2", 5, "S3", 8, "SCSymbolType", "2", "SCSymbolValue", "9733")
         Return {ids(0), ids(1), mode}
     End Function
-
-    Private Shared Sub ClickCell(grid As DataGridView, row As Integer, Optional col As Integer = 1)
-        GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).
-            Invoke(grid, {New DataGridViewCellEventArgs(col, row)})
-    End Sub
 
     Private Shared Function Column(grid As DataGridView, col As Integer) As List(Of String)
         Return grid.Rows.Cast(Of DataGridViewRow)().Where(Function(r) r.Cells(0).Value IsNot Nothing AndAlso Not IsDBNull(r.Cells(0).Value)).
@@ -86,9 +58,9 @@ Public Class FMEA5Tests
     Public Sub ChoosingAPart_ShowsHeaderCustomerRevisionsAndSteps_AndAnUnknownIDSaysSo()
         FreshFolder()
         Dim part = PartWithSteps()(0)
-        Insert("03.Revision.mdb", "FMEARev5", "PartIDRecord", part, "DocNo", "PF-1", "RevNo", "0", "Reason", "0", "EffDate", #1/5/2024#, "ConfiLevel", "2")
-        Insert("03.Revision.mdb", "FMEARev5", "PartIDRecord", part, "DocNo", "PF-1", "RevNo", "1", "Reason", "5", "EffDate", #6/1/2024#, "ConfiLevel", "3")
-        Dim f = Open()
+        AddRow("03.Revision.mdb", "FMEARev5", "PartIDRecord", part, "DocNo", "PF-1", "RevNo", "0", "Reason", "0", "EffDate", #1/5/2024#, "ConfiLevel", "2")
+        AddRow("03.Revision.mdb", "FMEARev5", "PartIDRecord", part, "DocNo", "PF-1", "RevNo", "1", "Reason", "5", "EffDate", #6/1/2024#, "ConfiLevel", "3")
+        Dim f = OpenChild(Of frmFMEA5)()
         Try
             ClickCell(f.gridParts, 0)
             f.TC1.SelectedIndex = 1
@@ -101,8 +73,7 @@ Public Class FMEA5Tests
 
             Using answerer As New DialogAnswerer()
                 f.txtPartID.Text = "NO-SUCH"
-                GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).
-                    Invoke(f.txtPartID, {New KeyPressEventArgs(ChrW(13))})
+                PressKey(f.txtPartID, ChrW(13))
                 Assert.Equal("PartID not found.", answerer.Messages.Single())
             End Using
 
@@ -122,9 +93,9 @@ Public Class FMEA5Tests
     Public Sub Revisions_AreSavedChosenDuplicatedAndDeleted_AndTheTeamPickerListsCFT()
         FreshFolder()
         PartWithSteps()
-        Insert("08.Define.mdb", "CFT", "Name", "Asha")
-        Insert("08.Define.mdb", "CFT", "Name", "Ravi")
-        Dim f = Open()
+        AddRow("08.Define.mdb", "CFT", "Name", "Asha")
+        AddRow("08.Define.mdb", "CFT", "Name", "Ravi")
+        Dim f = OpenChild(Of frmFMEA5)()
         Try
             ClickCell(f.gridParts, 0)
             f.TC1.SelectedIndex = 1
@@ -166,7 +137,7 @@ Public Class FMEA5Tests
     Public Sub StructureElements_AreListedPerStepSavedChosenAndDeleted()
         FreshFolder()
         PartWithSteps()
-        Dim f = Open()
+        Dim f = OpenChild(Of frmFMEA5)()
         Try
             ClickCell(f.gridParts, 0)
             f.TC1.SelectedIndex = 2
@@ -203,9 +174,9 @@ Public Class FMEA5Tests
     Public Sub FailureModes_AreCheckedSavedWithSeveritiesAndMark_ChosenDuplicatedAndDeletedWithCauses()
         FreshFolder()
         PartWithSteps()
-        Insert("08.Define.mdb", "SpChr", "Description", "Critical", "SymbolType", 0, "SymbolValue", "CC")
-        Insert("08.Define.mdb", "SpChr", "Description", "Star", "SymbolType", 1, "SymbolValue", "9733")
-        Dim f = Open()
+        AddRow("08.Define.mdb", "SpChr", "Description", "Critical", "SymbolType", 0, "SymbolValue", "CC")
+        AddRow("08.Define.mdb", "SpChr", "Description", "Star", "SymbolType", 1, "SymbolValue", "9733")
+        Dim f = OpenChild(Of frmFMEA5)()
         Try
             ClickCell(f.gridParts, 0)
             f.TC1.SelectedIndex = 3
@@ -237,7 +208,7 @@ Public Class FMEA5Tests
 
             f.cmdDuplicateFM.PerformClick()
             Dim copy = CInt(Query("05.PFMEA1.mdb", "SELECT Max(AutoRecordNo) FROM FModes").Single())
-            Insert("06.PFMEA2.mdb", "FMCauses", "FMRecordID", copy, "FC", "Coolant low")
+            AddRow("06.PFMEA2.mdb", "FMCauses", "FMRecordID", copy, "FC", "Coolant low")
             Assert.Equal(2, f.lstFM1.Items.Count)
             f.lstFM1.SelectedIndex = 1
             Using answerer As New DialogAnswerer("Yes", "OK")
@@ -261,7 +232,7 @@ Public Class FMEA5Tests
     Public Sub Causes_AreRatedSavedChosenDuplicatedOptimisedAndDeleted()
         FreshFolder()
         PartWithMode()
-        Dim f = Open()
+        Dim f = OpenChild(Of frmFMEA5)()
         Try
             ClickCell(f.gridParts, 0)
             f.TC1.SelectedIndex = 4
@@ -318,12 +289,12 @@ Public Class FMEA5Tests
     Public Sub Export_WritesModesCausesRatingsAndAPs_AndTheRevisionHistory()
         FreshFolder()
         Dim ids = PartWithMode()
-        Insert("06.PFMEA2.mdb", "FMCauses", "OPRecordID", ids(1), "FMRecordID", ids(2), "FC", "Tool wear", "PC", "Counter", "DC", "Gauge", "ORating", 7, "DRating", 5, "Opti_Status", 0)
-        Insert("06.PFMEA2.mdb", "FMCauses", "OPRecordID", ids(1), "FMRecordID", ids(2), "FC", "Insert chipping", "PC", "Counter", "DC", "Gauge", "ORating", 7, "DRating", 5,
+        AddRow("06.PFMEA2.mdb", "FMCauses", "OPRecordID", ids(1), "FMRecordID", ids(2), "FC", "Tool wear", "PC", "Counter", "DC", "Gauge", "ORating", 7, "DRating", 5, "Opti_Status", 0)
+        AddRow("06.PFMEA2.mdb", "FMCauses", "OPRecordID", ids(1), "FMRecordID", ids(2), "FC", "Insert chipping", "PC", "Counter", "DC", "Gauge", "ORating", 7, "DRating", 5,
                "Opti_Status", 3, "ActionsTaken", "Grade changed", "NewSRating", 8, "NewORating", 2, "NewDRating", 3, "Remarks", "Closed")
-        Insert("03.Revision.mdb", "FMEARev5", "PartIDRecord", ids(0), "DocNo", "PF-1", "RevNo", "0", "Reason", "0", "EffDate", #1/5/2024#, "ConfiLevel", "2")
-        Insert("03.Revision.mdb", "FMEARev5", "PartIDRecord", ids(0), "DocNo", "PF-1", "RevNo", "1", "Reason", "5", "EffDate", #6/1/2024#, "ConfiLevel", "3")
-        Dim f = Open()
+        AddRow("03.Revision.mdb", "FMEARev5", "PartIDRecord", ids(0), "DocNo", "PF-1", "RevNo", "0", "Reason", "0", "EffDate", #1/5/2024#, "ConfiLevel", "2")
+        AddRow("03.Revision.mdb", "FMEARev5", "PartIDRecord", ids(0), "DocNo", "PF-1", "RevNo", "1", "Reason", "5", "EffDate", #6/1/2024#, "ConfiLevel", "3")
+        Dim f = OpenChild(Of frmFMEA5)()
         Try
             ClickCell(f.gridParts, 0)
             f.TC1.SelectedIndex = 1
@@ -348,7 +319,7 @@ Public Class FMEA5Tests
     <Fact>
     Public Sub CalculateAP_FollowsTheActionPriorityTable()
         FreshFolder()
-        Dim f = Open()
+        Dim f = OpenChild(Of frmFMEA5)()
         Try
             ' Severity, occurrence, detection and the expected action priority.
             For Each c In {"1 10 10 L", "3 7 10 L", "3 8 4 L", "3 8 5 M", "5 3 10 L", "5 4 6 L", "5 4 7 M", "5 6 1 L", "5 6 2 M",

@@ -2,55 +2,19 @@
 ' read from the window, the databases and the text the Excel stand-in writes.
 Public Class PFDTests
 
-    Private Shared Function Open() As frmPFD
-        Dim main = SolnoRio.My.MyProject.Forms.frmMain
-        If Not main.Visible Then main.Show() : Pump(300)
-        NoOfFormOpen = 0
-        Dim f As New frmPFD
-        main.OpenChildForm(f)
-        Pump()
-        Return f
-    End Function
-
-    ''' <summary>Adds one row through ADODB and returns its AutoRecordNo.</summary>
-    Private Shared Function Insert(mdb As String, table As String, ParamArray pairs As Object()) As Integer
-        Dim cn As New ADODB.Connection With {.ConnectionString = "Provider=Microsoft.jet.OLEDB.4.0;Data Source=" & mdb}
-        cn.Open()
-        Dim rs As New ADODB.Recordset
-        rs.Open("SELECT * FROM " & table & " WHERE 1=0", cn, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
-        rs.AddNew()
-        For i = 0 To pairs.Length - 1 Step 2
-            rs.Fields(pairs(i)).Value = pairs(i + 1)
-        Next
-        rs.UpdateBatch()
-        Dim key As Integer = rs.Fields(0).Value
-        cn.Close()
-        Return key
-    End Function
-
     ''' <summary>A part "PFD-A" with three steps (inserted out of order) and two revisions.</summary>
     Private Shared Function PartWithStepsAndRevisions() As Integer
-        Dim part = Insert("01.PartBasics.mdb", "PartBasicData", "PartID", "PFD-A", "PartName", "Bracket", "PartNo", "BR-100",
+        Dim part = AddRow("01.PartBasics.mdb", "PartBasicData", "PartID", "PFD-A", "PartName", "Bracket", "PartNo", "BR-100",
                           "DrgNo", "D-7", "Customer", "Acme", "custPlantLocation", "Pune")
-        Insert("08.Define.mdb", "Customers", "Name", "Acme", "Location", "Pune", "SCode", "AC-9")
-        Dim turning = Insert("02.PFD.mdb", "ProcessSteps", "PartIDRecord", part, "OPNo", 20, "OPName", "Turning", "Symbol", 3, "Machine", "Lathe", "Function", "Turn OD")
-        Insert("02.PFD.mdb", "ProcessSteps", "PartIDRecord", part, "OPNo", 30, "OPName", "Final check", "Symbol", 5, "Machine", "Gauge", "Function", "Check OD")
-        Insert("02.PFD.mdb", "ProcessSteps", "PartIDRecord", part, "OPNo", 10, "OPName", "Receive bar", "Symbol", 8, "Machine", "Rack", "Function", "Store bar")
-        Insert("02.PFD.mdb", "Elements", "OPRecordID", turning, "ElementType", 1, "EleName", "Operator")
-        Insert("03.Revision.mdb", "PFDRev", "PartIDRecord", part, "PFDNo", "PFD-001", "RevNo", "0", "EffDate", #1/5/2024#, "Reason", "New PFD", "Details", "New Document (Original)")
-        Insert("03.Revision.mdb", "PFDRev", "PartIDRecord", part, "PFDNo", "PFD-001", "RevNo", "1", "EffDate", #6/1/2024#, "Reason", "Operation Added", "Details", "OP 30 added")
+        AddRow("08.Define.mdb", "Customers", "Name", "Acme", "Location", "Pune", "SCode", "AC-9")
+        Dim turning = AddRow("02.PFD.mdb", "ProcessSteps", "PartIDRecord", part, "OPNo", 20, "OPName", "Turning", "Symbol", 3, "Machine", "Lathe", "Function", "Turn OD")
+        AddRow("02.PFD.mdb", "ProcessSteps", "PartIDRecord", part, "OPNo", 30, "OPName", "Final check", "Symbol", 5, "Machine", "Gauge", "Function", "Check OD")
+        AddRow("02.PFD.mdb", "ProcessSteps", "PartIDRecord", part, "OPNo", 10, "OPName", "Receive bar", "Symbol", 8, "Machine", "Rack", "Function", "Store bar")
+        AddRow("02.PFD.mdb", "Elements", "OPRecordID", turning, "ElementType", 1, "EleName", "Operator")
+        AddRow("03.Revision.mdb", "PFDRev", "PartIDRecord", part, "PFDNo", "PFD-001", "RevNo", "0", "EffDate", #1/5/2024#, "Reason", "New PFD", "Details", "New Document (Original)")
+        AddRow("03.Revision.mdb", "PFDRev", "PartIDRecord", part, "PFDNo", "PFD-001", "RevNo", "1", "EffDate", #6/1/2024#, "Reason", "Operation Added", "Details", "OP 30 added")
         Return part
     End Function
-
-    Private Shared Sub ClickCell(grid As DataGridView, row As Integer, Optional col As Integer = 1)
-        GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).
-            Invoke(grid, {New DataGridViewCellEventArgs(col, row)})
-    End Sub
-
-    Private Shared Sub PressEnter(box As TextBox)
-        GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).
-            Invoke(box, {New KeyPressEventArgs(ChrW(13))})
-    End Sub
 
     Private Shared Function Column(grid As DataGridView, col As Integer) As List(Of String)
         Return grid.Rows.Cast(Of DataGridViewRow)().Where(Function(r) r.Cells(0).Value IsNot Nothing).
@@ -80,8 +44,8 @@ Public Class PFDTests
     Public Sub ChoosingAPart_FromTheListOrByID_ShowsItsDetailsStepsAndRevisions()
         FreshFolder()
         PartWithStepsAndRevisions()
-        Insert("01.PartBasics.mdb", "PartBasicData", "PartID", "PFD-B", "PartName", "Housing")
-        Dim f = Open()
+        AddRow("01.PartBasics.mdb", "PartBasicData", "PartID", "PFD-B", "PartName", "Housing")
+        Dim f = OpenChild(Of frmPFD)()
         Try
             ClickCell(f.gridParts, 0)
             Assert.Equal("Bracket", f.txtPartName.Text)
@@ -92,14 +56,14 @@ Public Class PFDTests
             Assert.Equal({"0", "1"}, Column(f.gridPFDRev, 2))
 
             f.txtPartID.Text = "PFD-B"
-            PressEnter(f.txtPartID)
+            PressKey(f.txtPartID, ChrW(13))
             Assert.Equal("Housing", f.txtPartName.Text)
             Assert.Empty(Column(f.gridOPNo, 1))
             Assert.Empty(Column(f.gridPFDRev, 1))
 
             Using answerer As New DialogAnswerer()
                 f.txtPartID.Text = "NO-SUCH"
-                PressEnter(f.txtPartID)
+                PressKey(f.txtPartID, ChrW(13))
                 Assert.Equal("PartID not found.", answerer.Messages.Single())
             End Using
             Assert.Equal("Housing", f.txtPartName.Text)
@@ -116,10 +80,10 @@ Public Class PFDTests
     <Fact>
     Public Sub ProcessSteps_AreCheckedSavedLoadedEditedAndDuplicated()
         FreshFolder()
-        Insert("01.PartBasics.mdb", "PartBasicData", "PartID", "PFD-A")
-        Insert("08.Define.mdb", "MachineList", "MachineName", "Lathe")
-        Insert("08.Define.mdb", "MachineList", "MachineName", "Gauge")
-        Dim f = Open()
+        AddRow("01.PartBasics.mdb", "PartBasicData", "PartID", "PFD-A")
+        AddRow("08.Define.mdb", "MachineList", "MachineName", "Lathe")
+        AddRow("08.Define.mdb", "MachineList", "MachineName", "Gauge")
+        Dim f = OpenChild(Of frmPFD)()
         Try
             ClickCell(f.gridParts, 0)
             Using answerer As New DialogAnswerer()
@@ -159,10 +123,10 @@ Public Class PFDTests
         FreshFolder()
         Dim part = PartWithStepsAndRevisions()
         Dim turning = CInt(Query("02.PFD.mdb", "SELECT AutoRecordNo FROM ProcessSteps WHERE OPNo = 20").Single())
-        Insert("04.CP.mdb", "CP", "OPNoRecord", turning, "PartIDRecord", part)
-        Dim mode = Insert("05.PFMEA1.mdb", "FModes", "OPRecordID", turning)
-        Insert("06.PFMEA2.mdb", "FMCauses", "OPRecordID", turning, "FMRecordID", mode)
-        Dim f = Open()
+        AddRow("04.CP.mdb", "CP", "OPNoRecord", turning, "PartIDRecord", part)
+        Dim mode = AddRow("05.PFMEA1.mdb", "FModes", "OPRecordID", turning)
+        AddRow("06.PFMEA2.mdb", "FMCauses", "OPRecordID", turning, "FMRecordID", mode)
+        Dim f = OpenChild(Of frmPFD)()
         Try
             ClickCell(f.gridParts, 0)
             ClickCell(f.gridOPNo, 1)
@@ -184,8 +148,8 @@ Public Class PFDTests
     <Fact>
     Public Sub Revisions_AreAddedChosenEditedDuplicatedAndDeleted()
         FreshFolder()
-        Insert("01.PartBasics.mdb", "PartBasicData", "PartID", "PFD-A")
-        Dim f = Open()
+        AddRow("01.PartBasics.mdb", "PartBasicData", "PartID", "PFD-A")
+        Dim f = OpenChild(Of frmPFD)()
         Try
             ClickCell(f.gridParts, 0)
             f.TC1.SelectedIndex = 1
@@ -235,7 +199,7 @@ Public Class PFDTests
     Public Sub Export_WritesEachStepInOrder_WithElementsApprovalsAtTheEndAndLegends()
         FreshFolder()
         PartWithStepsAndRevisions()
-        Dim f = Open()
+        Dim f = OpenChild(Of frmPFD)()
         Try
             ClickCell(f.gridParts, 0)
             f.TC1.SelectedIndex = 1
@@ -269,7 +233,7 @@ Public Class PFDTests
     Public Sub Export_WithSourceOfVariationFooterApprovalsAndNoLegends_WritesNoneOfThoseCells()
         FreshFolder()
         PartWithStepsAndRevisions()
-        Dim f = Open()
+        Dim f = OpenChild(Of frmPFD)()
         Try
             ClickCell(f.gridParts, 0)
             f.TC1.SelectedIndex = 1

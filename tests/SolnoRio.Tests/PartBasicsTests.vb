@@ -2,34 +2,6 @@
 ' results are read from the window, the database files and the text the Excel stand-in writes.
 Public Class PartBasicsTests
 
-    Private Shared Function Open() As frmPartBasics
-        Dim f As New frmPartBasics
-        StartMain().OpenChildForm(f)
-        Pump()
-        Return f
-    End Function
-
-    ''' <summary>Adds one row through ADODB and returns its AutoRecordNo.</summary>
-    Private Shared Function Insert(mdb As String, table As String, ParamArray pairs As Object()) As Integer
-        Dim cn As New ADODB.Connection With {.ConnectionString = "Provider=Microsoft.jet.OLEDB.4.0;Data Source=" & mdb}
-        cn.Open()
-        Dim rs As New ADODB.Recordset
-        rs.Open("SELECT * FROM " & table & " WHERE 1=0", cn, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
-        rs.AddNew()
-        For i = 0 To pairs.Length - 1 Step 2
-            rs.Fields(pairs(i)).Value = pairs(i + 1)
-        Next
-        rs.UpdateBatch()
-        Dim key As Integer = rs.Fields(0).Value
-        cn.Close()
-        Return key
-    End Function
-
-    Private Shared Sub PressEnter(box As TextBox)
-        GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).
-            Invoke(box, {New KeyPressEventArgs(ChrW(13))})
-    End Sub
-
     Private Shared Sub FillRequired(f As frmPartBasics, id As String, Optional no As String = "N-1", Optional name As String = "Bracket",
                                     Optional drg As String = "D-1", Optional rev As String = "A")
         f.txtPartID.Text = id : f.txtPartNo.Text = no : f.txtPartName.Text = name : f.txtDrgNo.Text = drg : f.txtDrgRevNo.Text = rev
@@ -42,30 +14,30 @@ Public Class PartBasicsTests
     ''' <summary>Part "A-1" with two steps; the first has an element, a control plan row and a failure
     ''' mode with two causes, the second a failure mode with one cause; plus three revision rows.</summary>
     Private Shared Function PartWithDocuments() As Integer
-        Dim part = Insert("01.PartBasics.mdb", "PartBasicData", "PartID", "A-1", "PartNo", "N-1", "PartName", "Bracket", "DrgNo", "D-1", "DrgRevNo", "A")
-        Dim op10 = Insert("02.PFD.mdb", "ProcessSteps", "PartIDRecord", part, "OPNo", 10, "OPName", "Turning")
-        Dim op20 = Insert("02.PFD.mdb", "ProcessSteps", "PartIDRecord", part, "OPNo", 20, "OPName", "Check")
-        Insert("02.PFD.mdb", "Elements", "OPRecordID", op10, "EleName", "Operator")
-        Insert("04.CP.mdb", "CP", "PartIDRecord", part, "OPNoRecord", op10, "Char", "OD")
-        Dim fm1 = Insert("05.PFMEA1.mdb", "FModes", "OPRecordID", op10, "FM", "OD oversize")
-        Dim fm2 = Insert("05.PFMEA1.mdb", "FModes", "OPRecordID", op20, "FM", "Missed check")
-        Insert("06.PFMEA2.mdb", "FMCauses", "OPRecordID", op10, "FMRecordID", fm1, "FC", "Tool wear")
-        Insert("06.PFMEA2.mdb", "FMCauses", "OPRecordID", op10, "FMRecordID", fm1, "FC", "Wrong offset")
-        Insert("06.PFMEA2.mdb", "FMCauses", "OPRecordID", op20, "FMRecordID", fm2, "FC", "Gauge worn")
-        Insert("03.Revision.mdb", "PFDRev", "PartIDRecord", part, "RevNo", "0")
-        Insert("03.Revision.mdb", "CpRev", "PartIDRecord", part, "RevNo", "0")
-        Insert("03.Revision.mdb", "FMEARev5", "PartIDRecord", part, "RevNo", "0")
+        Dim part = AddRow("01.PartBasics.mdb", "PartBasicData", "PartID", "A-1", "PartNo", "N-1", "PartName", "Bracket", "DrgNo", "D-1", "DrgRevNo", "A")
+        Dim op10 = AddRow("02.PFD.mdb", "ProcessSteps", "PartIDRecord", part, "OPNo", 10, "OPName", "Turning")
+        Dim op20 = AddRow("02.PFD.mdb", "ProcessSteps", "PartIDRecord", part, "OPNo", 20, "OPName", "Check")
+        AddRow("02.PFD.mdb", "Elements", "OPRecordID", op10, "EleName", "Operator")
+        AddRow("04.CP.mdb", "CP", "PartIDRecord", part, "OPNoRecord", op10, "Char", "OD")
+        Dim fm1 = AddRow("05.PFMEA1.mdb", "FModes", "OPRecordID", op10, "FM", "OD oversize")
+        Dim fm2 = AddRow("05.PFMEA1.mdb", "FModes", "OPRecordID", op20, "FM", "Missed check")
+        AddRow("06.PFMEA2.mdb", "FMCauses", "OPRecordID", op10, "FMRecordID", fm1, "FC", "Tool wear")
+        AddRow("06.PFMEA2.mdb", "FMCauses", "OPRecordID", op10, "FMRecordID", fm1, "FC", "Wrong offset")
+        AddRow("06.PFMEA2.mdb", "FMCauses", "OPRecordID", op20, "FMRecordID", fm2, "FC", "Gauge worn")
+        AddRow("03.Revision.mdb", "PFDRev", "PartIDRecord", part, "RevNo", "0")
+        AddRow("03.Revision.mdb", "CpRev", "PartIDRecord", part, "RevNo", "0")
+        AddRow("03.Revision.mdb", "FMEARev5", "PartIDRecord", part, "RevNo", "0")
         Return part
     End Function
 
     <Fact>
     Public Sub PartsList_ShowsHidesAndChoosingOrTypingAPartFillsTheWindow()
         FreshFolder()
-        Insert("08.Define.mdb", "Customers", "Name", "Acme", "Location", "Pune", "SCode", "AC-9")
-        Insert("01.PartBasics.mdb", "PartBasicData", "PartID", "P-200", "PartName", "Housing", "Customer", "Acme", "custPlantLocation", "Pune",
+        AddRow("08.Define.mdb", "Customers", "Name", "Acme", "Location", "Pune", "SCode", "AC-9")
+        AddRow("01.PartBasics.mdb", "PartBasicData", "PartID", "P-200", "PartName", "Housing", "Customer", "Acme", "custPlantLocation", "Pune",
                "F1", "Holds shaft", "F2", "Fits gearbox", "F3", "Quiet ride")
-        Insert("01.PartBasics.mdb", "PartBasicData", "PartID", "P-100", "PartName", "Bracket")
-        Dim f = Open()
+        AddRow("01.PartBasics.mdb", "PartBasicData", "PartID", "P-100", "PartName", "Bracket")
+        Dim f = OpenChild(Of frmPartBasics)()
         Try
             Assert.Equal({"P-100", "P-200"}, Items(f))
             f.cmdHide.PerformClick()
@@ -80,7 +52,7 @@ Public Class PartBasicsTests
             Assert.Equal("Edit Mode", f.lblNEPart.Text)
 
             f.txtPartID.Text = "P-100"
-            PressEnter(f.txtPartID)
+            PressKey(f.txtPartID, ChrW(13))
             Assert.Equal("Bracket", f.txtPartName.Text)
             Assert.Equal({"", "", ""}, {f.txtF1.Text, f.txtF2.Text, f.txtF3.Text})
         Finally
@@ -91,7 +63,7 @@ Public Class PartBasicsTests
     <Fact>
     Public Sub NewPart_IsSavedWithEveryFieldAndBothDates()
         FreshFolder()
-        Dim f = Open()
+        Dim f = OpenChild(Of frmPartBasics)()
         Try
             f.cmdNewPart.PerformClick()
             FillRequired(f, "P-1", "BR-100", "Bracket", "D-7", "B")
@@ -115,7 +87,7 @@ Public Class PartBasicsTests
     <Fact>
     Public Sub Save_RefusesEachEmptyRequiredField()
         FreshFolder()
-        Dim f = Open()
+        Dim f = OpenChild(Of frmPartBasics)()
         Try
             Dim required = {f.txtPartID, f.txtPartNo, f.txtPartName, f.txtDrgNo, f.txtDrgRevNo}
             Dim messages = {"Please fill unique Part ID", "Please fill Part Number", "Please fill Part Name", "Please fill Drawing Number", "Please fill Drawing Revision Number"}
@@ -136,8 +108,8 @@ Public Class PartBasicsTests
     <Fact>
     Public Sub NewPart_WithAnExistingID_IsRefused()
         FreshFolder()
-        Insert("01.PartBasics.mdb", "PartBasicData", "PartID", "P-1", "PartName", "Bracket")
-        Dim f = Open()
+        AddRow("01.PartBasics.mdb", "PartBasicData", "PartID", "P-1", "PartName", "Bracket")
+        Dim f = OpenChild(Of frmPartBasics)()
         Try
             f.cmdNewPart.PerformClick()
             FillRequired(f, "P-1", name:="Other")
@@ -154,8 +126,8 @@ Public Class PartBasicsTests
     <Fact>
     Public Sub ChangingAPartsID_IsSavedOnlyWhenConfirmed()
         FreshFolder()
-        Insert("01.PartBasics.mdb", "PartBasicData", "PartID", "P-1", "PartNo", "N-1", "PartName", "Bracket", "DrgNo", "D-1", "DrgRevNo", "A")
-        Dim f = Open()
+        AddRow("01.PartBasics.mdb", "PartBasicData", "PartID", "P-1", "PartNo", "N-1", "PartName", "Bracket", "DrgNo", "D-1", "DrgRevNo", "A")
+        Dim f = OpenChild(Of frmPartBasics)()
         Try
             f.lstParts.SelectedIndex = 0
             f.txtPartID.Text = "P-9"
@@ -177,9 +149,9 @@ Public Class PartBasicsTests
     <Fact>
     Public Sub CustomerCombo_OffersDefinedCustomersAndTheChoiceIsStored()
         FreshFolder()
-        Insert("08.Define.mdb", "Customers", "Name", "Acme", "Location", "Pune", "SCode", "AC-9")
-        Insert("08.Define.mdb", "Customers", "Name", "Bolt", "Location", "Chennai", "SCode", "BT-2")
-        Dim f = Open()
+        AddRow("08.Define.mdb", "Customers", "Name", "Acme", "Location", "Pune", "SCode", "AC-9")
+        AddRow("08.Define.mdb", "Customers", "Name", "Bolt", "Location", "Chennai", "SCode", "BT-2")
+        Dim f = OpenChild(Of frmPartBasics)()
         Try
             Assert.Equal({"Select", "Acme", "Bolt"}, f.cmbCustomers.Items.Cast(Of Object)().Select(Function(i) i.ToString()))
             f.cmdNewPart.PerformClick()
@@ -197,10 +169,10 @@ Public Class PartBasicsTests
     Public Sub Delete_CountsAsksAndRemovesThePartWithAllItsRows()
         FreshFolder()
         Dim part = PartWithDocuments()
-        Dim other = Insert("01.PartBasics.mdb", "PartBasicData", "PartID", "B-1")
-        Dim otherOP = Insert("02.PFD.mdb", "ProcessSteps", "PartIDRecord", other, "OPNo", 10)
-        Insert("05.PFMEA1.mdb", "FModes", "OPRecordID", otherOP, "FM", "Kept")
-        Dim f = Open()
+        Dim other = AddRow("01.PartBasics.mdb", "PartBasicData", "PartID", "B-1")
+        Dim otherOP = AddRow("02.PFD.mdb", "ProcessSteps", "PartIDRecord", other, "OPNo", 10)
+        AddRow("05.PFMEA1.mdb", "FModes", "OPRecordID", otherOP, "FM", "Kept")
+        Dim f = OpenChild(Of frmPartBasics)()
         Try
             f.lstParts.SelectedIndex = 0
             Using answerer As New DialogAnswerer("No")
@@ -233,7 +205,7 @@ Public Class PartBasicsTests
     Public Sub DuplicateAllDocuments_CopiesEachChildUnderItsNewParent()
         FreshFolder()
         Dim part = PartWithDocuments()
-        Dim f = Open()
+        Dim f = OpenChild(Of frmPartBasics)()
         Try
             f.lstParts.SelectedIndex = 0
             f.cmdShowPanel.PerformClick()
@@ -263,7 +235,7 @@ Public Class PartBasicsTests
     Public Sub DuplicatePartOnlyOrAPartWithoutSteps_CopiesNoDocumentsAndAnExistingIDIsRefused()
         FreshFolder()
         PartWithDocuments()
-        Dim f = Open()
+        Dim f = OpenChild(Of frmPartBasics)()
         Try
             f.lstParts.SelectedIndex = 0
             f.cmdShowPanel.PerformClick()
@@ -297,9 +269,9 @@ Public Class PartBasicsTests
     <Fact>
     Public Sub PrintList_ExportsOneRowPerPart()
         FreshFolder()
-        Insert("01.PartBasics.mdb", "PartBasicData", "PartID", "P-1", "PartName", "Bracket", "Customer", "Acme", "KeyDate", #3/15/2024#, "F3", "Safe")
-        Insert("01.PartBasics.mdb", "PartBasicData", "PartID", "P-2", "PartName", "Housing", "PartNo", "H-2")
-        Dim f = Open()
+        AddRow("01.PartBasics.mdb", "PartBasicData", "PartID", "P-1", "PartName", "Bracket", "Customer", "Acme", "KeyDate", #3/15/2024#, "F3", "Safe")
+        AddRow("01.PartBasics.mdb", "PartBasicData", "PartID", "P-2", "PartName", "Housing", "PartNo", "H-2")
+        Dim f = OpenChild(Of frmPartBasics)()
         Try
             Using answerer As New DialogAnswerer("Yes")
                 f.cmdPrint.PerformClick()

@@ -39,6 +39,42 @@ Public Module TestSupport
         Return main
     End Function
 
+    ''' <summary>Starts the main window and opens a new T in it as its menu entry does.</summary>
+    Public Function OpenChild(Of T As {Form, New})() As T
+        Dim f As New T
+        StartMain().OpenChildForm(f)
+        Pump()
+        Return f
+    End Function
+
+    ''' <summary>Adds one row (column, value, column, value ...) through ADODB and returns its key.</summary>
+    Public Function AddRow(mdb As String, table As String, ParamArray pairs As Object()) As Integer
+        Dim cn As New ADODB.Connection With {.ConnectionString = "Provider=Microsoft.jet.OLEDB.4.0;Data Source=" & mdb}
+        cn.Open()
+        Dim rs As New ADODB.Recordset
+        rs.Open("SELECT * FROM " & table & " WHERE 1=0", cn, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
+        rs.AddNew()
+        For i = 0 To pairs.Length - 1 Step 2
+            rs.Fields(pairs(i)).Value = pairs(i + 1)
+        Next
+        rs.UpdateBatch()
+        Dim key As Integer = rs.Fields(0).Value
+        cn.Close()
+        Return key
+    End Function
+
+    ''' <summary>Clicks a grid cell as a user does (the grid's CellClick event).</summary>
+    Public Sub ClickCell(grid As DataGridView, row As Integer, Optional col As Integer = 1)
+        GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).
+            Invoke(grid, {New DataGridViewCellEventArgs(col, row)})
+    End Sub
+
+    ''' <summary>Presses a key in a control as a user does (its KeyPress event).</summary>
+    Public Sub PressKey(box As Control, c As Char)
+        GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).
+            Invoke(box, {New KeyPressEventArgs(c)})
+    End Sub
+
     ''' <summary>Runs one SQL query on a database file of the current folder and returns the first column of each row.</summary>
     Public Function Query(mdb As String, sql As String) As List(Of String)
         Dim cn As New ADODB.Connection
