@@ -24,7 +24,6 @@ Partial Class frmEMethods
     Private Sub InitializeComponent()
         Me.Panel1 = New System.Windows.Forms.Panel
         Me.cmdExit = New System.Windows.Forms.Button
-        Me.lblNote = New System.Windows.Forms.Label
         Me.lstEMethods = New System.Windows.Forms.ListBox
         Me.lblStatus = New System.Windows.Forms.Label
         Me.Label1 = New System.Windows.Forms.Label
@@ -41,7 +40,6 @@ Partial Class frmEMethods
         '
         Me.Panel1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.Panel1.Controls.Add(Me.cmdExit)
-        Me.Panel1.Controls.Add(Me.lblNote)
         Me.Panel1.Controls.Add(Me.lstEMethods)
         Me.Panel1.Controls.Add(Me.lblStatus)
         Me.Panel1.Controls.Add(Me.Label1)
@@ -66,16 +64,6 @@ Partial Class frmEMethods
         Me.cmdExit.TabIndex = 89
         Me.cmdExit.Text = "Exit"
         Me.cmdExit.UseVisualStyleBackColor = True
-        '
-        'lblNote
-        '
-        Me.lblNote.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.lblNote.Font = New System.Drawing.Font("Verdana", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.lblNote.Location = New System.Drawing.Point(341, 258)
-        Me.lblNote.Name = "lblNote"
-        Me.lblNote.Size = New System.Drawing.Size(119, 105)
-        Me.lblNote.TabIndex = 90
-        Me.lblNote.Text = "Please note: You may add Max 22 Evaluation Methods only "
         '
         'lstEMethods
         '
@@ -188,7 +176,6 @@ Partial Class frmEMethods
     End Sub
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents cmdExit As System.Windows.Forms.Button
-    Friend WithEvents lblNote As System.Windows.Forms.Label
     Friend WithEvents lstEMethods As System.Windows.Forms.ListBox
     Friend WithEvents lblStatus As System.Windows.Forms.Label
     Friend WithEvents Label1 As System.Windows.Forms.Label

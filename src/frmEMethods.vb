@@ -29,7 +29,6 @@ Public Class frmEMethods
         Label1.Left = 0
         Label1.Width = Panel1.Width
         Label1.Text = "Define your own Evaluation methods"
-        lblNote.BorderStyle = BorderStyle.None
         lblTotalRecords.BorderStyle = BorderStyle.None
         lblStatus.Text = ""
         lblTotalRecords.Text = ""
@@ -62,12 +61,6 @@ Public Class frmEMethods
             Module1.ConnectCN8()
             QueryString = "select * from EvaluationMethods"
             rsEMethod.Open(QueryString, CN8, 1, 3)
-
-            ' As for Control Methods, the 22-row cap is checked only for additions.
-            If isNewEMethod = True And rsEMethod.RecordCount >= 22 Then
-                MsgBox("You cannot add more than 22 Evaluation Methods.")
-                Exit Sub
-            End If
 
             If isNewEMethod = False Then
                 If rsEMethod.RecordCount > 0 Then

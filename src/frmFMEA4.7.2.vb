@@ -245,6 +245,7 @@ Partial Public Class frmFMEA4
             rsFMCauses.Fields("Opti_Respo").Value = txtOpti_Respo.Text
             rsFMCauses.Fields("Opti_Target").Value = dtOpti_Target.Value.Date
             rsFMCauses.Fields("ActionsTaken").Value = txtOpti_Actions.Text
+            rsFMCauses.Fields("CompletionDate").Value = dtOpti_Comp.Value.Date
             ' An unselected combo (-1) leaves the column untouched. On an edited row it keeps its
             ' stored rating; on a new row it keeps the table default.
             If cmbORatingVer4.SelectedIndex >= 0 Then

@@ -169,7 +169,7 @@ Partial Public Class frmFMEA5
     ''' opened and closed within the call.
     ''' </summary>
     Public Sub ShowSelectedCause()
-        ' Clearing first puts txtSev back to MaxSeverity and every combo at index 0, so a blank
+        ' Clearing first puts every combo at index 0, so a blank
         ' database field leaves its control at that default instead of showing the previous cause.
         ClearPanel41()
         ' Colours are reset here so that an early exit leaves neutral backgrounds.
@@ -240,8 +240,8 @@ Partial Public Class frmFMEA5
             ' combo list must be ordered with index equal to rating.
             cmbORating.SelectedIndex = Occurrence
             cmbDrating.SelectedIndex = Detection
-            ' MaxSeverity is read back from txtSev, which ClearPanel41 filled from MaxSeverity, so
-            ' the severity used here is the one already on the form.
+            ' MaxSeverity is read back from txtSev, the failure mode's highest severity that
+            ' lstFM2_SelectedIndexChanged shows.
             MaxSeverity = Val(txtSev.Text)
             ' CalculateAP is called only after MaxSeverity, Occurrence and Detection are set, and
             ' AP is read straight after it.
@@ -323,13 +323,13 @@ Partial Public Class frmFMEA5
                                 cmbNewDRating.SelectedIndex = Val(rsFMCauses.Fields("NewDRating").Value)
                             End If
                         End If
-                        ' The shared Occurrence and Detection fields are overwritten with the new
-                        ' ratings (for example NewORating 3 and NewDRating 2), so the second
-                        ' CalculateAP gives the post-action priority. After this point they no
-                        ' longer hold the current ratings.
+                        ' The shared MaxSeverity, Occurrence and Detection fields are overwritten
+                        ' with the new ratings (for example NewSRating 5, NewORating 3 and
+                        ' NewDRating 2), so the second CalculateAP gives the post-action priority.
+                        ' After this point they no longer hold the current ratings.
                         Occurrence = rsFMCauses.Fields("NewORating").Value
                         Detection = rsFMCauses.Fields("NewDRating").Value
-                        MaxSeverity = Val(txtSev.Text)
+                        MaxSeverity = rsFMCauses.Fields("NewSRating").Value
 
                         CalculateAP()
                         ' The post-action priority uses the same colour mapping as lblAP, but
@@ -388,14 +388,13 @@ Partial Public Class frmFMEA5
     ''' Writes guidance for the chosen occurrence rating into lblRatingCause1, then recomputes the
     ''' priority as a change to a current rating.
     ''' </summary>
-    Private Sub cmbOccurrence_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub cmbOccurrence_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbORating.SelectedIndexChanged
 
         'This sub displays how the selected occurrence is relevant to the scenario 
         lblRatingCause1.Text = "Occurrence :" & cmbORating.SelectedIndex & vbNewLine
-        ' Cases are matched on index + 1, while the header shows the raw index: index 5 writes
-        ' "Occurrence :5" and falls in the 6 To 7 band. Index -1 gives 0, which matches no case,
-        ' so only the header is shown.
-        Select Case cmbORating.SelectedIndex + 1
+        ' Index n stands for rating n, so index 5 writes "Occurrence :5" and falls in the 4 To 5
+        ' band. Index 0 ("Select") and -1 match no case, so only the header is shown.
+        Select Case cmbORating.SelectedIndex
             Case 1
                 lblRatingCause1.Text = lblRatingCause1.Text + "Type of Control-Technical: There is error proffing device installed to prevent occurrence of cause. Failure Mode cannot be physically produced due to the Failure Cause."
             Case 2 To 3
@@ -415,8 +414,15 @@ Partial Public Class frmFMEA5
         ' The flag is set to False before CalMaxSeverity and CalculateAP run, marking this as a
         ' current rating rather than a post-action one.
         isOptimisationRating = False
+        If cmbORating.SelectedIndex > 0 Then
+            Me.Occurrence = cmbORating.SelectedIndex
+        Else
+            Me.Occurrence = 0
+        End If
         Call CalMaxSeverity()
         CalculateAP()
+        Me.lblAP.Text = AP
+        Call showAPColour1()
 
     End Sub
 
@@ -516,9 +522,6 @@ Partial Public Class frmFMEA5
                 End With
             End If
         Next
-        ' txtSev is refilled after the text-box pass, so it shows MaxSeverity (a value of 8 shows
-        ' as "8") instead of staying blank.
-        txtSev.Text = MaxSeverity
         For Each anyCtrl As Control In Panel41.Controls
             If TypeOf anyCtrl Is ComboBox Then
                 With CType(anyCtrl, ComboBox)

@@ -803,6 +803,7 @@ Partial Public Class frmFMEA5
                                     rsFMCauses.MoveFirst()
 
                                     Do While rsFMCauses.EOF = False
+                                        StatusVal = 0
                                         If IsDBNull(rsFMCauses.Fields("FC").Value) = False AndAlso rsFMCauses.Fields("FC").Value <> "" Then
                                             ExcelWS1.Cells(rowcntr + rowctr, 8).Value = rsFMCauses.Fields("FC").Value
                                         End If

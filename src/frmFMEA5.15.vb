@@ -77,72 +77,6 @@ Partial Public Class frmFMEA5
     End Sub
 
     ''' <summary>
-    ''' The occurrence counterpart of cmbDrating_SelectedIndexChanged: stores the rating, shows its
-    ''' description (and the second-language text) and recomputes and colours the action priority.
-    ''' </summary>
-    Private Sub cmbORating_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbORating.SelectedIndexChanged
-        Dim ratingDescription As String = "Occurrence: " & cmbORating.SelectedIndex & vbCrLf
-        Dim SecondLngTranslation As String = ""
-        Dim ThirdLngTranslation As String = ""
-        Dim FourthLngTranslation As String = ""
-
-        If cmbORating.SelectedIndex > 0 Then
-            Me.Occurrence = cmbORating.SelectedIndex
-        Else
-            Me.Occurrence = 0
-        End If
-
-        Select Case Occurrence
-            Case 1
-                ratingDescription &= "Extremely low: technical prevention control; the failure cause cannot occur."
-                SecondLngTranslation = "अत्यंत कम: तकनीकी निवारक नियंत्रण; विफलता का कारण उत्पन्न नहीं हो सकता।"
-                ThirdLngTranslation = "மிகக் குறைவு: தொழில்நுட்ப தடுப்பு கட்டுப்பாடு; தோல்விக் காரணம் ஏற்பட முடியாது."
-                FourthLngTranslation = "ਬਹੁਤ ਘੱਟ: ਤਕਨੀਕੀ ਰੋਕਥਾਮ ਨਿਯੰਤਰਣ; ਨੁਕਸ ਦਾ ਕਾਰਨ ਨਹੀਂ ਹੋ ਸਕਦਾ।"
-            Case 2 To 3
-                ratingDescription &= "Low: best-practice prevention controls are highly effective."
-                SecondLngTranslation = "कम: सर्वोत्तम निवारक नियंत्रण अत्यधिक प्रभावी हैं।"
-                ThirdLngTranslation = "குறைவு: சிறந்த தடுப்பு கட்டுப்பாடுகள் மிகவும் திறமையானவை."
-                FourthLngTranslation = "ਘੱਟ: ਸਭ ਤੋਂ ਵਧੀਆ ਰੋਕਥਾਮ ਨਿਯੰਤਰਣ ਬਹੁਤ ਪ੍ਰਭਾਵਸ਼ਾਲੀ ਹਨ।"
-            Case 4 To 5
-                ratingDescription &= "Moderate: prevention controls are effective in preventing the failure cause."
-                SecondLngTranslation = "मध्यम: निवारक नियंत्रण विफलता के कारण को रोकने में प्रभावी हैं।"
-                ThirdLngTranslation = "மிதமானது: தடுப்பு கட்டுப்பாடுகள் தோல்விக் காரணத்தைத் தடுப்பதில் திறமையானவை."
-                FourthLngTranslation = "ਦਰਮਿਆਨਾ: ਰੋਕਥਾਮ ਨਿਯੰਤਰਣ ਨੁਕਸ ਦੇ ਕਾਰਨ ਨੂੰ ਰੋਕਣ ਵਿੱਚ ਪ੍ਰਭਾਵਸ਼ਾਲੀ ਹਨ।"
-            Case 6 To 7
-                ratingDescription &= "High: prevention controls are somewhat effective in preventing the failure cause."
-                SecondLngTranslation = "उच्च: निवारक नियंत्रण विफलता के कारण को रोकने में कुछ हद तक प्रभावी हैं।"
-                ThirdLngTranslation = "அதிகம்: தடுப்பு கட்டுப்பாடுகள் ஓரளவு மட்டுமே திறமையானவை."
-                FourthLngTranslation = "ਉੱਚਾ: ਰੋਕਥਾਮ ਨਿਯੰਤਰਣ ਕੁਝ ਹੱਦ ਤੱਕ ਹੀ ਪ੍ਰਭਾਵਸ਼ਾਲੀ ਹਨ।"
-            Case 8 To 9
-                ratingDescription &= "Very high: prevention controls have little effect in preventing the failure cause."
-                SecondLngTranslation = "बहुत उच्च: निवारक नियंत्रणों का विफलता के कारण को रोकने पर बहुत कम प्रभाव है।"
-                ThirdLngTranslation = "மிக அதிகம்: தடுப்பு கட்டுப்பாடுகள் மிகக் குறைந்த விளைவையே தருகின்றன."
-                FourthLngTranslation = "ਬਹੁਤ ਉੱਚਾ: ਰੋਕਥਾਮ ਨਿਯੰਤਰਣਾਂ ਦਾ ਨੁਕਸ ਦੇ ਕਾਰਨ ਨੂੰ ਰੋਕਣ ਤੇ ਬਹੁਤ ਘੱਟ ਅਸਰ ਹੈ।"
-            Case 10
-                ratingDescription &= "Extremely high: no prevention controls for the failure cause."
-                SecondLngTranslation = "अत्यंत उच्च: विफलता के कारण के लिए कोई निवारक नियंत्रण नहीं।"
-                ThirdLngTranslation = "மிக மிக அதிகம்: தோல்விக் காரணத்திற்கு தடுப்பு கட்டுப்பாடு இல்லை."
-                FourthLngTranslation = "ਬਹੁਤ ਜ਼ਿਆਦਾ: ਨੁਕਸ ਦੇ ਕਾਰਨ ਲਈ ਕੋਈ ਰੋਕਥਾਮ ਨਿਯੰਤਰਣ ਨਹੀਂ।"
-        End Select
-
-        lblRatingCause1.Text = ratingDescription
-        Select Case SecondLanguageOption
-            Case 0
-                Me.lblRatingCause2.Text = ""
-            Case 1
-                Me.lblRatingCause2.Text = SecondLngTranslation
-            Case 2
-                Me.lblRatingCause2.Text = FourthLngTranslation
-            Case 3
-                Me.lblRatingCause2.Text = ThirdLngTranslation
-        End Select
-        MaxSeverity = Val(Me.txtSev.Text)
-        CalculateAP()
-        Me.lblAP.Text = AP
-        Call showAPColour1()
-    End Sub
-
-    ''' <summary>
     ''' Copies the selected cause into a new FMCauses row of the same failure mode (FC gets the
     ''' suffix "[Duplicated]"), selects the copy and reloads the causes grid.
     ''' </summary>
@@ -154,8 +88,11 @@ Partial Public Class frmFMEA5
             End If
             If rsFMCauses.State = 1 Then rsFMCauses.Close()
             ConnectCN6()
-            QueryString = "SELECT * FROM FMCauses WHERE AutoRecordNo=" & SelectedCauseRecord
-            rsFMCauses.Open(QueryString, CN6, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
+            Dim cmdCause As New ADODB.Command
+            cmdCause.ActiveConnection = CN6
+            cmdCause.CommandText = "SELECT * FROM FMCauses WHERE AutoRecordNo = ?"
+            cmdCause.Parameters.Append(cmdCause.CreateParameter("AutoRecordNo", DataTypeEnum.adInteger, ParameterDirectionEnum.adParamInput, 4, SelectedCauseRecord))
+            rsFMCauses.Open(cmdCause, , CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
             If rsFMCauses.EOF Then
                 rsFMCauses.Close()
                 Exit Sub

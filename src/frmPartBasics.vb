@@ -1002,7 +1002,7 @@ Public Class frmPartBasics
         Dim newOPRecordNo As Integer
         Dim newFMRecordNo As Integer
         Dim newPartIDRecord As Integer
-        Dim opNo As Byte
+        Dim opNo As Integer
 
         ' STEP 0: PRE-CHECK EXISTENCE OF PART ID
 
@@ -1135,8 +1135,6 @@ Public Class frmPartBasics
 
             ' Get the source OP record ID for steps while duplicating lower-level tables that require their own AutoRecordNo value for this parent record.
             sourceOPRecordID = rsPFD.Fields("AutoRecordNo").Value
-            ' opNo is a Byte, so an OPNO outside 0 to 255 raises an overflow here and stops the
-            ' copy.
             opNo = rsPFD.Fields("OPNO").Value
 
             rsTempParts.AddNew()

@@ -1,7 +1,7 @@
 ' A plain stand-in for Excel (a host program, not rebuilt here): it records what the program writes
 ' into cells and, when the program shows Excel (Visible = True), writes every sheet of every open
 ' workbook as tab-separated text to SolnoRio-Excel-<process>-<n>.txt in the temp folder, one file
-' per workbook, prints that file's path, and keeps the paths in Application.LastExportFiles.
+' per workbook, and prints that file's path.
 ' File layout: a line "[sheet name]" heads each sheet (Excel forbids brackets in sheet names), then
 ' one line per row from row 1 to the last used row, cells from column 1 to the last used column
 ' separated by tabs; a cell holding a tab, line break or quote is quoted as Excel's own tab-delimited
@@ -14,9 +14,6 @@ Namespace Microsoft.Office.Interop.Excel
     Public Class Application
         Private Shared fileCount As Integer
         Private mVisible As Boolean
-
-        ''' <summary>The files written when the program last showed Excel, one per open workbook.</summary>
-        Public Shared Property LastExportFiles As String() = New String() {}
 
         Public ReadOnly Property Workbooks As New Workbooks(Me)
         Public Property ScreenUpdating As Boolean = True
@@ -47,7 +44,6 @@ Namespace Microsoft.Office.Interop.Excel
         End Sub
 
         Private Sub Export()
-            Dim files As New List(Of String)
             For Each book As Workbook In Workbooks.List
                 If book.FileName Is Nothing Then
                     fileCount += 1
@@ -78,9 +74,7 @@ Namespace Microsoft.Office.Interop.Excel
                 Next
                 File.WriteAllText(book.FileName, text.ToString())
                 Console.WriteLine("Excel workbook written as text: " & book.FileName)
-                files.Add(book.FileName)
             Next
-            LastExportFiles = files.ToArray()
         End Sub
 
         Private Shared Function CellText(value As Object) As String

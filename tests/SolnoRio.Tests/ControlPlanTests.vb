@@ -269,7 +269,7 @@ Public Class ControlPlanTests
 
     ''' <summary>The rows of one sheet of the workbook the Excel stand-in wrote when it was shown.</summary>
     Private Shared Function ExportedSheet(name As String) As List(Of String())
-        Dim text = File.ReadAllText(Microsoft.Office.Interop.Excel.Application.LastExportFiles.Single())
+        Dim text = LastExportText()
         Dim block = text.Split({vbCrLf & vbCrLf}, StringSplitOptions.None).Single(Function(b) b.StartsWith("[" & name & "]"))
         Return block.Split({vbCrLf}, StringSplitOptions.None).Skip(1).Select(Function(l) l.Split(ControlChars.Tab)).ToList()
     End Function

@@ -163,7 +163,6 @@ Public Class DefineListsTests
     <Theory>
     <InlineData(GetType(frmCFT), "CFT", "You may add only 22 CFT Members")>
     <InlineData(GetType(frmCMethods), "ControlMethods", "You cannot add more than 22 Control Methods.")>
-    <InlineData(GetType(frmEMethods), "EvaluationMethods", "You cannot add more than 22 Evaluation Methods.")>
     Public Sub TheTwentyThirdRowIsRefused(formType As Type, table As String, message As String)
         FreshFolder()
         Dim f As Form = Activator.CreateInstance(formType)

@@ -174,9 +174,10 @@ Public Class FMEA4Tests
             Assert.Equal("378", f.lblRPN.Text)
             f.cmbNewSRatingV4.SelectedIndex = 9 : f.cmbNewORatingV4.SelectedIndex = 3 : f.cmbNewDRatingV4.SelectedIndex = 4
             Assert.Equal("108", f.txtNewRPN.Text)
+            f.txtOpti_Actions.Text = "Stopper replaced" : f.dtOpti_Comp.Value = #5/20/2024#
             f.cmdSaveFC.PerformClick()
-            Assert.Equal({ids(2) & "|" & fm & "|Wheel wear|7|6|9|3|4"},
-                         Query("06.PFMEA2.mdb", "SELECT OPRecordID||'|'||FMRecordID||'|'||FC||'|'||ORatingVer4||'|'||DRatingVer4||'|'||NewSRatingVer4||'|'||NewORatingVer4||'|'||NewDRatingVer4 FROM FMCauses"))
+            Assert.Equal({ids(2) & "|" & fm & "|Wheel wear|7|6|9|3|4|2024-05-20"},
+                         Query("06.PFMEA2.mdb", "SELECT OPRecordID||'|'||FMRecordID||'|'||FC||'|'||ORatingVer4||'|'||DRatingVer4||'|'||NewSRatingVer4||'|'||NewORatingVer4||'|'||NewDRatingVer4||'|'||date(CompletionDate) FROM FMCauses"))
 
             f.cmdNewFC.PerformClick()
             Assert.Equal("?", f.lblRPN.Text)
@@ -210,7 +211,7 @@ Public Class FMEA4Tests
             ChoosePart(f, "SHAFT-7")
             f.cmdExcel.PerformClick()
             ' Cells holding line breaks are quoted; each is read as one placeholder so that rows split cleanly.
-            Dim text = System.Text.RegularExpressions.Regex.Replace(File.ReadAllText(Microsoft.Office.Interop.Excel.Application.LastExportFiles.Single()), """[^""]*""", "Q")
+            Dim text = System.Text.RegularExpressions.Regex.Replace(LastExportText(), """[^""]*""", "Q")
             Dim rows = text.Split({vbCrLf}, StringSplitOptions.None).Select(Function(r) r.Split(ControlChars.Tab)).ToList()
             Dim sheet2 = rows.FindIndex(Function(r) r(0) = "[Revision History]")
             Assert.Equal("[FMEA 4th Ed.]", rows(0)(0))

@@ -31,7 +31,7 @@ Public Class FMEA5Tests
     ''' line breaks come quoted, as in Excel's tab-delimited text; a blank line ends the sheet).
     ''' </summary>
     Private Shared Function ExportedSheet(name As String) As List(Of String())
-        Dim text = File.ReadAllText(Microsoft.Office.Interop.Excel.Application.LastExportFiles.Single())
+        Dim text = LastExportText()
         Dim pos = text.IndexOf("[" & name & "]" & vbCrLf) + name.Length + 4
         Dim rows As New List(Of String()), cells As New List(Of String), cell As String = "", quoted As Boolean = False
         Do While pos < text.Length
@@ -248,17 +248,20 @@ Public Class FMEA5Tests
             End Using
 
             f.txtFC.Text = "Tool wear" : f.txtPC.Text = "Tool life counter" : f.txtDC.Text = "Air gauge"
-            f.cmbDrating.SelectedIndex = 5
+            f.cmbDrating.SelectedIndex = 7
             f.cmbORating.SelectedIndex = 7
-            Assert.StartsWith("Occurrence: 7" & vbCrLf & "High", f.lblRatingCause1.Text)
-            Assert.Equal({"H", "Red"}, {f.lblAP.Text, f.lblAP.BackColor.Name})
-            f.cmbORating.SelectedIndex = 3
-            Assert.Equal({"M", "Yellow"}, {f.lblAP.Text, f.lblAP.BackColor.Name})
+            Assert.StartsWith("Occurrence :7" & vbCrLf & "Type of Control-Behavioral or Technical: Prevention controls somewhat", f.lblRatingCause1.Text)
+            ' With severity 8 and detection 7, the occurrence alone moves the action priority.
+            For Each c In {"4 H Red", "3 M Yellow", "1 L Green"}
+                f.cmbORating.SelectedIndex = CInt(c.Split(" "c)(0))
+                Assert.Equal(c, f.cmbORating.Text & " " & f.lblAP.Text & " " & f.lblAP.BackColor.Name)
+            Next
+            f.cmbORating.SelectedIndex = 4
             f.cmdSaveFC.PerformClick()
-            Assert.Equal({"Tool wear|3|5"}, Query("06.PFMEA2.mdb", "SELECT FC || '|' || ORating || '|' || DRating FROM FMCauses"))
+            Assert.Equal({"Tool wear|4|7"}, Query("06.PFMEA2.mdb", "SELECT FC || '|' || ORating || '|' || DRating FROM FMCauses"))
 
             ClickCell(f.gridCauses, 0)
-            Assert.Equal({"Tool wear", "3", "5", "M"}, {f.txtFC.Text, f.cmbORating.Text, f.cmbDrating.Text, f.lblAP.Text})
+            Assert.Equal({"Tool wear", "4", "7", "H"}, {f.txtFC.Text, f.cmbORating.Text, f.cmbDrating.Text, f.lblAP.Text})
             Assert.True(f.cmdDuplicateFC.Enabled)
             f.cmdDuplicateFC.PerformClick()
             Assert.Equal({"Tool wear", "Tool wear[Duplicated]"}, Column(f.gridCauses, 1))
@@ -268,11 +271,16 @@ Public Class FMEA5Tests
             f.cmbStatus.SelectedIndex = 3
             Assert.True(f.txtOpti_Actions.Enabled And f.cmbNewORating.Enabled)
             f.txtOpti_Actions.Text = "Grade changed"
-            f.cmbNewSRating.SelectedIndex = 8 : f.cmbNewORating.SelectedIndex = 2 : f.cmbNewDRating.SelectedIndex = 3
-            Assert.Equal({"L", "Green"}, {f.txtNewAP.Text, f.txtNewAP.BackColor.Name})
+            f.cmbNewSRating.SelectedIndex = 5 : f.cmbNewORating.SelectedIndex = 4 : f.cmbNewDRating.SelectedIndex = 7
+            Assert.Equal({"M", "Yellow"}, {f.txtNewAP.Text, f.txtNewAP.BackColor.Name})
             f.cmdSaveFC.PerformClick()
-            Assert.Equal({"Tool wear|0|0", "Insert chipping|3|2"},
+            Assert.Equal({"Tool wear|0|0", "Insert chipping|3|4"},
                          Query("06.PFMEA2.mdb", "SELECT FC || '|' || Opti_Status || '|' || NewORating FROM FMCauses ORDER BY AutoRecordNo"))
+            ' The revised AP comes from the revised ratings; the failure mode keeps its severity 8.
+            ClickCell(f.gridCauses, 1)
+            Assert.Equal({"Insert chipping", "H", "M"}, {f.txtFC.Text, f.lblAP.Text, f.txtNewAP.Text})
+            f.cmdNewFC.PerformClick()
+            Assert.Equal("8", f.txtSev.Text)
 
             ClickCell(f.gridCauses, 0)
             Using answerer As New DialogAnswerer("Yes")
@@ -289,9 +297,9 @@ Public Class FMEA5Tests
     Public Sub Export_WritesModesCausesRatingsAndAPs_AndTheRevisionHistory()
         FreshFolder()
         Dim ids = PartWithMode()
-        AddRow("06.PFMEA2.mdb", "FMCauses", "OPRecordID", ids(1), "FMRecordID", ids(2), "FC", "Tool wear", "PC", "Counter", "DC", "Gauge", "ORating", 7, "DRating", 5, "Opti_Status", 0)
         AddRow("06.PFMEA2.mdb", "FMCauses", "OPRecordID", ids(1), "FMRecordID", ids(2), "FC", "Insert chipping", "PC", "Counter", "DC", "Gauge", "ORating", 7, "DRating", 5,
                "Opti_Status", 3, "ActionsTaken", "Grade changed", "NewSRating", 8, "NewORating", 2, "NewDRating", 3, "Remarks", "Closed")
+        AddRow("06.PFMEA2.mdb", "FMCauses", "OPRecordID", ids(1), "FMRecordID", ids(2), "FC", "Tool wear", "PC", "Counter", "DC", "Gauge", "ORating", 7, "DRating", 5, "Opti_Status", 0)
         AddRow("03.Revision.mdb", "FMEARev5", "PartIDRecord", ids(0), "DocNo", "PF-1", "RevNo", "0", "Reason", "0", "EffDate", #1/5/2024#, "ConfiLevel", "2")
         AddRow("03.Revision.mdb", "FMEARev5", "PartIDRecord", ids(0), "DocNo", "PF-1", "RevNo", "1", "Reason", "5", "EffDate", #6/1/2024#, "ConfiLevel", "3")
         Dim f = OpenChild(Of frmFMEA5)()
@@ -299,14 +307,14 @@ Public Class FMEA5Tests
             ClickCell(f.gridParts, 0)
             f.TC1.SelectedIndex = 1
             Pump()
-            Microsoft.Office.Interop.Excel.Application.LastExportFiles = {}
             f.cmdExcel.PerformClick()
             Dim sheet = ExportedSheet("FMEA VDA")
             Assert.Equal(" Confidential", sheet(4)(17))
             Assert.Equal("OP #10 [Turning]", sheet(7)(0))
-            Assert.Equal({"OD oversize", "8", "Tool wear", "7", "5", "H", ChrW(9733)}, {sheet(7)(4), sheet(7)(6), sheet(7)(7), sheet(7)(9), sheet(7)(11), sheet(7)(12), sheet(7)(13)})
-            Assert.Equal({"Insert chipping", "H", "Completed", "8", "2", "3", "L", "Closed"},
-                         {sheet(8)(7), sheet(8)(12), sheet(8)(18), sheet(8)(21), sheet(8)(22), sheet(8)(23), sheet(8)(25), sheet(8)(26)})
+            Assert.Equal({"OD oversize", "8", "Insert chipping", "7", "5", "H", ChrW(9733)}, {sheet(7)(4), sheet(7)(6), sheet(7)(7), sheet(7)(9), sheet(7)(11), sheet(7)(12), sheet(7)(13)})
+            Assert.Equal({"Completed", "8", "2", "3", "L", "Closed"}, {sheet(7)(18), sheet(7)(21), sheet(7)(22), sheet(7)(23), sheet(7)(25), sheet(7)(26)})
+            ' An Open cause after a Completed one gets none of the completion columns, only column Y's "-" (no mark).
+            Assert.Equal({"Tool wear", "H", "-"}, {sheet(8)(7), sheet(8)(12), String.Concat(sheet(8).Skip(18))})
             Assert.StartsWith("OP #20 [Grinding]", sheet(9)(0))
             Dim history = ExportedSheet("Revision History")
             Assert.Equal({"New FMEA|Proprietary", "Cause(s) Added/Deleted|Confidential"},
@@ -328,8 +336,8 @@ Public Class FMEA5Tests
                 Dim v = c.Split(" "c)
                 f.cmbORating.SelectedIndex = 0 : f.cmbDrating.SelectedIndex = 0
                 f.txtSev.Text = v(0)
-                f.cmbDrating.SelectedIndex = CInt(v(2))
                 f.cmbORating.SelectedIndex = CInt(v(1))
+                f.cmbDrating.SelectedIndex = CInt(v(2))
                 Assert.True(v(3) = f.lblAP.Text, c & " gave " & f.lblAP.Text)
             Next
         Finally

@@ -35,9 +35,8 @@ Public Class PFDTests
 
     ''' <summary>Runs the export and returns the text the Excel stand-in wrote for the workbook.</summary>
     Private Shared Function Export(f As frmPFD) As String
-        Microsoft.Office.Interop.Excel.Application.LastExportFiles = {}
         f.cmdExcel.PerformClick()
-        Return File.ReadAllText(Microsoft.Office.Interop.Excel.Application.LastExportFiles.Single())
+        Return LastExportText()
     End Function
 
     <Fact>

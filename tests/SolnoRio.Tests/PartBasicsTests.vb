@@ -16,7 +16,7 @@ Public Class PartBasicsTests
     Private Shared Function PartWithDocuments() As Integer
         Dim part = AddRow("01.PartBasics.mdb", "PartBasicData", "PartID", "A-1", "PartNo", "N-1", "PartName", "Bracket", "DrgNo", "D-1", "DrgRevNo", "A")
         Dim op10 = AddRow("02.PFD.mdb", "ProcessSteps", "PartIDRecord", part, "OPNo", 10, "OPName", "Turning")
-        Dim op20 = AddRow("02.PFD.mdb", "ProcessSteps", "PartIDRecord", part, "OPNo", 20, "OPName", "Check")
+        Dim op20 = AddRow("02.PFD.mdb", "ProcessSteps", "PartIDRecord", part, "OPNo", 300, "OPName", "Check")
         AddRow("02.PFD.mdb", "Elements", "OPRecordID", op10, "EleName", "Operator")
         AddRow("04.CP.mdb", "CP", "PartIDRecord", part, "OPNoRecord", op10, "Char", "OD")
         Dim fm1 = AddRow("05.PFMEA1.mdb", "FModes", "OPRecordID", op10, "FM", "OD oversize")
@@ -276,7 +276,7 @@ Public Class PartBasicsTests
             Using answerer As New DialogAnswerer("Yes")
                 f.cmdPrint.PerformClick()
             End Using
-            Dim lines = File.ReadAllLines(Microsoft.Office.Interop.Excel.Application.LastExportFiles.Single())
+            Dim lines = LastExportText().Split({vbCrLf}, StringSplitOptions.None)
             Assert.Equal("[List of Parts]", lines(0))
             Assert.Equal("Sr. No.|PartID|PlantLocation|Customer|PartName|PartNo|Model|ModelYear|Platform|DrgNo|DrgRevNo|Drg Rev Date|F1|F2|F3", lines(2).Replace(vbTab, "|"))
             Assert.Equal("1|P-1||Acme|Bracket|||||||2024-03-15|||Safe", lines(3).Replace(vbTab, "|"))

@@ -13,6 +13,9 @@ Public Module TestSupport
         Next
         NoOfFormOpen = 0
         SelectedPartRecord = 0
+        For Each f In ExportFiles()
+            File.Delete(f)
+        Next
         Dim dir As String = Path.Combine(Path.GetTempPath(), "solnorio-test-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(dir)
         For Each f In Directory.GetFiles(DataFolder, "*.sql")
@@ -45,6 +48,17 @@ Public Module TestSupport
         StartMain().OpenChildForm(f)
         Pump()
         Return f
+    End Function
+
+    ''' <summary>The files the Excel stand-in wrote (and printed) for this test process, oldest first.</summary>
+    Private Function ExportFiles() As IEnumerable(Of String)
+        Return Directory.GetFiles(Path.GetTempPath(), "SolnoRio-Excel-" & Process.GetCurrentProcess().Id & "-*.txt").
+            OrderBy(Function(p) Val(p.Substring(p.LastIndexOf("-"c) + 1)))
+    End Function
+
+    ''' <summary>The text of the workbook the program showed last in this test.</summary>
+    Public Function LastExportText() As String
+        Return File.ReadAllText(ExportFiles().Last())
     End Function
 
     ''' <summary>Adds one row (column, value, column, value ...) through ADODB and returns its key.</summary>
