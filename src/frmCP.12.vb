@@ -387,64 +387,102 @@ Partial Public Class frmCP
     End Sub
 
     ''' <summary>
+    ''' Starts the control aids and product audit sheets: a new workbook whose A4 landscape sheet
+    ''' is named title and carries title, bold and centred, over columns 1 to lastCol of row 1.
+    ''' </summary>
+    Private Sub OpenExportSheet(title As String, lastCol As Integer)
+        lblMsg2.Text = "Creating excel sheet. Pl wait"
+        ExcelApp = New Excel.Application
+        ExcelWorkbook = ExcelApp.Workbooks.Add
+        ExcelWS1 = ExcelWorkbook.Sheets(1)
+        ExcelApp.ScreenUpdating = False
+        ExcelWS1.Name = title
+        ExcelWS1.PageSetup.PaperSize = Excel.XlPaperSize.xlPaperA4
+        ExcelWS1.PageSetup.Orientation = Excel.XlPageOrientation.xlLandscape
+        ExcelWS1.Range(ExcelWS1.Cells(1, 1), ExcelWS1.Cells(1, lastCol)).Merge()
+        ExcelWS1.Range("A1").Value = title
+        ExcelWS1.Range("A1").Font.Bold = True
+        ExcelWS1.Range("A1").Font.Size = 14
+        ExcelWS1.Range("A1").HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
+    End Sub
+
+    ''' <summary>
+    ''' The table shared by the control aids and product audit sheets: vTitle in row headerRow, then,
+    ''' for each step of the part in opno order, the CP rows cpQuery gives (its one parameter is the
+    ''' step's AutoRecordNo), one sheet row each, filled by writeRow from rsOPNos and rsCP. The
+    ''' table gets wrapped text and borders, and Excel is shown. Returns the number of rows written.
+    ''' </summary>
+    Private Function ExportCharacteristicRows(cpQuery As String, headerRow As Integer, vTitle() As String, writeRow As Action(Of Integer)) As Integer
+        Dim lastCol As Integer = vTitle.Length
+        For i As Integer = 0 To lastCol - 1
+            ExcelWS1.Cells(headerRow, i + 1).Value = vTitle(i)
+        Next
+        With ExcelWS1.Range(ExcelWS1.Cells(headerRow, 1), ExcelWS1.Cells(headerRow, lastCol))
+            .Font.Bold = True
+            .Interior.Color = RGB(230, 230, 250)
+        End With
+        Dim RowNo As Integer = headerRow + 1
+        Dim cmdOP As New ADODB.Command
+        If rsOPNos.State = 1 Then rsOPNos.Close()
+        If CN2.State = 1 Then CN2.Close()
+        ConnectCN2()
+        cmdOP.ActiveConnection = CN2
+        cmdOP.CommandText = "SELECT * FROM processsteps WHERE PartIDRecord = ? ORDER BY opno"
+        cmdOP.Parameters.Append(cmdOP.CreateParameter("PartIDRecord", DataTypeEnum.adInteger, ParameterDirectionEnum.adParamInput, 4, SelectedPartRecord))
+        rsOPNos.Open(cmdOP, , 1, 3)
+        Do While Not rsOPNos.EOF
+            If rsCP.State = 1 Then rsCP.Close()
+            If CN4.State = 1 Then CN4.Close()
+            ConnectCN4()
+            Dim cmdCP As New ADODB.Command
+            cmdCP.ActiveConnection = CN4
+            cmdCP.CommandText = cpQuery
+            cmdCP.Parameters.Append(cmdCP.CreateParameter("OPNoRecord", DataTypeEnum.adInteger, ParameterDirectionEnum.adParamInput, 4, rsOPNos.Fields("AutoRecordNo").Value))
+            rsCP.Open(cmdCP, , 1, 3)
+            Do While Not rsCP.EOF
+                writeRow(RowNo)
+                RowNo += 1
+                rsCP.MoveNext()
+            Loop
+            rsOPNos.MoveNext()
+        Loop
+        If rsCP.State = 1 Then rsCP.Close()
+        If CN4.State = 1 Then CN4.Close()
+        If rsOPNos.State = 1 Then rsOPNos.Close()
+        If CN2.State = 1 Then CN2.Close()
+
+        SelectedRange = ExcelWS1.Range(ExcelWS1.Cells(headerRow, 1), ExcelWS1.Cells(RowNo - 1, lastCol))
+        SelectedRange.WrapText = True
+        SelectedRange.VerticalAlignment = Excel.XlVAlign.xlVAlignTop
+        ApplyCustomBorder(SelectedRange)
+        ExcelApp.ScreenUpdating = True
+        ExcelApp.Visible = True
+        Return RowNo - headerRow - 1
+    End Function
+
+    ''' <summary>
     ''' Exports the control aids of the part, built like cmdExportCP_Click: one row per
     ''' characteristic, in step (opno) order, with the evaluation / measurement technique, control
     ''' method and error proof # that control it.
     ''' </summary>
     Private Sub cmdExportCAids_Click(sender As Object, e As EventArgs) Handles cmdExportCAids.Click
-        Dim RowNo As Integer
-        Dim cmdOP As New ADODB.Command
         If SelectedPartRecord = 0 Then
             MsgBox("Pl select a part")
             Exit Sub
         End If
         Try
-            lblMsg2.Text = "Creating excel sheet. Pl wait"
-            ExcelApp = New Excel.Application
-            ExcelWorkbook = ExcelApp.Workbooks.Add
-            ExcelWS1 = ExcelWorkbook.Sheets(1)
-            ExcelApp.ScreenUpdating = False
-            ExcelWS1.Name = "Control Aids"
-            ExcelWS1.PageSetup.PaperSize = Excel.XlPaperSize.xlPaperA4
-            ExcelWS1.PageSetup.Orientation = Excel.XlPageOrientation.xlLandscape
+            OpenExportSheet("Control Aids", 8)
             ExcelWS1.Columns("A:A").ColumnWidth = 8
             ExcelWS1.Columns("B:B").ColumnWidth = 20
             ExcelWS1.Columns("C:C").ColumnWidth = 6
             ExcelWS1.Columns("D:H").ColumnWidth = 22
-            ExcelWS1.Range("A1:H1").Merge()
-            ExcelWS1.Range("A1").Value = "Control Aids"
-            ExcelWS1.Range("A1").Font.Bold = True
-            ExcelWS1.Range("A1").Font.Size = 14
-            ExcelWS1.Range("A1").HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
             ExcelWS1.Range("A2").Value = "Part ID : " & mPartID
             ExcelWS1.Range("C2").Value = "Part Name : " & txtPartName.Text
             ExcelWS1.Range("E2").Value = "Part No.: " & txtPartNo.Text
             ExcelWS1.Range("G2").Value = "Customer : " & MyCustName
             Dim vTitle() As String = {"Process No.", "Process Name", "Ch. No.", "Characteristic", "Spec./Tolerance", "Evaluation/Measurement Technique", "Control Method", "Error Proof #"}
-            For i As Integer = 0 To 7
-                ExcelWS1.Cells(4, i + 1).Value = vTitle(i)
-            Next
-            ExcelWS1.Range("A4:H4").Font.Bold = True
-            ExcelWS1.Range("A4:H4").Interior.Color = RGB(230, 230, 250)
-            RowNo = 5
-
-            If rsOPNos.State = 1 Then rsOPNos.Close()
-            If CN2.State = 1 Then CN2.Close()
-            ConnectCN2()
-            cmdOP.ActiveConnection = CN2
-            cmdOP.CommandText = "SELECT * FROM processsteps WHERE PartIDRecord = ? ORDER BY opno"
-            cmdOP.Parameters.Append(cmdOP.CreateParameter("PartIDRecord", DataTypeEnum.adInteger, ParameterDirectionEnum.adParamInput, 4, SelectedPartRecord))
-            rsOPNos.Open(cmdOP, , 1, 3)
-            Do While Not rsOPNos.EOF
-                If rsCP.State = 1 Then rsCP.Close()
-                If CN4.State = 1 Then CN4.Close()
-                ConnectCN4()
-                Dim cmdCP As New ADODB.Command
-                cmdCP.ActiveConnection = CN4
-                cmdCP.CommandText = "SELECT * FROM CP WHERE OPNoRecord = ? ORDER BY CharType, CharNo"
-                cmdCP.Parameters.Append(cmdCP.CreateParameter("OPNoRecord", DataTypeEnum.adInteger, ParameterDirectionEnum.adParamInput, 4, rsOPNos.Fields("AutoRecordNo").Value))
-                rsCP.Open(cmdCP, , 1, 3)
-                Do While Not rsCP.EOF
+            Dim count As Integer = ExportCharacteristicRows("SELECT * FROM CP WHERE OPNoRecord = ? ORDER BY CharType, CharNo", 4, vTitle,
+                Sub(RowNo)
                     ExcelWS1.Cells(RowNo, 1).Value = rsOPNos.Fields("OPNo").Value
                     ExcelWS1.Cells(RowNo, 2).Value = rsOPNos.Fields("OPName").Value
                     ExcelWS1.Cells(RowNo, 3).Value = rsCP.Fields("CharNo").Value
@@ -453,23 +491,8 @@ Partial Public Class frmCP
                     ExcelWS1.Cells(RowNo, 6).Value = rsCP.Fields("EvMethod").Value
                     ExcelWS1.Cells(RowNo, 7).Value = rsCP.Fields("ControlMethod").Value
                     ExcelWS1.Cells(RowNo, 8).Value = rsCP.Fields("EPNo").Value
-                    RowNo += 1
-                    rsCP.MoveNext()
-                Loop
-                rsOPNos.MoveNext()
-            Loop
-            If rsCP.State = 1 Then rsCP.Close()
-            If CN4.State = 1 Then CN4.Close()
-            If rsOPNos.State = 1 Then rsOPNos.Close()
-            If CN2.State = 1 Then CN2.Close()
-
-            SelectedRange = ExcelWS1.Range(ExcelWS1.Cells(4, 1), ExcelWS1.Cells(RowNo - 1, 8))
-            SelectedRange.WrapText = True
-            SelectedRange.VerticalAlignment = Excel.XlVAlign.xlVAlignTop
-            ApplyCustomBorder(SelectedRange)
-            ExcelApp.ScreenUpdating = True
-            ExcelApp.Visible = True
-            lblMsg2.Text = "Control aids exported: " & RowNo - 5 & " characteristic(s)."
+                End Sub)
+            lblMsg2.Text = "Control aids exported: " & count & " characteristic(s)."
             CloseExcelObjects(False)
         Catch ex As Exception
             MsgBox("An error occurred: " & ex.Message, MsgBoxStyle.Exclamation, "Error")
@@ -482,32 +505,17 @@ Partial Public Class frmCP
     ''' method and sample size, and blank columns for the observed value and the OK / NOK verdict.
     ''' </summary>
     Private Sub cmdProductAudit_Click(sender As Object, e As EventArgs) Handles cmdProductAudit.Click
-        Dim RowNo As Integer
-        Dim iCh As Integer
-        Dim cmdOP As New ADODB.Command
         If SelectedPartRecord = 0 Then
             MsgBox("Pl select a part")
             Exit Sub
         End If
         Try
-            lblMsg2.Text = "Creating excel sheet. Pl wait"
-            ExcelApp = New Excel.Application
-            ExcelWorkbook = ExcelApp.Workbooks.Add
-            ExcelWS1 = ExcelWorkbook.Sheets(1)
-            ExcelApp.ScreenUpdating = False
-            ExcelWS1.Name = "Product Audit"
-            ExcelWS1.PageSetup.PaperSize = Excel.XlPaperSize.xlPaperA4
-            ExcelWS1.PageSetup.Orientation = Excel.XlPageOrientation.xlLandscape
+            OpenExportSheet("Product Audit", 10)
             ExcelWS1.Columns("A:C").ColumnWidth = 8
             ExcelWS1.Columns("D:E").ColumnWidth = 22
             ExcelWS1.Columns("F:F").ColumnWidth = 8
             ExcelWS1.Columns("G:G").ColumnWidth = 20
             ExcelWS1.Columns("H:J").ColumnWidth = 12
-            ExcelWS1.Range("A1:J1").Merge()
-            ExcelWS1.Range("A1").Value = "Product Audit"
-            ExcelWS1.Range("A1").Font.Bold = True
-            ExcelWS1.Range("A1").Font.Size = 14
-            ExcelWS1.Range("A1").HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
             ExcelWS1.Range("A2").Value = "Part ID : " & mPartID
             ExcelWS1.Range("D2").Value = "Part Name : " & txtPartName.Text
             ExcelWS1.Range("G2").Value = "Part No.: " & txtPartNo.Text
@@ -515,30 +523,9 @@ Partial Public Class frmCP
             ExcelWS1.Range("A3").Value = "Audit Date :"
             ExcelWS1.Range("G3").Value = "Auditor :"
             Dim vTitle() As String = {"Sr. No.", "Process No.", "Ch. No.", "Product Characteristic", "Spec./Tolerance", "SC/CC Mark", "Evaluation/Measurement Technique", "Sample Size", "Observed Value", "OK / NOK"}
-            For i As Integer = 0 To 9
-                ExcelWS1.Cells(5, i + 1).Value = vTitle(i)
-            Next
-            ExcelWS1.Range("A5:J5").Font.Bold = True
-            ExcelWS1.Range("A5:J5").Interior.Color = RGB(230, 230, 250)
-            RowNo = 6
-
-            If rsOPNos.State = 1 Then rsOPNos.Close()
-            If CN2.State = 1 Then CN2.Close()
-            ConnectCN2()
-            cmdOP.ActiveConnection = CN2
-            cmdOP.CommandText = "SELECT * FROM processsteps WHERE PartIDRecord = ? ORDER BY opno"
-            cmdOP.Parameters.Append(cmdOP.CreateParameter("PartIDRecord", DataTypeEnum.adInteger, ParameterDirectionEnum.adParamInput, 4, SelectedPartRecord))
-            rsOPNos.Open(cmdOP, , 1, 3)
-            Do While Not rsOPNos.EOF
-                If rsCP.State = 1 Then rsCP.Close()
-                If CN4.State = 1 Then CN4.Close()
-                ConnectCN4()
-                Dim cmdCP As New ADODB.Command
-                cmdCP.ActiveConnection = CN4
-                cmdCP.CommandText = "SELECT * FROM CP WHERE OPNoRecord = ? AND CharType = 1 ORDER BY CharNo"
-                cmdCP.Parameters.Append(cmdCP.CreateParameter("OPNoRecord", DataTypeEnum.adInteger, ParameterDirectionEnum.adParamInput, 4, rsOPNos.Fields("AutoRecordNo").Value))
-                rsCP.Open(cmdCP, , 1, 3)
-                Do While Not rsCP.EOF
+            Dim count As Integer = ExportCharacteristicRows("SELECT * FROM CP WHERE OPNoRecord = ? AND CharType = 1 ORDER BY CharNo", 5, vTitle,
+                Sub(RowNo)
+                    Dim iCh As Integer
                     ExcelWS1.Cells(RowNo, 1).Value = RowNo - 5
                     ExcelWS1.Cells(RowNo, 2).Value = rsOPNos.Fields("OPNo").Value
                     ExcelWS1.Cells(RowNo, 3).Value = rsCP.Fields("CharNo").Value
@@ -553,23 +540,8 @@ Partial Public Class frmCP
                     End Select
                     ExcelWS1.Cells(RowNo, 7).Value = rsCP.Fields("EvMethod").Value
                     ExcelWS1.Cells(RowNo, 8).Value = rsCP.Fields("SampleSize").Value
-                    RowNo += 1
-                    rsCP.MoveNext()
-                Loop
-                rsOPNos.MoveNext()
-            Loop
-            If rsCP.State = 1 Then rsCP.Close()
-            If CN4.State = 1 Then CN4.Close()
-            If rsOPNos.State = 1 Then rsOPNos.Close()
-            If CN2.State = 1 Then CN2.Close()
-
-            SelectedRange = ExcelWS1.Range(ExcelWS1.Cells(5, 1), ExcelWS1.Cells(RowNo - 1, 10))
-            SelectedRange.WrapText = True
-            SelectedRange.VerticalAlignment = Excel.XlVAlign.xlVAlignTop
-            ApplyCustomBorder(SelectedRange)
-            ExcelApp.ScreenUpdating = True
-            ExcelApp.Visible = True
-            lblMsg2.Text = "Product audit exported: " & RowNo - 6 & " product characteristic(s)."
+                End Sub)
+            lblMsg2.Text = "Product audit exported: " & count & " product characteristic(s)."
             CloseExcelObjects(False)
         Catch ex As Exception
             MsgBox("An error occurred: " & ex.Message, MsgBoxStyle.Exclamation, "Error")

@@ -21,24 +21,6 @@ Public Class DefineListsTests
         DirectCast(Control(f, "cmdSave"), Button).PerformClick()
     End Sub
 
-    ''' <summary>Adds two rows, renames the first after picking it in the list, then deletes it.</summary>
-    Private Shared Sub AddRenameDelete(f As Form, list As String, box As String, table As String, column As String)
-        Dim lst = DirectCast(Control(f, list), ListBox)
-        AddByName(f, box, "First one")
-        AddByName(f, box, "Second one")
-        Assert.Equal({"First one", "Second one"}, Rows(table, column))
-        lst.SelectedIndex = 0
-        Control(f, box).Text = "Renamed"
-        DirectCast(Control(f, "cmdSave"), Button).PerformClick()
-        Assert.Equal({"Renamed", "Second one"}, Items(lst))
-        lst.SelectedIndex = 0
-        Using answerer As New DialogAnswerer("Yes")
-            DirectCast(Control(f, "cmdDelete"), Button).PerformClick()
-        End Using
-        Assert.Equal({"Second one"}, Rows(table, column))
-        Assert.Equal({"Second one"}, Items(lst))
-    End Sub
-
     <Fact>
     Public Sub Customers_AreSavedEditedAndDeleted()
         FreshFolder()
@@ -69,45 +51,31 @@ Public Class DefineListsTests
         End Try
     End Sub
 
-    <Fact>
-    Public Sub CFT_MembersAreAddedRenamedAndDeleted()
+    ''' <summary>Adds two rows, renames the first after picking it in the list, then deletes it.</summary>
+    <Theory>
+    <InlineData(GetType(frmCFT), "lstCFT", "txtName", "CFT", "Name")>
+    <InlineData(GetType(frmMachines), "lstMachines", "txtMCName", "MachineList", "MachineName")>
+    <InlineData(GetType(frmCMethods), "lstCMethods", "txtName", "ControlMethods", "Name")>
+    <InlineData(GetType(frmEMethods), "lstEMethods", "txtName", "EvaluationMethods", "Name")>
+    Public Sub ListRows_AreAddedRenamedAndDeleted(formType As Type, list As String, box As String, table As String, column As String)
         FreshFolder()
-        Dim f = OpenChild(Of frmCFT)()
+        Dim f As Form = Activator.CreateInstance(formType)
+        StartMain().OpenChildForm(f)
         Try
-            AddRenameDelete(f, "lstCFT", "txtName", "CFT", "Name")
-        Finally
-            f.Close()
-        End Try
-    End Sub
-
-    <Fact>
-    Public Sub Machines_AreAddedRenamedAndDeleted()
-        FreshFolder()
-        Dim f = OpenChild(Of frmMachines)()
-        Try
-            AddRenameDelete(f, "lstMachines", "txtMCName", "MachineList", "MachineName")
-        Finally
-            f.Close()
-        End Try
-    End Sub
-
-    <Fact>
-    Public Sub ControlMethods_AreAddedRenamedAndDeleted()
-        FreshFolder()
-        Dim f = OpenChild(Of frmCMethods)()
-        Try
-            AddRenameDelete(f, "lstCMethods", "txtName", "ControlMethods", "Name")
-        Finally
-            f.Close()
-        End Try
-    End Sub
-
-    <Fact>
-    Public Sub EvaluationMethods_AreAddedRenamedAndDeleted()
-        FreshFolder()
-        Dim f = OpenChild(Of frmEMethods)()
-        Try
-            AddRenameDelete(f, "lstEMethods", "txtName", "EvaluationMethods", "Name")
+            Dim lst = DirectCast(Control(f, list), ListBox)
+            AddByName(f, box, "First one")
+            AddByName(f, box, "Second one")
+            Assert.Equal({"First one", "Second one"}, Rows(table, column))
+            lst.SelectedIndex = 0
+            Control(f, box).Text = "Renamed"
+            DirectCast(Control(f, "cmdSave"), Button).PerformClick()
+            Assert.Equal({"Renamed", "Second one"}, Items(lst))
+            lst.SelectedIndex = 0
+            Using answerer As New DialogAnswerer("Yes")
+                DirectCast(Control(f, "cmdDelete"), Button).PerformClick()
+            End Using
+            Assert.Equal({"Second one"}, Rows(table, column))
+            Assert.Equal({"Second one"}, Items(lst))
         Finally
             f.Close()
         End Try
