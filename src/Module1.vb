@@ -169,7 +169,7 @@ Module Module1
         CN6.Execute("DELETE FROM FMCauses WHERE OPRecordID = " & OPNOToDelete)
     End Sub
     ''' <summary>
-    ''' Closes CN1 through CN7 inside one Try block. If any Close throws, the remaining closes are
+    ''' Closes CN1 through CN8 and CN100 inside one Try block. If any Close throws, the remaining closes are
     ''' skipped and the message goes to the console instead of reaching the caller.
     ''' </summary>
     Public Sub CloseAllConnections()
@@ -207,6 +207,16 @@ Module Module1
             ' Close CN7 if it's open
             If CN7.State = adStateOpen Then
                 CN7.Close()
+            End If
+
+            ' Close CN8 if it's open
+            If CN8.State = adStateOpen Then
+                CN8.Close()
+            End If
+
+            ' Close CN100 if it's open
+            If CN100.State = adStateOpen Then
+                CN100.Close()
             End If
 
             Console.WriteLine("All database connections closed successfully.")
