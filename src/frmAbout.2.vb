@@ -31,9 +31,10 @@ Public Class frmAbout
 
     Private Sub cmdDeclaimer_Click(sender As Object, e As EventArgs) Handles cmdDeclaimer.Click
         ' This widens the form to 61% of the screen width to make room for the browser, for
-        ' example 1171 on a 1920-wide screen.
-        Width = MyScreenW * 0.61
+        ' example 1171 on a 1920-wide screen. The browser is shown first, so the Resize that
+        ' the new width raises keeps it.
         WB1.Visible = True
+        Width = MyScreenW * 0.61
         ' This places the browser 50 px right of the button, at 262 + 97 + 50 = 409 with the
         ' designer values.
         WB1.Left = cmdDeclaimer.Left + cmdDeclaimer.Width + 50
@@ -99,13 +100,14 @@ Public Class frmAbout
 
     ''' <summary>
     ''' Every resize puts the form back at a fixed place and size taken from MyScreenW and
-    ''' MyScreenH. For example, on a 1920x1080 screen that gives Top 216, Left 384, Width 480 and
+    ''' MyScreenH, except that the width is kept while the disclaimer browser is shown.
+    ''' For example, on a 1920x1080 screen that gives Top 216, Left 384, Width 480 and
     ''' Height 540.
     ''' </summary>
     Private Sub frmAbout_Resize(sender As Object, e As EventArgs) Handles Me.Resize
         Me.Top = MyScreenH / 5
         Me.Left = MyScreenW / 5
-        Me.Width = MyScreenW * 0.25
+        If Not WB1.Visible Then Me.Width = MyScreenW * 0.25
         Me.Height = MyScreenH * 0.5
 
         ' Setting this again on every resize keeps the title-bar buttons hidden.
