@@ -81,6 +81,8 @@ Public Class frmCFT
             ' The limit applies only to adding. Renaming still works when 22 rows exist.
             If isNewCFT AndAlso rsCFT.RecordCount >= 22 Then
                 MsgBox("You may add only 22 CFT Members")
+                rsCFT.Close()
+                CN8.Close()
                 Exit Sub
             End If
 
@@ -95,6 +97,8 @@ Public Class frmCFT
 
                     If rsCFT.EOF Then
                         MsgBox("No record")
+                        rsCFT.Close()
+                        CN8.Close()
                         Exit Sub
                     End If
 
@@ -139,9 +143,11 @@ Public Class frmCFT
             End If
 
             isNewCFT = False
+            Dim SavedCFTRecord As Integer = SelectedCFTRecord
 
             ShowCMDButtons()
             FillLstCFT()
+            SelectedCFTRecord = SavedCFTRecord
 
 
         Catch ex As Exception
@@ -197,6 +203,8 @@ Public Class frmCFT
 
         If rsCFT.RecordCount = 0 Then
             lstCFT.Items.Clear()
+            rsCFT.Close()
+            CN8.Close()
         Else
             lstCFT.Items.Clear()
             rsCFT.MoveFirst()
@@ -237,8 +245,8 @@ Public Class frmCFT
     End Sub
 
     Private Sub cmdDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDelete.Click
-        ' Delete is refused in new mode or when the selected key is 0.
-        If (isNewCFT Or SelectedCFTRecord = 0) Then
+        ' Delete is refused in new mode or when the selected key is 0 or -1.
+        If (isNewCFT Or SelectedCFTRecord = 0 Or SelectedCFTRecord = -1) Then
 
             Exit Sub
         End If
