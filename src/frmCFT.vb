@@ -74,9 +74,8 @@ Public Class frmCFT
     Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
         Try
 
-            ' This test runs before Trim, so text of only spaces passes and is saved as an empty
-            ' name.
-            If (txtName.Text = "") Then
+            ' This test runs on the trimmed text, so text of only spaces is refused.
+            If (Trim(txtName.Text) = "") Then
                 lblStatus.Text = "Pl enter CFT Member name."
                 Exit Sub
             End If
@@ -92,6 +91,7 @@ Public Class frmCFT
             ' still go through.
             If isNewCFT = True AndAlso rsCFT.RecordCount >= 22 Then
                 MsgBox("You may add only 22 CFT Members")
+                CloseCFTConnection()
                 Exit Sub
             End If
 
@@ -103,6 +103,7 @@ Public Class frmCFT
                     rsCFT.Find("AutoRecordNo=" & SelectedCFTRecord)
                     If rsCFT.EOF = True Then
                         MsgBox("No record")
+                        CloseCFTConnection()
                         Exit Sub
                     End If
                 End If
@@ -134,9 +135,14 @@ Public Class frmCFT
             End If
             isNewCFT = False
             ShowCMDButtons()
+            Dim savedCFTRecord As Integer = SelectedCFTRecord
             FillLstCFT()
+            SelectedCFTRecord = savedCFTRecord
 
         Catch ex As System.Exception
+            ' A pending add or edit is dropped first, as ADO will not close a recordset mid-edit.
+            If rsCFT.State = 1 AndAlso rsCFT.EditMode <> ADODB.EditModeEnum.adEditNone Then rsCFT.CancelUpdate()
+            CloseCFTConnection()
             System.Windows.Forms.MessageBox.Show("Error: " & ex.Message)
         End Try
 
@@ -144,6 +150,15 @@ Public Class frmCFT
 
     Private Sub cmdExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdExit.Click
         Me.Close()
+    End Sub
+
+    Private Sub CloseCFTConnection()
+        If rsCFT.State = 1 Then
+            rsCFT.Close()
+        End If
+        If CN8 IsNot Nothing AndAlso CN8.State = 1 Then
+            CN8.Close()
+        End If
     End Sub
 
     ''' <summary>
@@ -183,6 +198,7 @@ Public Class frmCFT
         rsCFT.Open(QueryString, CN8, 1, 3)
         If rsCFT.RecordCount = 0 Then
             lstCFT.Items.Clear()
+            CloseCFTConnection()
             Exit Sub
         End If
         lstCFT.Items.Clear()
@@ -230,6 +246,7 @@ Public Class frmCFT
         rsCFT.Open(QueryString, CN8, 1, 3)
         If rsCFT.RecordCount = 0 Then
             MsgBox("No records in database for deletion.", MsgBoxStyle.Exclamation)
+            CloseCFTConnection()
             Exit Sub
         End If
         rsCFT.MoveFirst()
