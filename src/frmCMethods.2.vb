@@ -77,6 +77,8 @@ Public Class frmCMethods
             ' count, so the table may hold 22 rows and still be edited.
             If isNewCMethod AndAlso rsCMethod.RecordCount >= 22 Then
                 MsgBox("You cannot add more than 22 Control Methods.")
+                rsCMethod.Close()
+                If CN8.State = ADODB.ObjectStateEnum.adStateOpen Then CN8.Close()
                 Exit Sub
             End If
 
@@ -92,6 +94,8 @@ Public Class frmCMethods
                     ' example after the row was deleted elsewhere.
                     If rsCMethod.EOF Then
                         MsgBox("No record")
+                        rsCMethod.Close()
+                        If CN8.State = ADODB.ObjectStateEnum.adStateOpen Then CN8.Close()
                         Exit Sub
                     End If
 
@@ -128,7 +132,9 @@ Public Class frmCMethods
             ' After any successful save the form is in edit mode on the saved row.
             isNewCMethod = False
             ShowCMDButtons()
+            Dim savedCMRecord As Integer = SelectedCMRecord
             FillLstCMethods()
+            SelectedCMRecord = savedCMRecord
 
         Catch ex As Exception
             MessageBox.Show("Error: " & ex.Message)
@@ -156,11 +162,15 @@ Public Class frmCMethods
             QueryString = "select * from ControlMethods"
             rsCMethod.Open(QueryString, CN8, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
 
-            ' With no rows the method returns here. The list is not cleared and the recordset
-            ' stays open.
-            If rsCMethod.RecordCount = 0 Then Exit Sub
-
+            ' With no rows the method returns here, after clearing the list and closing the
+            ' recordset and connection.
             lstCMethods.Items.Clear()
+
+            If rsCMethod.RecordCount = 0 Then
+                rsCMethod.Close()
+                If CN8.State = ADODB.ObjectStateEnum.adStateOpen Then CN8.Close()
+                Exit Sub
+            End If
 
             rsCMethod.MoveFirst()
             Do Until rsCMethod.EOF
