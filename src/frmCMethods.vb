@@ -76,9 +76,8 @@ Public Class frmCMethods
 
     Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
         Try ' Check if the text box is empty
-            ' Only an empty box is rejected. A name made only of spaces passes this check and is
-            ' then stored trimmed.
-            If txtName.Text = "" Then
+            ' The check runs on the trimmed text, so a name made only of spaces is rejected too.
+            If Trim(txtName.Text) = "" Then
                 lblStatus.Text = "Pl enter Control Method name."
                 Exit Sub
             End If
@@ -95,6 +94,8 @@ Public Class frmCMethods
             ' add is refused.
             If isNewCMethod = True And rsCMethod.RecordCount >= 22 Then
                 MsgBox("You cannot add more than 22 Control Methods.")
+                rsCMethod.Close()
+                If CN8.State = 1 Then CN8.Close()
                 Exit Sub
             End If
 
@@ -106,6 +107,8 @@ Public Class frmCMethods
                     rsCMethod.Find("AutoRecordNo=" & SelectedCMRecord)
                     If rsCMethod.EOF = True Then
                         MsgBox("No record")
+                        rsCMethod.Close()
+                        If CN8.State = 1 Then CN8.Close()
                         Exit Sub
                     End If
                 End If
@@ -138,7 +141,9 @@ Public Class frmCMethods
             ' becomes available at once.
             isNewCMethod = False
             ShowCMDButtons()
+            Dim savedRecord As Integer = SelectedCMRecord
             FillLstCMethods()
+            SelectedCMRecord = savedRecord
         Catch ex As Exception
             MessageBox.Show("Error: " & ex.Message)
         End Try
@@ -157,10 +162,12 @@ Public Class frmCMethods
             QueryString = "select * from ControlMethods"
             rsCMethod.Open(QueryString, CN8, 1, 3)
 
-            ' An empty table clears the list and returns early. That path skips the Close calls at
-            ' the end of this method.
+            ' An empty table clears the list and returns early. That path closes the recordset and
+            ' the connection itself before returning.
             If rsCMethod.RecordCount = 0 Then
                 lstCMethods.Items.Clear()
+                rsCMethod.Close()
+                If CN8.State = 1 Then CN8.Close()
                 Exit Sub
             End If
 
@@ -236,6 +243,8 @@ Public Class frmCMethods
 
             If rsCMethod.RecordCount = 0 Then
                 MsgBox("No records in database for deletion.", vbExclamation)
+                rsCMethod.Close()
+                If CN8.State = 1 Then CN8.Close()
                 Exit Sub
             End If
             rsCMethod.MoveFirst()
