@@ -28,11 +28,11 @@ Partial Public Class frmCP
             If TypeOf ctl Is TextBox OrElse TypeOf ctl Is DateTimePicker OrElse TypeOf ctl Is ComboBox Then
                 Dim refWidth As Integer = 140
                 Dim refHeight As Integer = 22
-                ' Sizes are scaled by the ratio of refScreenWidth to MyScreenW, using integer
+                ' Sizes are scaled by the ratio of MyScreenW to refScreenWidth, using integer
                 ' division. For example, with a reference of 1920 and a screen of 1280, the
-                ' width is 140 * 1920 \ 1280 = 210.
-                ctl.Width = (refWidth * refScreenWidth) \ MyScreenW
-                ctl.Height = (refHeight * refScreenHeight) \ MyScreenH
+                ' width is 140 * 1280 \ 1920 = 93.
+                ctl.Width = (refWidth * MyScreenW) \ refScreenWidth
+                ctl.Height = (refHeight * MyScreenH) \ refScreenHeight
                 If TypeOf ctl Is TextBox AndAlso DirectCast(ctl, TextBox).Multiline Then
                     ' Multiline boxes are doubled after scaling, so they are twice the scaled
                     ' height.
@@ -47,8 +47,8 @@ Partial Public Class frmCP
             If TypeOf ctl Is TextBox OrElse TypeOf ctl Is DateTimePicker OrElse TypeOf ctl Is ComboBox Then
                 Dim refWidth As Integer = 250
                 Dim refHeight As Integer = 22
-                ctl.Width = (refWidth * refScreenWidth) \ MyScreenW
-                ctl.Height = (refHeight * refScreenHeight) \ MyScreenH
+                ctl.Width = (refWidth * MyScreenW) \ refScreenWidth
+                ctl.Height = (refHeight * MyScreenH) \ refScreenHeight
                 If TypeOf ctl Is TextBox AndAlso DirectCast(ctl, TextBox).Multiline Then
                     ' Integer times 2.5 gives a Double, which is rounded to even when stored
                     ' back. For example, 21 * 2.5 = 52.5 becomes 52.
@@ -61,7 +61,7 @@ Partial Public Class frmCP
         For Each ctl As Control In Me.Panel3.Controls
             If TypeOf ctl Is TextBox OrElse TypeOf ctl Is DateTimePicker OrElse TypeOf ctl Is ComboBox Then
                 Dim refHeight As Integer = 22
-                ctl.Height = (refHeight * refScreenHeight) \ MyScreenH
+                ctl.Height = (refHeight * MyScreenH) \ refScreenHeight
                 If TypeOf ctl Is TextBox AndAlso DirectCast(ctl, TextBox).Multiline Then
                     ctl.Height = ctl.Height * 2.5
                 End If
@@ -116,7 +116,7 @@ Partial Public Class frmCP
         Me.Panel2.Height = Me.Panel1.Height
         Me.Panel2.Left = Me.gridOPNo.Left + Me.gridOPNo.Width + 2
         ' This uses the width of the tab page, so it must come after TC1 is sized above.
-        Me.Panel2.Width = Me.TC1.TabPages(0).Width - (Me.Panel1.Left + Me.Panel1.Width) - 10
+        Me.Panel2.Width = Me.TC1.TabPages(0).Width - Me.Panel2.Left - 10
 
         Me.lblPanel2.Top = 0
         Me.lblPanel2.Left = 2
@@ -252,6 +252,7 @@ Partial Public Class frmCP
         If Me.TC1.SelectedIndex = e.Index Then
             b = New SolidBrush(Color.Silver)
             g.FillRectangle(b, r)
+            b.Dispose()
             ' Width and height less one keep the right and bottom border lines inside the tab
             ' bounds.
             g.DrawRectangle(p, r.X, r.Y, r.Width - 1, r.Height - 1)
@@ -260,12 +261,15 @@ Partial Public Class frmCP
         Else
             b = New SolidBrush(Color.White)
             g.FillRectangle(b, r)
+            b.Dispose()
             g.DrawRectangle(p, r.X, r.Y, r.Width - 1, r.Height - 1)
             b = New SolidBrush(Color.Black)
             g.DrawString(s, f, b, r, sf)
         End If
 
         p.Dispose()
+        b.Dispose()
+        sf.Dispose()
         ' The font is created on every draw, so it is disposed here.
         f.Dispose()
     End Sub
@@ -365,9 +369,9 @@ Partial Public Class frmCP
             ' Only the current cell is filled light blue. This handler paints every data cell
             ' and sets Handled, so this fill replaces the grid's own selection colors.
             If Me.gridParts.CurrentCell IsNot Nothing AndAlso e.RowIndex = Me.gridParts.CurrentCell.RowIndex AndAlso e.ColumnIndex = Me.gridParts.CurrentCell.ColumnIndex Then
-                e.Graphics.FillRectangle(New SolidBrush(Color.LightBlue), e.CellBounds)
+                e.Graphics.FillRectangle(Brushes.LightBlue, e.CellBounds)
             Else
-                e.Graphics.FillRectangle(New SolidBrush(Color.White), e.CellBounds)
+                e.Graphics.FillRectangle(Brushes.White, e.CellBounds)
             End If
 
             If e.Value IsNot Nothing Then
@@ -562,12 +566,12 @@ Partial Public Class frmCP
         ' Only selected data cells are painted here. The white fill hides the selection
         ' highlight.
         If e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 AndAlso (e.State And DataGridViewElementStates.Selected) = DataGridViewElementStates.Selected Then
-            e.Graphics.FillRectangle(New SolidBrush(Color.White), e.CellBounds)
+            e.Graphics.FillRectangle(Brushes.White, e.CellBounds)
 
             If e.Value IsNot Nothing Then
-                ' Numbers are drawn with three decimals when selected. For example, a revision
-                ' of 2 shows as 2.000, while an unselected cell shows 2.
-                Dim cellValue As String = String.Format("{0:0.000}", e.Value)
+                ' The formatted value is drawn, so a selected cell shows the same text as an
+                ' unselected one.
+                Dim cellValue As String = Convert.ToString(e.FormattedValue)
                 e.Graphics.DrawString(cellValue, e.CellStyle.Font, Brushes.Black, e.CellBounds.Left + 2, e.CellBounds.Top + 2)
             End If
 
