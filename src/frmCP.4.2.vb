@@ -36,7 +36,7 @@ Partial Public Class frmCP
                 rsCPRev.Open(QueryString, CN3, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
             End If
 
-            If rsCPRev.RecordCount = 0 Then
+            If rsCPRev.State <> 1 OrElse rsCPRev.RecordCount = 0 Then
                 lblMsg2.Text = "No revison history for this part."
                 Exit Sub
             End If
@@ -101,6 +101,11 @@ Partial Public Class frmCP
             End If
         Catch ex As Exception
             MsgBox("An error occurred: " & ex.Message, MsgBoxStyle.Exclamation, "Error")
+        Finally
+            If CN3.State = 1 Then
+                CN3.Close()
+                If rsCPRev.State = 1 Then rsCPRev.Close()
+            End If
         End Try
     End Sub
     Private Sub GridRev_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles GridRev.CellClick
@@ -212,7 +217,7 @@ Partial Public Class frmCP
         ' selection highlight.
         If e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 AndAlso ((e.State And DataGridViewElementStates.Selected) = DataGridViewElementStates.Selected) Then
             ' Paint cell background and erase default content
-            e.Graphics.FillRectangle(New SolidBrush(Color.White), e.CellBounds)
+            e.Graphics.FillRectangle(Brushes.White, e.CellBounds)
             If e.Value IsNot Nothing Then
                 ' Numeric values get three decimals, e.g. 5 becomes "5.000"; string values are
                 ' drawn unchanged.
@@ -401,7 +406,7 @@ Partial Public Class frmCP
         ' shown with three decimals.
         If e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 AndAlso ((e.State And DataGridViewElementStates.Selected) = DataGridViewElementStates.Selected) Then
             ' Paint cell background and erase default content
-            e.Graphics.FillRectangle(New SolidBrush(Color.White), e.CellBounds)
+            e.Graphics.FillRectangle(Brushes.White, e.CellBounds)
             If e.Value IsNot Nothing Then
                 Dim cellText As String = String.Format("{0:0.000}", e.Value)
                 e.Graphics.DrawString(cellText, e.CellStyle.Font, Brushes.Black, e.CellBounds.Left + 2, e.CellBounds.Top + 2)
