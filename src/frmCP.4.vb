@@ -17,13 +17,13 @@ Partial Public Class frmCP
         'Set dimensions for controls for appropriate screen resolution of the user
         Dim ctl As Control
         For Each ctl In Me.Panel1.Controls
-            ' Width and height scale by refScreenWidth/MyScreenW and refScreenHeight/MyScreenH
+            ' Width and height scale by MyScreenW/refScreenWidth and MyScreenH/refScreenHeight
             ' using integer division; e.g. with refScreenWidth 1366 and MyScreenW 1920, the width
-            ' is 140*1366\1920 = 99, and with refScreenHeight 768 and MyScreenH 1080 the height is
-            ' 22*768\1080 = 15.
+            ' is 140*1920\1366 = 196, and with refScreenHeight 768 and MyScreenH 1080 the height is
+            ' 22*1080\768 = 30.
             If TypeOf ctl Is TextBox Or TypeOf ctl Is DateTimePicker Or TypeOf ctl Is ComboBox Then
-                ctl.Width = (140 * refScreenWidth) \ MyScreenW
-                ctl.Height = (22 * refScreenHeight) \ MyScreenH
+                ctl.Width = (140 * MyScreenW) \ refScreenWidth
+                ctl.Height = (22 * MyScreenH) \ refScreenHeight
                 If TypeOf ctl Is TextBox AndAlso DirectCast(ctl, TextBox).Multiline Then
                     ctl.Height *= 2 ' Double the height
                 End If
@@ -31,8 +31,8 @@ Partial Public Class frmCP
         Next ctl
         For Each ctl In Me.Panel21.Controls
             If TypeOf ctl Is TextBox Or TypeOf ctl Is DateTimePicker Or TypeOf ctl Is ComboBox Then
-                ctl.Width = (250 * refScreenWidth) \ MyScreenW
-                ctl.Height = (22 * refScreenHeight) \ MyScreenH
+                ctl.Width = (250 * MyScreenW) \ refScreenWidth
+                ctl.Height = (22 * MyScreenH) \ refScreenHeight
                 If TypeOf ctl Is TextBox AndAlso DirectCast(ctl, TextBox).Multiline Then
                     ' Height is an Integer, so the product is rounded on assignment; a 15-pixel
                     ' box becomes 37.5, stored as 38.
@@ -43,7 +43,7 @@ Partial Public Class frmCP
         ' Panel3 entry controls get only the scaled height; their widths stay as designed.
         For Each ctl In Me.Panel3.Controls
             If TypeOf ctl Is TextBox Or TypeOf ctl Is DateTimePicker Or TypeOf ctl Is ComboBox Then
-                ctl.Height = (22 * refScreenHeight) \ MyScreenH
+                ctl.Height = (22 * MyScreenH) \ refScreenHeight
                 If TypeOf ctl Is TextBox AndAlso DirectCast(ctl, TextBox).Multiline Then
                     ctl.Height *= 2.5 ' Increase height by 150%
                 End If
@@ -88,7 +88,7 @@ Partial Public Class frmCP
         Panel2.Left = gridOPNo.Left + gridOPNo.Width + 2
         ' Depends on TC1 having been sized above, because the first tab page's width comes from
         ' TC1.
-        Panel2.Width = TC1.TabPages(0).Width - (Panel1.Left + Panel1.Width) - 10
+        Panel2.Width = TC1.TabPages(0).Width - Panel2.Left - 10
         lblPanel2.Top = 0
         lblPanel2.Left = 2
         lblPanel2.Width = Panel2.Width - 4
@@ -190,6 +190,7 @@ Partial Public Class frmCP
         If TC1.SelectedIndex = e.Index Then
             br = New SolidBrush(Color.Silver)
             g.FillRectangle(br, customTabRect)
+            br.Dispose()
             g.DrawRectangle(pen, customTabRect.X, customTabRect.Y, customTabRect.Width - 1, customTabRect.Height - 1)
             br = New SolidBrush(Color.Black)
             g.DrawString(headerText, font, br, customTabRect, stringFormat)
@@ -197,11 +198,14 @@ Partial Public Class frmCP
 
             br = New SolidBrush(Color.White)
             g.FillRectangle(br, customTabRect)
+            br.Dispose()
             g.DrawRectangle(pen, customTabRect.X, customTabRect.Y, customTabRect.Width - 1, customTabRect.Height - 1)
 
             br = New SolidBrush(Color.Black)
             g.DrawString(headerText, font, br, customTabRect, stringFormat)
         End If
+        br.Dispose()
+        stringFormat.Dispose()
         pen.Dispose()
         font.Dispose()
     End Sub
@@ -287,10 +291,10 @@ Partial Public Class frmCP
            e.RowIndex = gridParts.CurrentCell.RowIndex AndAlso
            e.ColumnIndex = gridParts.CurrentCell.ColumnIndex Then
                 ' Fill the background with the selection color
-                e.Graphics.FillRectangle(New SolidBrush(Color.LightBlue), e.CellBounds)
+                e.Graphics.FillRectangle(Brushes.LightBlue, e.CellBounds)
             Else
                 ' Fill the background with the default color
-                e.Graphics.FillRectangle(New SolidBrush(Color.White), e.CellBounds)
+                e.Graphics.FillRectangle(Brushes.White, e.CellBounds)
             End If
             ' Draw the cell content
             If e.Value IsNot Nothing Then
@@ -457,7 +461,7 @@ Partial Public Class frmCP
         ' Paint only selected cells of valid rows and columns (not header row or column)
         If e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 AndAlso (e.State And DataGridViewElementStates.Selected) = DataGridViewElementStates.Selected Then
             ' Fill the background with white
-            e.Graphics.FillRectangle(New SolidBrush(Color.White), e.CellBounds)
+            e.Graphics.FillRectangle(Brushes.White, e.CellBounds)
             If e.Value IsNot Nothing Then
                 Dim cellValue As String
                 ' A numeric value such as 2 is drawn as 2.000, while a String value such as the
@@ -492,9 +496,11 @@ Partial Public Class frmCP
                 rsCPRev.Open(QueryString, CN3, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, -1)
             End If
             ' With no revisions for the part the grid stays cleared, only the message is shown,
-            ' and the method exits before the closing step at the end.
+            ' and the recordset and connection are closed before the method exits.
             If rsCPRev.RecordCount = 0 Then
                 lblMsg2.Text = "No revison history for this part."
+                If rsCPRev.State = ObjectStateEnum.adStateOpen Then rsCPRev.Close()
+                If CN3.State = ObjectStateEnum.adStateOpen Then CN3.Close()
                 Exit Sub
             End If
             Dim recCount As Integer
@@ -558,6 +564,9 @@ Partial Public Class frmCP
             If CN3.State = ObjectStateEnum.adStateOpen Then CN3.Close() : If rsCPRev.State = ObjectStateEnum.adStateOpen Then rsCPRev.Close()
         Catch ex As Exception
             MsgBox("An error occurred: " & ex.Message, vbExclamation, "Error")
+        Finally
+            If rsCPRev.State = ObjectStateEnum.adStateOpen Then rsCPRev.Close()
+            If CN3.State = ObjectStateEnum.adStateOpen Then CN3.Close()
         End Try
     End Sub
 
