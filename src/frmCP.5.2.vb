@@ -32,6 +32,7 @@ Partial Public Class frmCP
             rsOPNos.Open(QueryString, CN2, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
             If rsOPNos.RecordCount = 0 Then
                 lblMsg1.Text = "No record for this PartID"
+                ClearGridOPNO()
                 Exit Sub
             End If
             RowIndx = 0
@@ -190,7 +191,7 @@ Partial Public Class frmCP
             If rsCustomers.RecordCount <> 0 Then
                 ' Find searches from the current row forward. If no row of that customer has the
                 ' part's location, the cursor reaches EOF and SCode stays blank.
-                rsCustomers.Find("Location='" & MyCustLocation & "'")
+                rsCustomers.Find("Location='" & Replace(MyCustLocation, "'", "''") & "'")
                 If Not rsCustomers.EOF Then
                     MyCustSCode = rsCustomers.Fields("SCode").Value
                 Else
