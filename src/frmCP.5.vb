@@ -119,7 +119,7 @@ Partial Public Class frmCP
     Private Sub GridCP_CellPainting(sender As Object, e As DataGridViewCellPaintingEventArgs) Handles GridCP.CellPainting
 
         If e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 AndAlso (e.State And DataGridViewElementStates.Selected) = DataGridViewElementStates.Selected Then
-            e.Graphics.FillRectangle(New SolidBrush(Color.White), e.CellBounds)
+            e.Graphics.FillRectangle(Brushes.White, e.CellBounds)
             If e.Value IsNot Nothing Then
                 ' e.Value is the raw cell value, not the formatted one. A numeric value gets three
                 ' decimals, so 5 is drawn as "5.000", while a string is drawn unchanged.
@@ -334,7 +334,7 @@ Partial Public Class frmCP
     ''' </summary>
     Private Sub gridOPNo_CellPainting(sender As Object, e As System.Windows.Forms.DataGridViewCellPaintingEventArgs) Handles gridOPNo.CellPainting
         If e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 AndAlso (e.State And DataGridViewElementStates.Selected) = DataGridViewElementStates.Selected Then
-            e.Graphics.FillRectangle(New SolidBrush(Color.White), e.CellBounds)
+            e.Graphics.FillRectangle(Brushes.White, e.CellBounds)
             If e.Value IsNot Nothing Then
                 Dim formattedValue As String = String.Format("{0:0.000}", e.Value)
                 e.Graphics.DrawString(formattedValue, e.CellStyle.Font, Brushes.Black, e.CellBounds.Left + 2, e.CellBounds.Top + 2)
