@@ -100,6 +100,12 @@ Partial Public Class frmCP
 
         Catch ex As Exception
             MsgBox("An error occurred: " & ex.Message, MsgBoxStyle.Exclamation, "Error")
+        Finally
+            Try
+                If rsCPRev IsNot Nothing AndAlso rsCPRev.State = ObjectStateEnum.adStateOpen Then rsCPRev.Close()
+                If CN3 IsNot Nothing AndAlso CN3.State = ObjectStateEnum.adStateOpen Then CN3.Close()
+            Catch ex As Exception
+            End Try
         End Try
     End Sub
 
