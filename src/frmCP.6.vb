@@ -25,7 +25,11 @@ Partial Public Class frmCP
 
             ' With no matching row the method returns before Panel1 is cleared, so the previous
             ' part's values stay on screen.
-            If rsParts.RecordCount = 0 Then Exit Sub
+            If rsParts.RecordCount = 0 Then
+                If rsParts.State = ADODB.ObjectStateEnum.adStateOpen Then rsParts.Close()
+                If CN1.State = ADODB.ObjectStateEnum.adStateOpen Then CN1.Close()
+                Exit Sub
+            End If
             ' Only text boxes are blanked. The two date pickers are set below only when their
             ' column is not null, so a null date leaves the previous part's date showing.
             For Each ctrl As Windows.Forms.Control In Panel1.Controls
@@ -69,7 +73,7 @@ Partial Public Class frmCP
                 ' One customer name can have several rows, one per location. Find scans forward
                 ' from the current row for the part's customer plant location. EOF after the scan
                 ' means no row matched, and the SCode is then left empty.
-                rs.Find("Location='" & MyCustLocation & "'", 0, SearchDirectionEnum.adSearchForward)
+                rs.Find("Location='" & Replace(MyCustLocation, "'", "''") & "'", 0, SearchDirectionEnum.adSearchForward)
                 If Not rs.EOF Then
                     MyCustSCode = rs.Fields("SCode").Value
                 Else
@@ -159,7 +163,12 @@ Partial Public Class frmCP
 
             ' EOF right after Open means the key matched no row. The user is told, and the method
             ' returns with the earlier values still shown.
-            If rsCPRev.EOF Then MsgBox("No record found", MsgBoxStyle.Exclamation) : Exit Sub
+            If rsCPRev.EOF Then
+                If rsCPRev.State = ADODB.ObjectStateEnum.adStateOpen Then rsCPRev.Close()
+                If CN3.State = ADODB.ObjectStateEnum.adStateOpen Then CN3.Close()
+                MsgBox("No record found", MsgBoxStyle.Exclamation)
+                Exit Sub
+            End If
             rsCPRev.MoveFirst()
             ' Only Panel3 text boxes are blanked. Check boxes, date pickers and the reason combo
             ' box are each set from the row below.
@@ -215,7 +224,9 @@ Partial Public Class frmCP
             If rsCPRev.State = ADODB.ObjectStateEnum.adStateOpen Then rsCPRev.Close() : If CN3.State = ADODB.ObjectStateEnum.adStateOpen Then CN3.Close()
         Catch ex As Exception
             MsgBox("An error occurred: " & ex.Message, MsgBoxStyle.Exclamation, "Error")
-
+        Finally
+            If rsCPRev.State = ADODB.ObjectStateEnum.adStateOpen Then rsCPRev.Close()
+            If CN3.State = ADODB.ObjectStateEnum.adStateOpen Then CN3.Close()
         End Try
 
     End Sub
