@@ -108,7 +108,7 @@ Partial Public Class frmCP
             rsCPRev.MoveFirst()
             rsCPRev.Delete()
 
-            lblMsg2.Text = "Rrecord deleted sucessfully. Total records= " & rsCPRev.RecordCount
+            lblMsg2.Text = "Rrecord deleted sucessfully. Total records= " & CN3.Execute("SELECT COUNT(*) FROM cpRev WHERE PartIDRecord = " & SelectedPartRecord).Fields(0).Value
             ' Deleting returns the revision panel to new-entry mode. PerformClick then runs the
             ' New button's own handler.
             isNewRev = True
@@ -154,7 +154,7 @@ Partial Public Class frmCP
                 End If
             Next
             If emptyCount > 0 Then
-                MsgBox("Pl complete all entries. " & emptyCount - 1 & " entries are blank.")
+                MsgBox("Pl complete all entries. " & emptyCount & " entries are blank.")
                 cmdSaveCP.Enabled = True
                 Cursor.Current = Cursors.Default
                 If rsCP.State = 1 Then rsCP.Close()
