@@ -252,6 +252,8 @@ Partial Public Class frmCP
                     rsCPRev.Find("AutoRecordNo=" & SelecetdCPRevRecord)
                     If rsCPRev.EOF Then
                         MsgBox("No record")
+                        rsCPRev.Close()
+                        If CN3.State = 1 Then CN3.Close()
                         Exit Sub
                     End If
                 End If
@@ -357,19 +359,32 @@ Partial Public Class frmCP
 
             If rsCPRev.EOF Then
                 MsgBox("No record found", MsgBoxStyle.Exclamation)
+                rsCPRev.Close()
+                If CN3.State = 1 Then CN3.Close()
                 Exit Sub
             End If
 
             Dim Response As Integer
             ' DefaultButton1 makes Yes the default answer; only No cancels the delete.
             Response = MsgBox("Do you want to really delete record ?", MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton1 + MsgBoxStyle.Question, "Confirm Delete")
-            If Response = MsgBoxResult.No Then Exit Sub
+            If Response = MsgBoxResult.No Then
+                rsCPRev.Close()
+                If CN3.State = 1 Then CN3.Close()
+                Exit Sub
+            End If
 
             ' With optimistic locking the Delete is sent to the database immediately, without a
             ' batch update.
             rsCPRev.MoveFirst()
             rsCPRev.Delete(ADODB.AffectEnum.adAffectCurrent)
-            lblMsg2.Text = "Rrecord deleted sucessfully. Total records= " & rsCPRev.RecordCount
+            Dim cmdCount As New ADODB.Command
+            cmdCount.ActiveConnection = CN3
+            cmdCount.CommandText = "SELECT COUNT(*) FROM cpRev WHERE PartIDRecord = ?"
+            cmdCount.Parameters.Append(cmdCount.CreateParameter("PartIDRecord", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, 4, SelectedPartRecord))
+            Dim rsCount As New ADODB.Recordset
+            rsCount.Open(cmdCount)
+            lblMsg2.Text = "Rrecord deleted sucessfully. Total records= " & rsCount.Fields(0).Value
+            rsCount.Close()
             isNewRev = True
             ShowCMDButtons()
             ClearPanel3()
