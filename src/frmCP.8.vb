@@ -45,7 +45,7 @@ Partial Public Class frmCP
 
             ' Any blank box stops the save before the database is touched.
             If iCounter > 0 Then
-                strMsg = "Pl complete all entries. " & iCounter - 1 & " entries are blank."
+                strMsg = "Pl complete all entries. " & iCounter & " entries are blank."
                 MsgBox(strMsg)
                 GoTo Cleanup
             End If
