@@ -28,6 +28,7 @@ Partial Public Class frmCP
         ' Creates a new Excel instance with a fresh workbook, which is not visible until the end.
         ' The first sheet becomes the Control Plan sheet, and the revision sheet is added later.
         ExcelApp = New Excel.Application
+        Try
         ExcelWorkbook = ExcelApp.Workbooks.Add
         ExcelWS1 = TryCast(ExcelWorkbook.Sheets.Item(1), Excel.Worksheet)
 
@@ -377,20 +378,21 @@ Partial Public Class frmCP
             ' MoveLast positions on the latest revision, and every header value in this block
             ' comes from that single row.
             rsCPRev.MoveLast()
+            Dim hdrCol As Integer = If(cbPrintEPNo.Checked, 16, 15)
             If Not IsDBNull(rsCPRev.Fields("FormatNo").Value) Then
                 If rsCPRev.Fields("FormatNo").Value <> "" Then
-                    ' Column 15 is O, used here for the right-hand header values in rows 1 to 8.
-                    ExcelWS1.Cells(1, 15) = "Format No.:" & rsCPRev.Fields("FormatNo").Value
+                    ' Column 15 is O, or 16 (P) with the error proof column, used here for the right-hand header values in rows 1 to 8.
+                    ExcelWS1.Cells(1, hdrCol) = "Format No.:" & rsCPRev.Fields("FormatNo").Value
                 End If
             End If
             If Not IsDBNull(rsCPRev.Fields("FormatRevNo").Value) Then
                 If rsCPRev.Fields("FormatRevNo").Value <> "" Then
-                    ExcelWS1.Cells(2, 15) = "Rev No.:" & rsCPRev.Fields("FormatRevNo").Value
+                    ExcelWS1.Cells(2, hdrCol) = "Rev No.:" & rsCPRev.Fields("FormatRevNo").Value
                 End If
             End If
-            If Not IsDBNull(rsCPRev.Fields("FormatRevNo").Value) Then
-                If rsCPRev.Fields("FormatRevNo").Value <> "" Then
-                    ExcelWS1.Cells(3, 15) = "Eff Date.:" & rsCPRev.Fields("FormatRevNo").Value
+            If Not IsDBNull(rsCPRev.Fields("FormatEffDate").Value) Then
+                If rsCPRev.Fields("FormatEffDate").Value <> "" Then
+                    ExcelWS1.Cells(3, hdrCol) = "Eff Date.:" & rsCPRev.Fields("FormatEffDate").Value
                 End If
             End If
             ' E3, G3, J3 and L3 are the tick cells beside Prototype, Pre-Launch, Safe Launch and
@@ -430,31 +432,31 @@ Partial Public Class frmCP
             End If
             If Not IsDBNull(rsCPRev.Fields("CPNO").Value) Then
                 If rsCPRev.Fields("CPNO").Value <> "" Then
-                    ExcelWS1.Cells(4, 15).Value = rsCPRev.Fields("CPno").Value
+                    ExcelWS1.Cells(4, hdrCol).Value = rsCPRev.Fields("CPno").Value
                 End If
             End If
             ' DateForm is the format string used for every formatted date on both sheets.
             Dim CPOrigDate As Date
             If Not IsDBNull(rsCPRev.Fields("CPOrigDate").Value) Then
                 CPOrigDate = CDate(rsCPRev.Fields("CPOrigDate").Value)
-                ExcelWS1.Cells(5, 15).Value = Format(CPOrigDate, DateForm)
+                ExcelWS1.Cells(5, hdrCol).Value = Format(CPOrigDate, DateForm)
             End If
             ' AndAlso skips the empty-string test when RevNo is DBNull. The cell shows revision
             ' and effective date: RevNo "3" gives "3 / " followed by EffDate in DateForm. A
             ' missing RevNo prints the literal "<Rev No>" in its place.
+            Dim EffDateText As String = ""
+            If Not IsDBNull(rsCPRev.Fields("EffDate").Value) Then EffDateText = Format(CDate(rsCPRev.Fields("EffDate").Value), DateForm)
             If Not IsDBNull(rsCPRev.Fields("RevNo").Value) AndAlso rsCPRev.Fields("RevNo").Value <> "" Then
                 Dim myRevNo As String = rsCPRev.Fields("RevNo").Value
-                Dim EffDate As Date = CDate(rsCPRev.Fields("EffDate").Value)
-                ExcelWS1.Cells(6, 15).Value = myRevNo & " / " & Format(EffDate, DateForm)
+                ExcelWS1.Cells(6, hdrCol).Value = myRevNo & " / " & EffDateText
             Else
-                Dim EffDate As Date = CDate(rsCPRev.Fields("EffDate").Value)
-                ExcelWS1.Cells(6, 15).Value = "<Rev No> / " & Format(EffDate, DateForm)
+                ExcelWS1.Cells(6, hdrCol).Value = "<Rev No> / " & EffDateText
             End If
             If Not IsDBNull(rsCPRev.Fields("CustEnggAppDate").Value) Then
-                ExcelWS1.Cells(7, 15).Value = rsCPRev.Fields("CustEnggAppDate").Value
+                ExcelWS1.Cells(8, hdrCol).Value = rsCPRev.Fields("CustEnggAppDate").Value
             End If
             If Not IsDBNull(rsCPRev.Fields("CustQualApvlDate").Value) Then
-                ExcelWS1.Cells(8, 15).Value = rsCPRev.Fields("CustQualApvlDate").Value
+                ExcelWS1.Cells(7, hdrCol).Value = rsCPRev.Fields("CustQualApvlDate").Value
             End If
             ' ECNO is set only when Reason is above zero. Reason 8 takes the ECNO field, or "N/a"
             ' when that is null or empty; every other reason gives "N/a". A null or zero Reason
@@ -883,6 +885,18 @@ Partial Public Class frmCP
         CloseExcelObjects(False)
         ' cmdExit is shown only after the whole export has run.
         cmdExit.Visible = True
+        Catch ex As Exception
+            If rsCP.State = ADODB.ObjectStateEnum.adStateOpen Then rsCP.Close()
+            If CN4.State = ADODB.ObjectStateEnum.adStateOpen Then CN4.Close()
+            If rsOPNos.State = ADODB.ObjectStateEnum.adStateOpen Then rsOPNos.Close()
+            If CN2.State = ADODB.ObjectStateEnum.adStateOpen Then CN2.Close()
+            If rsParts.State = ADODB.ObjectStateEnum.adStateOpen Then rsParts.Close()
+            If CN1.State = ADODB.ObjectStateEnum.adStateOpen Then CN1.Close()
+            If rsCPRev.State = ADODB.ObjectStateEnum.adStateOpen Then rsCPRev.Close()
+            If CN3.State = ADODB.ObjectStateEnum.adStateOpen Then CN3.Close()
+            CloseExcelObjects(ExcelApp IsNot Nothing AndAlso Not ExcelApp.Visible)
+            MsgBox("An error occurred: " & ex.Message, MsgBoxStyle.Exclamation, "Error")
+        End Try
 
     End Sub
 
