@@ -63,9 +63,13 @@ Partial Public Class frmFMEA4
             If (rsFModes1.State = 1) Then
                 rsFModes1.Close()   'if Recorset is open when ConnectCN re-deifned the Rs$
             End If
-            ' The same QueryString is run again, so it still filters on the source AutoRecordNo;
+            ' The query is reopened from the source AutoRecordNo upward, in AutoRecordNo order;
             ' SelectedFMRecord1 is then read from the last row of that query.
-            rsFModes1.Open(QueryString, CN5, 1, 3)
+            Dim cmdFM As New ADODB.Command
+            cmdFM.ActiveConnection = CN5
+            cmdFM.CommandText = "SELECT * FROM FModes WHERE AutoRecordNo>=? ORDER BY AutoRecordNo"
+            cmdFM.Parameters.Append(cmdFM.CreateParameter("AutoRecordNo", DataTypeEnum.adInteger, ParameterDirectionEnum.adParamInput, 4, SelectedFMRecord1))
+            rsFModes1.Open(cmdFM, , 1, 3)
             rsFModes1.MoveLast()
             SelectedFMRecord1 = CInt(rsFModes1.Fields("AutoRecordNo").Value)
             isnewFMode = False
@@ -146,9 +150,13 @@ Partial Public Class frmFMEA4
         If (rsFMCauses.State = 1) Then
             rsFMCauses.Close()   'if Recorset is open when ConnectCN re-deifned the Rs$
         End If
-        ' The query is reopened with the same QueryString, still filtered on the source
-        ' AutoRecordNo, and SelectedCauseRecord is read from its last row.
-        rsFMCauses.Open(QueryString, CN6, 1, 3)
+        ' The query is reopened from the source AutoRecordNo upward, in AutoRecordNo order, and
+        ' SelectedCauseRecord is read from its last row.
+        Dim cmdFC As New ADODB.Command
+        cmdFC.ActiveConnection = CN6
+        cmdFC.CommandText = "SELECT * FROM FMCauses WHERE AutoRecordNo>=? ORDER BY AutoRecordNo"
+        cmdFC.Parameters.Append(cmdFC.CreateParameter("AutoRecordNo", DataTypeEnum.adInteger, ParameterDirectionEnum.adParamInput, 4, SelectedCauseRecord))
+        rsFMCauses.Open(cmdFC, , 1, 3)
         rsFMCauses.MoveLast()
         SelectedCauseRecord = CInt(rsFMCauses.Fields("AutoRecordNo").Value)
         lblMessage3.Text = "One cause  :(" & Trim(txtFC.Text) + ") for FM=" & SelectedFM2 & ";  Op No.: " & SelectedOPNo3 & " and PatId=" & mPartID & " duplicated and saved successfully."
@@ -226,7 +234,7 @@ Partial Public Class frmFMEA4
             ' Check if the Recordset rsSCMark is open and close it if necessary
             If rsSCMark.State = ObjectStateEnum.adStateOpen Then
                 rsSCMark.Close()
-                If CN1.State = ObjectStateEnum.adStateFetching Then
+                If CN8.State = ObjectStateEnum.adStateOpen Then
                     CN8.Close()
                 End If
             End If
@@ -269,7 +277,7 @@ Partial Public Class frmFMEA4
             ' Clean up
             If rsSCMark.State = ObjectStateEnum.adStateOpen Then
                 rsSCMark.Close()
-                If CN1.State = ObjectStateEnum.adStateFetching Then
+                If CN8.State = ObjectStateEnum.adStateOpen Then
                     CN8.Close()
                 End If
             End If
@@ -356,7 +364,7 @@ Partial Public Class frmFMEA4
             Next
             If (rsCFT.State = 1) Then
                 rsCFT.Close()   'if Recorset is open when ConnectCN re-deifned the Rs$
-                If (CN1.State = 1) Then CN8.Close()
+                If (CN8.State = 1) Then CN8.Close()
             End If
 
         Catch ex As Exception

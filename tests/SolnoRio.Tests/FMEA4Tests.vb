@@ -135,6 +135,10 @@ Public Class FMEA4Tests
             f.cmdDuplicateFM.PerformClick()
             Assert.Equal({"Journal undersize", "Journal undersize[Duplicate]"}, f.lstFM1.Items.Cast(Of Object).Select(Function(i) i.ToString()))
             Dim copy = CInt(Query("05.PFMEA1.mdb", "SELECT AutoRecordNo FROM FModes WHERE FM LIKE '%[Duplicate]'").Single())
+            ' The copy is the chosen mode, so a save edits the copy and keeps the original.
+            f.txtFE_Plant.Text = "Rework"
+            f.cmdSaveFM.PerformClick()
+            Assert.Equal({"Scrap and sort", "Rework"}, Query("05.PFMEA1.mdb", "SELECT FEPlant FROM FModes ORDER BY AutoRecordNo"))
             AddRow("06.PFMEA2.mdb", "FMCauses", "OPRecordID", ids(2), "FMRecordID", copy, "FC", "Gauge not mastered")
             f.lstFM1.SelectedIndex = 1
             Using answerer As New DialogAnswerer("Yes", "OK")
