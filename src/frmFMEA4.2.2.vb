@@ -163,6 +163,7 @@ Partial Public Class frmFMEA4
         If TC1.SelectedIndex = e.Index Then
             br = New SolidBrush(Color.Silver)
             g.FillRectangle(br, r)
+            br.Dispose()
             ' Width - 1 and Height - 1 keep the right and bottom border lines inside the tab
             ' bounds.
             g.DrawRectangle(borderPen, r.X, r.Y, r.Width - 1, r.Height - 1)
@@ -171,10 +172,12 @@ Partial Public Class frmFMEA4
         Else
             br = New SolidBrush(Color.White)
             g.FillRectangle(br, r)
+            br.Dispose()
             g.DrawRectangle(borderPen, r.X, r.Y, r.Width - 1, r.Height - 1)
             br = New SolidBrush(Color.Black)
             g.DrawString(str, f, br, r, sf)
         End If
+        br.Dispose()
         borderPen.Dispose()
         f.Dispose()
 
@@ -294,11 +297,11 @@ Partial Public Class frmFMEA4
         'when Cnt key is pressed
         If e.KeyChar = ChrW(13) Then
             e.Handled = True
-            'Capture the value entered assigning it to mPartID
-            mPartID = Trim(txtPartID.Text)
+            'Capture the value entered
+            Dim sPartID As String = Trim(txtPartID.Text)
 
             'Replace Single Quotes for double
-            mPartID = mPartID.Replace("'", "''")
+            sPartID = sPartID.Replace("'", "''")
 
             Try
                 'If rsParts is open then close it
@@ -308,7 +311,7 @@ Partial Public Class frmFMEA4
                 'Connect CN1 , open RS with CN1 and Query String
                 ConnectCN1()
                 QueryString = "SELECT * FROM PartBasicData WHERE PartID = " & _
-                              "'" & mPartID & "'"
+                              "'" & sPartID & "'"
 
                 rsParts.Open(QueryString, CN1, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
 
@@ -323,6 +326,7 @@ Partial Public Class frmFMEA4
 
                     ' A nonzero SelectedPartRecord marks a part as chosen.
                     ' TC1_SelectedIndexChanged fills the operation lists only when it is not 0.
+                    mPartID = Trim(txtPartID.Text)
                     SelectedPartRecord = CInt(rsParts.Fields("AutoRecordNo").Value)
                     ShowSelectedPartRecord()
 
