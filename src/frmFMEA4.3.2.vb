@@ -62,7 +62,7 @@ Partial Public Class frmFMEA4
                 ' The search starts at the first row of the just-opened recordset. SCode comes
                 ' from the first row with this name whose Location matches, and it stays empty
                 ' when none matches.
-                myCateg.Find("Location='" & MyCustLocation & "'")
+                myCateg.Find("Location='" & Replace(MyCustLocation, "'", "''") & "'")
                 If Not myCateg.EOF Then
                     MyCustSCode = myCateg.Fields("SCode").Value
                 Else
@@ -162,6 +162,7 @@ Partial Public Class frmFMEA4
             lblSevRating1.Text = ""
             lblSevRating2.Text = ""
             lblMessage2.Text = "New Record"
+            lblNEFM.Text = "New Failure Mode Record"
             cmdDeleteFM.Enabled = False
             cmdDuplicateFM.Enabled = False
             ' cmbSeverityV4 must hold at least one item here, or setting index 0 throws.
