@@ -151,15 +151,18 @@ Partial Class frmFMEA4
             br = New SolidBrush(Color.Silver)
             g.FillRectangle(br, r)
             g.DrawRectangle(p, r.X, r.Y, r.Width - 1, r.Height - 1)
+            br.Dispose()
             br = New SolidBrush(Color.Black)
             g.DrawString(s, f, br, r, sf)
         Else
             br = New SolidBrush(Color.White)
             g.FillRectangle(br, r)
             g.DrawRectangle(p, r.X, r.Y, r.Width - 1, r.Height - 1)
+            br.Dispose()
             br = New SolidBrush(Color.Black)
             g.DrawString(s, f, br, r, sf)
         End If
+        br.Dispose()
         p.Dispose()
         f.Dispose()
     End Sub
@@ -275,6 +278,7 @@ Partial Class frmFMEA4
     Private Sub txtPartID_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtPartID.KeyPress
         If e.KeyChar = Chr(13) Then
             e.Handled = True
+            Dim prevPartID As String = mPartID
             mPartID = Trim(txtPartID.Text)
             ' mPartID keeps the doubled form, so A'1 is stored as A''1, while the parameter below
             ' uses the trimmed text with single apostrophes.
@@ -292,9 +296,9 @@ Partial Class frmFMEA4
                 ' is left empty.
                 rsParts.Open(cmdPart, , 1, 3)
                 ' Exit Sub inside Try still runs Finally, so both objects close.
-                ' SelectedPartRecord then keeps its earlier value, while mPartID already holds the
-                ' new text.
+                ' SelectedPartRecord and mPartID then keep their earlier values.
                 If rsParts.EOF Then
+                    mPartID = prevPartID
                     MessageBox.Show("PartID not found.", "Information", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 End If
@@ -355,7 +359,7 @@ Partial Class frmFMEA4
                 lstOP2.Enabled = False
                 lstOP3.Enabled = False
                 Panel12.Enabled = False
-                Panel41.Enabled = True
+                Panel41.Enabled = False
 
             End If
         End If
