@@ -16,6 +16,8 @@ Partial Public Class frmFMEA4
         ' Delete and UpdateBatch need.
         rsFMEARev.Open(QueryString, CN3, 1, 3)
         If rsFMEARev.RecordCount = 0 Then
+            rsFMEARev.Close()
+            CN3.Close()
             Exit Sub
         End If
         rsFMEARev.MoveFirst()
@@ -23,7 +25,11 @@ Partial Public Class frmFMEA4
         ' means no revision of this part has that AutoRecordNo.
         rsFMEARev.Find("AutoRecordNo=" & SelectedRevRecord)
 
-        If rsFMEARev.EOF Then Exit Sub
+        If rsFMEARev.EOF Then
+            rsFMEARev.Close()
+            CN3.Close()
+            Exit Sub
+        End If
 
         ' A null column leaves the control holding whatever it showed before.
         If Not IsDBNull(rsFMEARev.Fields("DocNo").Value) Then txtDocNo.Text = rsFMEARev.Fields("DocNo").Value
@@ -96,10 +102,12 @@ Partial Public Class frmFMEA4
                 If rsFMEARev.RecordCount > 0 Then
                     rsFMEARev.MoveFirst()
                     rsFMEARev.Find("AutoRecordNo=" & SelectedRevRecord)
-                    If rsFMEARev.EOF Then
-                        MsgBox("No record")
-                        Exit Sub
-                    End If
+                End If
+                If rsFMEARev.EOF Then
+                    MsgBox("No record")
+                    rsFMEARev.Close()
+                    CN3.Close()
+                    Exit Sub
                 End If
             Else
                 If isNewRev Then rsFMEARev.AddNew()
@@ -161,18 +169,25 @@ Partial Public Class frmFMEA4
     ''' </summary>
     Private Sub cmdRevDuplicate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRevDuplicate.Click
 
+        Dim rsFMEARev1 As ADODB.Recordset = New ADODB.Recordset
         Try
-
-            Dim rsFMEARev1 As ADODB.Recordset = New ADODB.Recordset
             Dim str As String
 
             str = ""
 
+            If rsFMEARev.State = 1 Then
+                rsFMEARev.Close()
+                If CN3.State = 1 Then CN3.Close()
+            End If
             ConnectCN3()
             QueryString = "SELECT * FROM fmeaRev5 WHERE PartIDRecord = " & SelectedPartRecord
 
             rsFMEARev.Open(QueryString, CN3, 1, 3)
-            If rsFMEARev.EOF Then Exit Sub
+            If rsFMEARev.EOF Then
+                rsFMEARev.Close()
+                CN3.Close()
+                Exit Sub
+            End If
             rsFMEARev.MoveLast()
 
             ' WHERE 1=0 returns no rows but carries the table's columns, giving an empty recordset
@@ -212,9 +227,9 @@ Partial Public Class frmFMEA4
 
             If rsFMEARev.State = 1 Then rsFMEARev.Close()
 
-            ' Reopens the same query and takes its last row as the copy, so that it becomes the
-            ' selected revision.
-            rsFMEARev.Open(QueryString, CN3, 1, 3)
+            ' Reopens the same query ordered by AutoRecordNo and takes its last row as the copy, so
+            ' that it becomes the selected revision.
+            rsFMEARev.Open(QueryString & " order by AutoRecordNo", CN3, 1, 3)
             rsFMEARev.MoveLast()
             SelectedRevRecord = rsFMEARev.Fields("AutoRecordNo").Value
 
@@ -230,6 +245,12 @@ Partial Public Class frmFMEA4
             FillgridRev()
 
         Catch ex As Exception
+            If rsFMEARev1.State = 1 Then
+                If Not rsFMEARev1.EOF AndAlso rsFMEARev1.EditMode <> 0 Then rsFMEARev1.CancelUpdate()
+                rsFMEARev1.Close()
+            End If
+            If rsFMEARev.State = 1 Then rsFMEARev.Close()
+            If CN3.State = 1 Then CN3.Close()
             MsgBox("An error occurred: " & ex.Message, MsgBoxStyle.Exclamation, "Error")
         End Try
 
