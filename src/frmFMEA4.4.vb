@@ -76,7 +76,7 @@ Partial Public Class frmFMEA4
             ' Location matches; when nothing matches, Find leaves the cursor at EOF and the short
             ' code stays blank.
             If rsCust.RecordCount <> 0 Then
-                rsCust.Find("Location='" & MyCustLocation & "'")
+                rsCust.Find("Location='" & Replace(MyCustLocation, "'", "''") & "'")
 
                 If rsCust.EOF = False Then
                     MyCustSCode = rsCust.Fields("SCode").Value
@@ -191,7 +191,7 @@ Partial Public Class frmFMEA4
         If isnewFMode = True Then
             lblSevRating1.Text = ""
             lblSevRating2.Text = ""
-            lblMessage2.Text = "New Record"
+            lblNEFM.Text = "New Record"
             cmdDeleteFM.Enabled = False
             cmdDuplicateFM.Enabled = False
             ' A new failure-mode record starts with the first severity entry selected and the two
