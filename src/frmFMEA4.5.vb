@@ -24,6 +24,8 @@ Partial Public Class frmFMEA4
         ' A keyset cursor gives a real RecordCount and allows the Find and Move calls below.
         rsFMEARev.Open(QueryString, CN3, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
         If rsFMEARev.RecordCount = 0 Then
+            rsFMEARev.Close()
+            CN3.Close()
             Exit Sub
         End If
         ' Find searches forward from the current row, so the cursor goes to the first row first to
@@ -31,7 +33,11 @@ Partial Public Class frmFMEA4
         ' untouched.
         rsFMEARev.MoveFirst()
         rsFMEARev.Find("AutoRecordNo=" & SelectedRevRecord, , SearchDirectionEnum.adSearchForward)
-        If rsFMEARev.EOF Then Exit Sub
+        If rsFMEARev.EOF Then
+            rsFMEARev.Close()
+            CN3.Close()
+            Exit Sub
+        End If
         If Not IsDBNull(rsFMEARev.Fields("DocNo").Value) Then txtDocNo.Text = rsFMEARev.Fields("DocNo").Value
         'DocNo, Reason, Scope, CFT, ProcRespo, StartDate, RevNo , EffDate, Details
         If Not IsDBNull(rsFMEARev.Fields("Reason").Value) Then cmbReasons.SelectedIndex = rsFMEARev.Fields("Reason").Value
@@ -110,14 +116,15 @@ Partial Public Class frmFMEA4
             If Not isNewRev Then
                 If rsFMEARev.RecordCount > 0 Then
                     rsFMEARev.MoveFirst()
-                    ' When the key is not found, the message is shown and the handler exits with
-                    ' the recordset and CN3 still open. The State check at the start of the next
-                    ' handler closes them.
                     rsFMEARev.Find("AutoRecordNo=" & SelectedRevRecord, , SearchDirectionEnum.adSearchForward)
-                    If rsFMEARev.EOF Then
-                        MsgBox("No record")
-                        Exit Sub
-                    End If
+                End If
+                ' When the part has no revisions or the key is not found, the message is shown
+                ' and the handler closes the recordset and CN3 and exits.
+                If rsFMEARev.EOF Then
+                    MsgBox("No record")
+                    rsFMEARev.Close()
+                    CN3.Close()
+                    Exit Sub
                 End If
             ElseIf isNewRev Then
                 rsFMEARev.AddNew()  ' add to new record 
@@ -158,30 +165,41 @@ Partial Public Class frmFMEA4
             ' The grid is refilled only after the recordset and connection are closed.
             FillgridRev()
         Catch ex As Exception
+            If (rsFMEARev.State = 1) Then
+                If rsFMEARev.EditMode <> EditModeEnum.adEditNone Then rsFMEARev.CancelUpdate()
+                rsFMEARev.Close()
+            End If
+            If (CN3.State = 1) Then CN3.Close()
             MsgBox("An error occurred: " & ex.Message, MsgBoxStyle.Exclamation, "Error")
         End Try
     End Sub
 
     ''' <summary>
     ''' Reads the part's revisions and takes the last row returned. It copies the listed columns
-    ''' into a new row through a second recordset and saves it. It then reloads with the same query
-    ''' and selects the last row's AutoRecordNo. Columns not listed, such as AutoRecordNo, are not
-    ''' copied.
+    ''' into a new row through a second recordset and saves it. It then reloads the same query in
+    ''' AutoRecordNo order and selects the last row's AutoRecordNo. Columns not listed, such as
+    ''' AutoRecordNo, are not copied.
     ''' </summary>
     Private Sub cmdRevDuplicate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRevDuplicate.Click
+        ' duplicate revison   to revison     add 
+        Dim rsFMEADup As Recordset
+        rsFMEADup = New Recordset
         Try
-            ' duplicate revison   to revison     add 
-            Dim rsFMEADup As Recordset
-            rsFMEADup = New Recordset
             Dim QueryString2 As String = ""
 
             'goto last revice record
+            If (rsFMEARev.State = 1) Then
+                rsFMEARev.Close()
+                If (CN3.State = 1) Then CN3.Close()
+            End If
             ConnectCN3()
             QueryString = "SELECT * FROM fmeaRev5 WHERE PartIDRecord = " & SelectedPartRecord
             rsFMEARev.Open(QueryString, CN3, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
             ' EOF right after opening means the part has no revisions, so there is nothing to
             ' copy.
             If rsFMEARev.EOF Then
+                rsFMEARev.Close()
+                CN3.Close()
                 Exit Sub
             End If
             rsFMEARev.MoveLast()
@@ -217,10 +235,10 @@ Partial Public Class frmFMEA4
             rsFMEADup.Close()
             ' open and select the revision just added 
             If rsFMEARev.State = 1 Then rsFMEARev.Close()
-            rsFMEARev.Open(QueryString, CN3, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
+            rsFMEARev.Open(QueryString & " ORDER BY AutoRecordNo", CN3, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
             rsFMEARev.MoveLast()
-            ' The last row of the reloaded set is taken as the copy, and it becomes the selected
-            ' revision in edit mode.
+            ' The reloaded set is in AutoRecordNo order, so its last row is the copy, and it
+            ' becomes the selected revision in edit mode.
             SelectedRevRecord = rsFMEARev.Fields("AutoRecordNo").Value
             isNewRev = False
             ShowCMDButtons()
@@ -231,6 +249,12 @@ Partial Public Class frmFMEA4
             End If
             FillgridRev()
         Catch ex As Exception
+            If rsFMEADup.State = 1 Then
+                If Not rsFMEADup.EOF AndAlso rsFMEADup.EditMode <> EditModeEnum.adEditNone Then rsFMEADup.CancelUpdate()
+                rsFMEADup.Close()
+            End If
+            If (rsFMEARev.State = 1) Then rsFMEARev.Close()
+            If (CN3.State = 1) Then CN3.Close()
             MsgBox("An error occurred: " & ex.Message, MsgBoxStyle.Exclamation, "Error")
         End Try
 
@@ -261,7 +285,14 @@ Partial Public Class frmFMEA4
             ' On an optimistic-lock recordset, Delete takes effect at once; no UpdateBatch
             ' follows.
             rsFMEARev.Delete(AffectEnum.adAffectCurrent)
-            lblMessage3.Text = "Rrecord deleted sucessfully. Total record(s) after deletion= " & rsFMEARev.RecordCount
+            Dim cmdCount As New ADODB.Command
+            cmdCount.ActiveConnection = CN3
+            cmdCount.CommandText = "SELECT COUNT(*) FROM fmeaRev5 WHERE PartIDRecord = ?"
+            cmdCount.Parameters.Append(cmdCount.CreateParameter("PartIDRecord", DataTypeEnum.adInteger, ParameterDirectionEnum.adParamInput, 4, SelectedPartRecord))
+            Dim rsCount As New Recordset
+            rsCount.Open(cmdCount)
+            lblMessage3.Text = "Rrecord deleted sucessfully. Total record(s) after deletion= " & rsCount.Fields(0).Value
+            rsCount.Close()
             ' SelectedRevRecord still holds the deleted key. Add mode makes a following save
             ' append a row and makes delete refuse, so that key is not used again.
             isNewRev = True

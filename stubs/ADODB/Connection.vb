@@ -34,6 +34,12 @@ Namespace ADODB
         adAffectAll = 3
     End Enum
 
+    Public Enum EditModeEnum
+        adEditNone = 0
+        adEditInProgress = 1
+        adEditAdd = 2
+    End Enum
+
     Public Enum SearchDirectionEnum
         adSearchForward = 1
     End Enum

@@ -181,6 +181,23 @@ Namespace ADODB
             IsNewRow = False : Original = Nothing : Changed.Clear()
         End Sub
 
+        Public ReadOnly Property EditMode As EditModeEnum
+            Get
+                If IsNewRow Then Return EditModeEnum.adEditAdd
+                Return If(Changed.Count = 0, EditModeEnum.adEditNone, EditModeEnum.adEditInProgress)
+            End Get
+        End Property
+
+        ''' <summary>Drops a row added by AddNew, or puts back the old values of an edited row.</summary>
+        Public Sub CancelUpdate()
+            If IsNewRow Then
+                Rows.RemoveAt(Pos)
+            ElseIf Original IsNot Nothing Then
+                Rows(Pos) = Original
+            End If
+            IsNewRow = False : Original = Nothing : Changed.Clear()
+        End Sub
+
         Public Sub UpdateBatch(Optional AffectRecords As AffectEnum = AffectEnum.adAffectAll)
             Update()
         End Sub
