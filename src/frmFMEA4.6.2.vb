@@ -143,7 +143,7 @@ Partial Public Class frmFMEA4
             ' Also reached when Items.Clear in PopulateLstOP3 drops the current selection and
             ' SelectedIndex becomes -1.
             lblMessage3.Text = "You clicked on an empty record."
-            Panel41.Enabled = True
+            Panel41.Enabled = False
             Panel44.Enabled = False
             Panel42.Enabled = False
             lstFM2.Enabled = False
@@ -161,12 +161,12 @@ Partial Public Class frmFMEA4
         ConnectCN7()
         QueryString = "SELECT * FROM SevRatingVer4 WHERE FMRecordID = " & SelectedFMRecord2
         rsTemporary.Open(QueryString, CN7, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
-        ' A keyset cursor gives an exact RecordCount. When a row exists but SRating is null,
-        ' non-numeric or negative, MySeverityRating keeps the value from the previous failure
-        ' mode; it is reset to 0 only when no row exists. CByte rounds half to even, so "7.5"
+        ' A keyset cursor gives an exact RecordCount. MySeverityRating is 0 unless a row exists
+        ' and SRating is a non-negative number. CByte rounds half to even, so "7.5"
         ' gives 8, and any value above 255 throws.
         If rsTemporary.RecordCount > 0 Then
             rsTemporary.MoveFirst()
+            MySeverityRating = 0
             If Not IsDBNull(rsTemporary.Fields("SRating").Value) AndAlso IsNumeric(rsTemporary.Fields("SRating").Value) Then
                 If Val(rsTemporary.Fields("SRating").Value) >= 0 Then
                     MySeverityRating = CByte((Val(rsTemporary.Fields("SRating").Value)))
@@ -312,7 +312,9 @@ Partial Public Class frmFMEA4
         (e.State And DataGridViewElementStates.Selected) =
             DataGridViewElementStates.Selected Then
             'Only deal with selected cells
-            e.Graphics.FillRectangle(New SolidBrush(Color.White), e.CellBounds)
+            Using whiteBrush As New SolidBrush(Color.White)
+                e.Graphics.FillRectangle(whiteBrush, e.CellBounds)
+            End Using
             'Draw the fill in the Cell.
             If Not e.Value Is Nothing Then
                 Dim theTextToDraw As String
@@ -404,9 +406,9 @@ Partial Public Class frmFMEA4
                 'cell record id is not empty
                 SelectedCauseRecord = Val(selectedCell.Value.ToString)
 
-                ' After CleargridCauses the cell holds DBNull, whose ToString is an empty string,
-                ' so a cause with no FC text gives "".
-                SelectedCause = Trim(selectedCell2.Value.ToString)
+                ' The cell holds DBNull after CleargridCauses and Nothing in rows added later;
+                ' Convert.ToString gives "" for both, so a cause with no FC text gives "".
+                SelectedCause = Trim(Convert.ToString(selectedCell2.Value))
                 isNewFC = False
                 ShowCMDButtons()
                 lblMessage3.Text = "You Selected Cause: " & SelectedCause & " for FM: " & SelectedFM2 & " & for Op. No.: " & SelectedOPNo3
