@@ -315,6 +315,8 @@ Partial Public Class frmFMEA4
                     rsFModes1.MoveFirst()
                     rsFModes1.Find("AutoRecordNo=" & SelectedFMRecord1)
                     If rsFModes1.EOF Then
+                        rsFModes1.Close()
+                        If CN5.State = 1 Then CN5.Close()
                         Exit Sub
                     End If
                 End If
@@ -452,6 +454,7 @@ Partial Public Class frmFMEA4
             If rsFModes1.EOF Then
                 rsFModes1.Close()
                 CN5.Close()
+                If CN6.State = 1 Then CN6.Close()
                 Exit Sub
             End If
 
