@@ -151,10 +151,11 @@ Partial Public Class frmFMEA4
             End If
 
         Else
-            ' Only the current ratings are reset here; MyNewORating and MyNewDRating keep whatever
-            ' the previous cause left.
+            ' With no rating row, the current and new ratings are all reset.
             MyORating = 0
             MyDRating = 0
+            MyNewORating = 0
+            MyNewDRating = 0
         End If
         If rsTemporary.State = ObjectStateEnum.adStateOpen Then rsTemporary.Close()
         If CN7.State = ObjectStateEnum.adStateOpen Then CN7.Close()
@@ -218,7 +219,7 @@ Partial Public Class frmFMEA4
 
 
             ' All causes of the current FM are opened so that Find can locate the edited row. If
-            ' the cause belongs to another FM, Find reaches EOF and the save ends without a
+            ' the cause belongs to another FM, Find reaches EOF and the save ends with a
             ' message.
             QueryString = "SELECT * FROM FMCauses WHERE FMRecordID=" & SelectedFMRecord2
             rsFMCauses.Open(QueryString, CN6, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
@@ -229,7 +230,12 @@ Partial Public Class frmFMEA4
                     rsFMCauses.MoveFirst()
                 End If
                 rsFMCauses.Find("AutoRecordNo=" & SelectedCauseRecord)
-                If rsFMCauses.EOF = True Then Exit Sub
+                If rsFMCauses.EOF = True Then
+                    MsgBox("Pl select the FM that this cause belongs to")
+                    rsFMCauses.Close()
+                    If CN6.State = ObjectStateEnum.adStateOpen Then CN6.Close()
+                    Exit Sub
+                End If
             Else
                 rsFMCauses.AddNew()
             End If
@@ -369,9 +375,9 @@ Partial Public Class frmFMEA4
 
     Private Sub cmbOccurrence_SelectedIndexChanged(sender As Object, e As EventArgs)
         lblRatingCause1.Text = "Occurrence :" & cmbORatingVer4.SelectedIndex & vbNewLine
-        ' Index 0 to 9 maps to bands 1 to 10, and index -1 gives 0, which matches no case. The
-        ' first line shows the raw index, so index 4 prints "Occurrence :4" above the band 5 text.
-        Select Case cmbORatingVer4.SelectedIndex + 1
+        ' The list starts with "Select", so the index is the rating: index 5 prints "Occurrence :5"
+        ' above the band 5 text, and "Select" (0) or no selection (-1) matches no case.
+        Select Case cmbORatingVer4.SelectedIndex
             Case 1
                 lblRatingCause1.Text = lblRatingCause1.Text & "Type of Control-Technical: There is error proffing device installed to prevent occurrence of cause. Failure Mode cannot be physically produced due to the Failure Cause."
             Case 2, 3
