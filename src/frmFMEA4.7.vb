@@ -229,12 +229,13 @@ Partial Public Class frmFMEA4
         If rsTemporary.RecordCount > 0 Then
             ' Move first record
             rsTemporary.MoveFirst()
+            MySeverityRating = 0
 
             If Not IsDBNull(rsTemporary.Fields("SRating").Value) Then
                 If IsNumeric(rsTemporary.Fields("SRating").Value) = True Then
                     ' A value is stored only when it is non-null, numeric and not negative; for
-                    ' "7", Val gives 7 and CByte stores 7. Other values leave MySeverityRating as
-                    ' it was.
+                    ' "7", Val gives 7 and CByte stores 7. Other values leave MySeverityRating at
+                    ' 0.
                     If Val(rsTemporary.Fields("SRating").Value) >= 0 Then MySeverityRating = CByte(Val(rsTemporary.Fields("SRating").Value))
                 End If
             End If
@@ -400,7 +401,9 @@ Partial Public Class frmFMEA4
         (e.State And DataGridViewElementStates.Selected) = DataGridViewElementStates.Selected Then
 
             ' Paint the cell such that it appears unselected. Leave other cells untouched.
-            e.Graphics.FillRectangle(New SolidBrush(Color.White), e.CellBounds)
+            Using WhiteBrush As New SolidBrush(Color.White)
+                e.Graphics.FillRectangle(WhiteBrush, e.CellBounds)
+            End Using
 
             ' Paint the contents
             If e.Value IsNot Nothing Then
