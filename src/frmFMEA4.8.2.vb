@@ -10,12 +10,13 @@ Partial Public Class frmFMEA4
     ''' level.
     ''' </summary>
     Private Sub cmbDetection_SelectedIndexChanged(sender As Object, e As EventArgs)
-        ' The heading uses the raw zero-based index, so choosing rating 3 shows "Detection 2".
+        ' The list starts with "Select", so the index is the rating: choosing rating 3 shows
+        ' "Detection 3".
         lblRatingCause1.Text = "Detection " & cmbDratingVer4.SelectedIndex & vbNewLine
 
-        ' Adding one maps the first list entry to rating 1 and the tenth to rating 10. With no
-        ' selection the index is -1, so no case matches and only the heading line is shown.
-        Select Case (cmbDratingVer4.SelectedIndex + 1)
+        ' Entries "1" to "10" sit at indexes 1 to 10. With "Select" (0) or no selection (-1) no
+        ' case matches and only the heading line is shown.
+        Select Case cmbDratingVer4.SelectedIndex
             Case 1
                 lblRatingCause1.Text &= "The preventive measures in place are robust and effective to the extent that the failure mode, as originally designed or processed, cannot manifest physically. Additionally, the detection methods implemented have been demonstrated to consistently identify the failure mode or its root cause. High level of control and assurance in the design and manufacturing processes to prevent and identify potential issues."
             Case 2
