@@ -79,10 +79,11 @@ Partial Public Class frmFMEA4
             End If
 
         Else
-            ' With no matching row only the prior ratings are reset, while MyNewORating and
-            ' MyNewDRating keep the values from the previous call.
+            ' With no matching row the prior and new ratings are all reset.
             MyORating = 0
             MyDRating = 0
+            MyNewORating = 0
+            MyNewDRating = 0
 
         End If
 
@@ -211,6 +212,11 @@ Partial Public Class frmFMEA4
 
                 ' When no row has that key, the handler returns without writing anything.
                 If rsFMCauses.EOF = True Then
+                    rsFMCauses.Close()
+                    If CN6.State = 1 Then
+                        CN6.Close()
+                    End If
+                    MsgBox("Pl select a cause")
                     Exit Sub
                 End If
 
