@@ -18,8 +18,9 @@ Partial Public Class frmFMEA4
         ' and Occurrence becomes 0.
         If cmbORatingVer4.SelectedIndex >= 0 Then Occurrence = cmbORatingVer4.SelectedIndex Else Occurrence = 0 : lblRatingCause1.Text = "" : lblRatingCause2.Text = ""
 
-        ' Only ratings 1 to 10 have text; rating 0 falls through every Case and leaves the four
-        ' text fields holding what they had before.
+        ' Only ratings 1 to 10 have text; the four text fields are emptied first, so rating 0
+        ' falls through every Case and leaves them blank.
+        englishText = "" : hindiText = "" : tamilText = "" : punjabiText = ""
         Select Case Occurrence
             Case 1
                 englishText &= "Error prevention through design features in fixtures, machines, or parts. No non-conforming items can be produced due to inherent process/product design."
@@ -108,8 +109,9 @@ Partial Public Class frmFMEA4
         ' both labels. The colon-joined statements run only in the Else branch.
         If cmbDratingVer4.SelectedIndex > 0 Then Detection = cmbDratingVer4.SelectedIndex Else Detection = 0 : lblRatingCause1.Text = "" : lblRatingCause2.Text = ""
 
-        ' Ratings 1 to 10 each carry a description; 0 matches no Case and leaves the shared text
-        ' fields unchanged.
+        ' Ratings 1 to 10 each carry a description; the shared text fields are emptied first, so
+        ' 0 matches no Case and leaves them blank.
+        englishText = "" : hindiText = "" : tamilText = "" : punjabiText = ""
         Select Case Detection
             Case 1
                 englishText &= "Highly effective preventive measures and detection methods ensure failure mode cannot occur."
@@ -192,9 +194,10 @@ Partial Public Class frmFMEA4
     ''' </summary>
     Public Sub calculateRPN1()
         ' Val returns a Double, which is converted to Byte with rounding to the nearest even
-        ' number on ties ("7.5" becomes 8). Empty or non-numeric text gives 0. A value above 255
-        ' or below 0 does not fit a Byte and raises an overflow error.
-        MaxSeverity = Val(txtSev.Text)
+        ' number on ties ("7.5" becomes 8). Empty or non-numeric text gives 0. A value that rounds
+        ' above 255 or below 0 does not fit a Byte and is taken as 0.
+        Dim sev As Double = Math.Round(Val(txtSev.Text))
+        If sev >= 0 And sev <= 255 Then MaxSeverity = sev Else MaxSeverity = 0
 
         ' Both lists are reread here with >= 0, so the values do not depend on what either handler
         ' last stored in Occurrence or Detection.
