@@ -71,7 +71,7 @@ Partial Public Class frmFMEA5
             Me.lblElements.Text = AllElements
 
         Else
-            AllElements = "No elements defined for  " & CStr(SelectedOPNo2)
+            AllElements = "No elements defined for  " & CStr(SelectedOPNo3)
             Me.lblElements.Text = AllElements
 
         End If
