@@ -107,7 +107,7 @@ Partial Public Class frmFMEA5
         ' unselected cells, fall through to default painting.
         If e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 AndAlso (e.State And DataGridViewElementStates.Selected) = DataGridViewElementStates.Selected Then
             ' Fill the cell background
-            e.Graphics.FillRectangle(New SolidBrush(Color.White), e.CellBounds)
+            e.Graphics.FillRectangle(Brushes.White, e.CellBounds)
             ' Draw the cell content
             If e.Value IsNot Nothing Then
                 ' Format the value to display with three decimal places
@@ -194,6 +194,8 @@ Partial Public Class frmFMEA5
             rsFMCauses.Open(QueryString, CN6, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic) 'That is for validation
             ' When no row matches, the method returns with the panels already cleared.
             If rsFMCauses.RecordCount = 0 Then
+                rsFMCauses.Close()
+                If CN6.State = 1 Then CN6.Close()
                 Exit Sub
             End If
             ' Each text field is copied only when it is neither DBNull nor empty; otherwise the
@@ -326,10 +328,11 @@ Partial Public Class frmFMEA5
                         ' The shared MaxSeverity, Occurrence and Detection fields are overwritten
                         ' with the new ratings (for example NewSRating 5, NewORating 3 and
                         ' NewDRating 2), so the second CalculateAP gives the post-action priority.
+                        ' An empty new rating counts as 0 (not rated), as its combo shows.
                         ' After this point they no longer hold the current ratings.
-                        Occurrence = rsFMCauses.Fields("NewORating").Value
-                        Detection = rsFMCauses.Fields("NewDRating").Value
-                        MaxSeverity = rsFMCauses.Fields("NewSRating").Value
+                        If Not IsDBNull(rsFMCauses.Fields("NewORating").Value) Then Occurrence = rsFMCauses.Fields("NewORating").Value Else Occurrence = 0
+                        If Not IsDBNull(rsFMCauses.Fields("NewDRating").Value) Then Detection = rsFMCauses.Fields("NewDRating").Value Else Detection = 0
+                        If Not IsDBNull(rsFMCauses.Fields("NewSRating").Value) Then MaxSeverity = rsFMCauses.Fields("NewSRating").Value Else MaxSeverity = 0
 
                         CalculateAP()
                         ' The post-action priority uses the same colour mapping as lblAP, but
