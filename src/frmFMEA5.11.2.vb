@@ -25,6 +25,8 @@ Partial Public Class frmFMEA5
             ' would return -1 and the zero check below would never fire.
             rsFMCauses.Open(QueryString, CN6, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
             If rsFMCauses.RecordCount = 0 Then
+                rsFMCauses.Close()
+                If CN6.State = 1 Then CN6.Close()
                 Exit Sub
             End If
             ' A field is copied only when it is non-null and non-empty. Otherwise the control
@@ -87,8 +89,8 @@ Partial Public Class frmFMEA5
                     If Not IsDBNull(rsFMCauses.Fields("NewORating").Value) AndAlso rsFMCauses.Fields("NewORating").Value >= 0 Then cmbNewORating.SelectedIndex = Val(rsFMCauses.Fields("NewORating").Value)
                     If Not IsDBNull(rsFMCauses.Fields("NewDRating").Value) AndAlso rsFMCauses.Fields("NewDRating").Value >= 0 Then cmbNewDRating.SelectedIndex = Val(rsFMCauses.Fields("NewDRating").Value)
 
-                    Occurrence = rsFMCauses.Fields("NewORating").Value
-                    Detection = rsFMCauses.Fields("NewDRating").Value
+                    If Not IsDBNull(rsFMCauses.Fields("NewORating").Value) Then Occurrence = Val(rsFMCauses.Fields("NewORating").Value)
+                    If Not IsDBNull(rsFMCauses.Fields("NewDRating").Value) Then Detection = Val(rsFMCauses.Fields("NewDRating").Value)
                     ' The severity is taken again from txtSev, so the new AP is worked out against
                     ' the same maximum severity as the original one.
                     MaxSeverity = Val(txtSev.Text)
