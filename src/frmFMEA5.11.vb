@@ -37,7 +37,7 @@ Partial Public Class frmFMEA5
             ' Convert.ToString turns Nothing and DBNull into an empty string, so both count as
             ' empty and sort after any text in ascending order.
             If String.IsNullOrEmpty(Convert.ToString(e.CellValue1)) Then
-                e.SortResult = 1
+                e.SortResult = If(String.IsNullOrEmpty(Convert.ToString(e.CellValue2)), 0, 1)
             ElseIf String.IsNullOrEmpty(Convert.ToString(e.CellValue2)) Then
                 e.SortResult = -1
             Else
