@@ -81,6 +81,10 @@ Partial Public Class frmFMEA5
             rsOPNos.Open(QueryString, CN2, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
             If rsOPNos.RecordCount = 0 Then
                 MsgBox("No Process steps defined for this part.")
+                rsOPNos.Close()
+                If CN2.State = ADODB.ObjectStateEnum.adStateOpen Then
+                    CN2.Close()
+                End If
                 Exit Sub
             End If
             If rsOPNos.State = ADODB.ObjectStateEnum.adStateOpen Then
@@ -624,20 +628,20 @@ Partial Public Class frmFMEA5
 
                     ' Characters is 1-based, and the keys are walked in the same order used to
                     ' build AssyStr, so each offset lands on a group label. Each step moves
-                    ' past "key: value" plus one character for the line break. Example: "Man"
-                    ' with "Op1, Op2" starts at 1, and the next key starts at 1 + 3 + 2 + 8 +
-                    ' 1 = 15.
+                    ' past "key: value" plus two characters for the vbCrLf line break. Example:
+                    ' "Man" with "Op1, Op2" starts at 1, and the next key starts at 1 + 3 + 2 +
+                    ' 8 + 2 = 16.
                     StartPos = 1
                     For Each eleKey2 In dict.Keys
                         ExcelRng1.Characters(StartPos, Len(eleKey2)).Font.Bold = True
-                        StartPos = StartPos + (Len(eleKey2) + 2 + Len(dict(eleKey2)) + 1)
+                        StartPos = StartPos + (Len(eleKey2) + 2 + Len(dict(eleKey2)) + 2)
                     Next
                     EndPos = 1
                     ' Same offset walk for the function text in column D, using dict2 in its
                     ' own key order.
                     For Each eleKey3 In dict2.Keys
                         ExcelRng1Fn.Characters(EndPos, Len(eleKey3)).Font.Bold = True
-                        EndPos = EndPos + (Len(eleKey3) + 2 + Len(dict2(eleKey3)) + 1)
+                        EndPos = EndPos + (Len(eleKey3) + 2 + Len(dict2(eleKey3)) + 2)
                     Next
                 Else
                     ' A step with no elements still fills columns B and D, so its merged block
@@ -869,7 +873,8 @@ Partial Public Class frmFMEA5
                                         If IsDBNull(rsFMCauses.Fields("Opti_Target").Value) = False Then
                                             ExcelWS1.Cells(rowcntr + rowctr, 18).Value = rsFMCauses.Fields("Opti_Target").Value
                                         End If
-                                        If IsDBNull(rsFMCauses.Fields("Opti_Status").Value) = False AndAlso rsFMCauses.Fields("Opti_Status").Value <> 0 Then
+                                        statusMsg = ""
+                                        If IsDBNull(rsFMCauses.Fields("Opti_Status").Value) = False Then
 
                                             StatusVal = CByte(Val(rsFMCauses.Fields("Opti_Status").Value))
                                             Select Case StatusVal
@@ -1083,7 +1088,7 @@ Partial Public Class frmFMEA5
             ' The revision sheet goes after whatever sheets the new workbook starts with.
             ExcelWS2 = ExcelWorkbook.Sheets.Add(After:=ExcelWorkbook.Sheets(ExcelWorkbook.Sheets.Count))
             ExcelWS2.Name = "Revision History"
-            With ExcelWS1.PageSetup
+            With ExcelWS2.PageSetup
                 .PaperSize = Excel.XlPaperSize.xlPaperA4
             End With
 
@@ -1261,12 +1266,30 @@ Partial Public Class frmFMEA5
             ExcelWS2 = Nothing
             ExcelWorkbook = Nothing
             ExcelApp = Nothing
-            ' cmdExit is shown again only when the export reaches this point.
+            ' cmdExit is shown again here, or in the Catch when the export stops early.
             cmdExit.Visible = True
         Catch ex As Exception
-            ' Every error in the block ends here with only a message, including database reads
-            ' and ChrW or date conversion.
-            MsgBox("Note: File opened, but cleanup reported: " & ex.Message)
+            ' Every error in the block ends here, including database reads and ChrW or date
+            ' conversion.
+            If ExcelApp IsNot Nothing Then
+                Try
+                    ExcelApp.DisplayAlerts = False
+                    ExcelApp.ScreenUpdating = True
+                    If ExcelWorkbook IsNot Nothing Then ExcelWorkbook.Close(False)
+                    ExcelApp.Quit()
+                Catch
+                End Try
+                If ExcelWS1 IsNot Nothing Then ReleaseObject(ExcelWS1)
+                If ExcelWS2 IsNot Nothing Then ReleaseObject(ExcelWS2)
+                If ExcelWorkbook IsNot Nothing Then ReleaseObject(ExcelWorkbook)
+                ReleaseObject(ExcelApp)
+                ExcelWS1 = Nothing
+                ExcelWS2 = Nothing
+                ExcelWorkbook = Nothing
+                ExcelApp = Nothing
+            End If
+            cmdExit.Visible = True
+            MsgBox("Note: Export stopped: " & ex.Message)
         End Try
 
 

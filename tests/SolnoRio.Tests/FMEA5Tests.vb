@@ -313,8 +313,8 @@ Public Class FMEA5Tests
             Assert.Equal("OP #10 [Turning]", sheet(7)(0))
             Assert.Equal({"OD oversize", "8", "Insert chipping", "7", "5", "H", ChrW(9733)}, {sheet(7)(4), sheet(7)(6), sheet(7)(7), sheet(7)(9), sheet(7)(11), sheet(7)(12), sheet(7)(13)})
             Assert.Equal({"Completed", "8", "2", "3", "L", "Closed"}, {sheet(7)(18), sheet(7)(21), sheet(7)(22), sheet(7)(23), sheet(7)(25), sheet(7)(26)})
-            ' An Open cause after a Completed one gets none of the completion columns, only column Y's "-" (no mark).
-            Assert.Equal({"Tool wear", "H", "-"}, {sheet(8)(7), sheet(8)(12), String.Concat(sheet(8).Skip(18))})
+            ' An Open cause after a Completed one shows "Open" and none of the completion columns, only column Y's "-" (no mark).
+            Assert.Equal({"Tool wear", "H", "Open-"}, {sheet(8)(7), sheet(8)(12), String.Concat(sheet(8).Skip(18))})
             Assert.StartsWith("OP #20 [Grinding]", sheet(9)(0))
             Dim history = ExportedSheet("Revision History")
             Assert.Equal({"New FMEA|Proprietary", "Cause(s) Added/Deleted|Confidential"},
