@@ -333,9 +333,9 @@ Partial Public Class frmFMEA5
                     Dim symbol As String
                     Dim SymbolValue As Integer
 
-                    ' A value that is not an integer shows a placeholder instead of throwing; ChrW
-                    ' itself throws for numbers outside its range.
-                    If Integer.TryParse(selectedItem.SymbolValue, SymbolValue) Then
+                    ' A value that is not an integer, or lies outside the range ChrW accepts,
+                    ' shows a placeholder instead of throwing.
+                    If Integer.TryParse(selectedItem.SymbolValue, SymbolValue) AndAlso SymbolValue >= -32768 AndAlso SymbolValue <= 65535 Then
 
                         symbol = ChrW(SymbolValue)
                         lblSCMark.Text = selectedItem.Description & " (" & symbol & ")"
