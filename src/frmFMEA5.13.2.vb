@@ -233,7 +233,11 @@ Partial Public Class frmFMEA5
             rsCFT.Open("select * from CFT ", CN8, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
             ' The keyset cursor gives a real RecordCount. With no rows the checkboxes keep their
             ' previous text and visibility.
-            If rsCFT.RecordCount = 0 Then Exit Sub
+            If rsCFT.RecordCount = 0 Then
+                rsCFT.Close()
+                If CN8.State = 1 Then CN8.Close()
+                Exit Sub
+            End If
             rsCFT.MoveFirst()
             ' Rows fill cbCFT1 to cbCFT22 in recordset order, and rows past the 22nd are never
             ' shown. A missing checkbox does not use up a row, so the next row goes to the next
