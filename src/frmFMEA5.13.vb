@@ -249,7 +249,11 @@ Partial Public Class frmFMEA5
             rsCFT.Open("select * from CFT ", CN8, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
 
             ' On an empty table the checkboxes keep their current text and visibility.
-            If rsCFT.RecordCount = 0 Then Return
+            If rsCFT.RecordCount = 0 Then
+                rsCFT.Close()
+                If CN8.State = 1 Then CN8.Close()
+                Return
+            End If
 
             ' Loop through the recordset (22 rows, 22 checkboxes)
             rsCFT.MoveFirst()
