@@ -156,6 +156,7 @@ Partial Public Class frmFMEA5
             '--------------------------------------------
             TextBrush = New SolidBrush(Color.Silver)
             g.FillRectangle(TextBrush, TabRect)
+            TextBrush.Dispose()
             ' Width and height are reduced by 1 so the right and bottom border lines fall inside
             ' the header rectangle.
             g.DrawRectangle(p, TabRect.X, TabRect.Y, TabRect.Width - 1, TabRect.Height - 1)
@@ -168,6 +169,7 @@ Partial Public Class frmFMEA5
             '-----------------------------------------
             TextBrush = New SolidBrush(Color.White)
             g.FillRectangle(TextBrush, TabRect)
+            TextBrush.Dispose()
             g.DrawRectangle(p, TabRect.X, TabRect.Y, TabRect.Width - 1, TabRect.Height - 1)
             TextBrush = New SolidBrush(Color.Black)
 
@@ -175,6 +177,8 @@ Partial Public Class frmFMEA5
         End If
         p.Dispose()
         font1.Dispose()
+        TextBrush.Dispose()
+        StrFormat.Dispose()
 
     End Sub
     Private Sub TC1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles TC1.SelectedIndexChanged
