@@ -64,9 +64,9 @@ Partial Public Class frmFMEA5
             ' Find searches forward from the current row, which right after Open is the first row.
             ' Only the first row matching the location supplies SCode, and EOF means no row
             ' matched.
-            CMS.Find("Location='" & MyCustLocation & "'")
+            CMS.Find("Location='" & Replace(MyCustLocation, "'", "''") & "'")
             If Not CMS.EOF Then
-                MyCustSCode = CMS.Fields("SCode").Value
+                If Not IsDBNull(CMS.Fields("SCode").Value) Then MyCustSCode = CMS.Fields("SCode").Value
             Else
                 MyCustSCode = ""
             End If
@@ -158,7 +158,7 @@ Partial Public Class frmFMEA5
                 Panel21.Enabled = False
                 Panel22.Enabled = False
                 GroupBox1.Enabled = False
-                Panel41.Enabled = True
+                Panel41.Enabled = False
             End If
         End If
     End Sub
@@ -380,7 +380,7 @@ Partial Public Class frmFMEA5
     Private Sub gridRev_CellPainting(sender As Object, e As System.Windows.Forms.DataGridViewCellPaintingEventArgs)
         If e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 AndAlso _
             (e.State And DataGridViewElementStates.Selected) = DataGridViewElementStates.Selected Then
-            e.Graphics.FillRectangle(New SolidBrush(Color.White), e.CellBounds)
+            e.Graphics.FillRectangle(Brushes.White, e.CellBounds)
             If e.Value IsNot Nothing Then
 
                 ' The "0.000" format applies only to numeric values, so 2 is drawn as 2.000. Text
