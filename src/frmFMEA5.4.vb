@@ -67,7 +67,7 @@ Partial Public Class frmFMEA5
         If rs8.RecordCount <> 0 Then
             rs8.Find("Location='" & Replace(MyCustLocation, "'", "''") & "'", , 1)
             If Not rs8.EOF Then
-                MyCustSCode = rs8.Fields("SCode").Value
+                If Not IsDBNull(rs8.Fields("SCode").Value) Then MyCustSCode = rs8.Fields("SCode").Value
             Else
                 MyCustSCode = ""
 
@@ -185,7 +185,7 @@ Partial Public Class frmFMEA5
             Panel21.Enabled = False
             Panel22.Enabled = False
             GroupBox1.Enabled = False
-            Panel41.Enabled = True
+            Panel41.Enabled = False
         End If
     End Sub
 
@@ -394,7 +394,7 @@ Partial Public Class frmFMEA5
             Dim cellValue As String
 
             'We pass the clean background to the cell and paint that.
-            e.Graphics.FillRectangle(New SolidBrush(Color.White), _
+            e.Graphics.FillRectangle(Brushes.White, _
                                       e.CellBounds)
 
             If Not (e.Value Is Nothing) Then
@@ -521,6 +521,7 @@ Partial Public Class frmFMEA5
                 ' The confidentiality code, stored one-based by cmdRevSave, maps 1, 2 and 3 to
                 ' Business(Use), Proprietary and Confidential. The myReason variable is reused to
                 ' carry this text into column 10.
+                myReason = ""
                 Select Case Val(rsFMEARev.Fields("ConfiLevel").Value)
                     Case 1
                         myReason = "Business(Use)"
