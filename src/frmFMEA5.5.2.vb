@@ -100,7 +100,7 @@ Partial Public Class frmFMEA5
                 If IsDBNull(rsFMEARev.Fields("Details").Value) = False Then gridRev.Rows(i).Cells(9).Value = rsFMEARev.Fields("Details").Value
 
                 If IsDBNull(rsFMEARev.Fields("ConfiLevel").Value) = False Then
-                    ConfiLevel = Val(rsFMEARev.Fields("ConfiLevel").Value)
+                    ConfiLevel = Val(rsFMEARev.Fields("ConfiLevel").Value) - 1
                     If ConfiLevel = 0 Then
                         str = "Business(Use)"
                     ElseIf ConfiLevel = 1 Then
