@@ -72,7 +72,7 @@ Partial Public Class frmFMEA5
             rsParts.Open(QueryString, CN1, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
             If rsParts.RecordCount = 0 Then Exit Sub
             rsParts.MoveFirst()
-            rsParts.Find("PartID='" & part & "'")
+            rsParts.Find("PartID='" & Replace(part, "'", "''") & "'")
             If Not rsParts.EOF Then
                 ' mPartID is set before ShowSelectedPartRecord runs; Save writes PartIDRecord only
                 ' while mPartID is non-empty.
@@ -215,17 +215,23 @@ Partial Public Class frmFMEA5
     ''' instead of propagating.
     ''' </summary>
     Private Sub cmdRevDuplicate_Click(sender As Object, e As EventArgs) Handles cmdRevDuplicate.Click
+        Dim rsFMEARev2 As New ADODB.Recordset
         Try
-            Dim rsFMEARev2 As New ADODB.Recordset
             Dim QueryString2 As String = ""
 
+            If rsFMEARev.State = 1 Then
+                rsFMEARev.Close()
+                If CN3.State = 1 Then CN3.Close()
+            End If
             ConnectCN3()
-            QueryString = "SELECT * FROM fmeaRev5 WHERE PartIDRecord = " & SelectedPartRecord
+            QueryString = "SELECT * FROM fmeaRev5 WHERE PartIDRecord = " & SelectedPartRecord & " ORDER BY AutoRecordNo"
             rsFMEARev.Open(QueryString, CN3, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
 
             ' EOF straight after opening means the part has no revisions, so there is nothing to
             ' copy.
             If rsFMEARev.EOF Then
+                rsFMEARev.Close()
+                If CN3.State = 1 Then CN3.Close()
                 Exit Sub
             End If
             rsFMEARev.MoveLast() ' get last rec
@@ -269,8 +275,8 @@ Partial Public Class frmFMEA5
             ' the copy.
             rsFMEARev.Open(QueryString, CN3, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
             rsFMEARev.MoveLast()
-            ' The last row is taken to be the copy; later Saves edit it because isNewRev is
-            ' cleared next.
+            ' Rows come in AutoRecordNo order, so the last row is the copy; later Saves edit it
+            ' because isNewRev is cleared next.
             SelectedRevRecord = rsFMEARev.Fields("AutoRecordNo").Value
             isNewRev = False
             ShowCMDButtons()
@@ -284,6 +290,12 @@ Partial Public Class frmFMEA5
             FillgridRev()
 
         Catch ex As Exception
+            If rsFMEARev2.State = 1 Then
+                If rsFMEARev2.EditMode <> ADODB.EditModeEnum.adEditNone Then rsFMEARev2.CancelUpdate()
+                rsFMEARev2.Close()
+            End If
+            If rsFMEARev.State = 1 Then rsFMEARev.Close()
+            If CN3.State = 1 Then CN3.Close()
             MsgBox("An error occurred: " & ex.Message, MsgBoxStyle.Exclamation, "Error")
         End Try
     End Sub
@@ -312,11 +324,20 @@ Partial Public Class frmFMEA5
             ' An id with no matching row, for example one already deleted elsewhere, returns
             ' without a message.
             If rsFMEARev.EOF Then
+                rsFMEARev.Close()
+                If CN3.State = 1 Then CN3.Close()
                 Exit Sub
             End If
             rsFMEARev.MoveFirst()
             rsFMEARev.Delete(ADODB.AffectEnum.adAffectCurrent)
-            lblMessage3.Text = "Rrecord deleted sucessfully. Total record(s) after deletion= " & rsFMEARev.RecordCount
+            Dim cmdCount As New ADODB.Command
+            cmdCount.ActiveConnection = CN3
+            cmdCount.CommandText = "SELECT COUNT(*) FROM fmeaRev5 WHERE PartIDRecord = ?"
+            cmdCount.Parameters.Append(cmdCount.CreateParameter("PartIDRecord", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, 4, SelectedPartRecord))
+            Dim rsCount As New ADODB.Recordset
+            rsCount.Open(cmdCount)
+            lblMessage3.Text = "Rrecord deleted sucessfully. Total record(s) after deletion= " & rsCount.Fields(0).Value
+            rsCount.Close()
             ' New mode is set so that a Save after deleting appends a row rather than trying to
             ' edit the deleted id.
             isNewRev = True : ShowCMDButtons()
