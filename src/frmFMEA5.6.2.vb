@@ -12,13 +12,15 @@ Partial Public Class frmFMEA5
             ConnectCN3()
             ' This loads every revision of the part. With none, nothing is copied and the handler
             ' returns.
-            QueryString = "SELECT * FROM fmeaRev5 WHERE PartIDRecord = " & SelectedPartRecord
+            QueryString = "SELECT * FROM fmeaRev5 WHERE PartIDRecord = " & SelectedPartRecord & " ORDER BY AutoRecordNo"
             rsFMEARev.Open(QueryString, CN3, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
             If rsFMEARev.EOF Then
+                rsFMEARev.Close()
+                If CN3.State = 1 Then CN3.Close()
                 Exit Sub
             End If
-            ' The query has no ORDER BY, so the row copied is whichever one the provider returns
-            ' last.
+            ' The query is ordered by AutoRecordNo, so the row copied is the most recently added
+            ' one.
             rsFMEARev.MoveLast()
             ' The WHERE 1=0 filter opens an empty but updatable recordset with the table's
             ' columns, so AddNew can insert without loading any rows.
@@ -89,10 +91,21 @@ Partial Public Class frmFMEA5
             rsFMEARev.Open(QueryString, CN3, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
             ' The key lookup returns at most one row, and Delete removes it in immediate-update
             ' mode.
-            If rsFMEARev.EOF Then Exit Sub
+            If rsFMEARev.EOF Then
+                rsFMEARev.Close()
+                If CN3.State = 1 Then CN3.Close()
+                Exit Sub
+            End If
             rsFMEARev.MoveFirst()
             rsFMEARev.Delete()
-            lblMessage3.Text = "Rrecord deleted sucessfully. Total record(s) after deletion= " & rsFMEARev.RecordCount
+            Dim cmdCount As New ADODB.Command
+            cmdCount.ActiveConnection = CN3
+            cmdCount.CommandText = "SELECT COUNT(*) FROM fmeaRev5 WHERE PartIDRecord = ?"
+            cmdCount.Parameters.Append(cmdCount.CreateParameter("PartIDRecord", DataTypeEnum.adInteger, ParameterDirectionEnum.adParamInput, 4, SelectedPartRecord))
+            Dim rsCount As New Recordset
+            rsCount.Open(cmdCount)
+            lblMessage3.Text = "Rrecord deleted sucessfully. Total record(s) after deletion= " & rsCount.Fields(0).Value
+            rsCount.Close()
             ' After a delete no stored revision is selected, so the form returns to new-entry
             ' state.
             isNewRev = True
@@ -152,7 +165,7 @@ Partial Public Class frmFMEA5
         GroupBox1.Top = lblPanel22.Top + lblPanel22.Height
         GroupBox1.Width = Panel22.Width
         GridElements.Top = GroupBox1.Top + GroupBox1.Height + 5
-        GridElements.Height = Panel22.Width - GroupBox1.Top + GroupBox1.Height - GridElements.Width - 20
+        GridElements.Height = Panel22.Height - (GroupBox1.Top + GroupBox1.Height) - 20
         GridElements.Left = 2
         GridElements.Width = Panel22.Width - 4
 
@@ -195,9 +208,9 @@ Partial Public Class frmFMEA5
             ' Only the current cell is highlighted, not the whole selected row.
             Dim Highlight As Boolean = (gridOPNo.CurrentCell IsNot Nothing) AndAlso e.RowIndex = gridOPNo.CurrentCell.RowIndex AndAlso e.ColumnIndex = gridOPNo.CurrentCell.ColumnIndex
             If Highlight Then
-                e.Graphics.FillRectangle(New SolidBrush(Color.LightBlue), e.CellBounds)
+                e.Graphics.FillRectangle(Brushes.LightBlue, e.CellBounds)
             Else
-                e.Graphics.FillRectangle(New SolidBrush(Color.White), e.CellBounds)
+                e.Graphics.FillRectangle(Brushes.White, e.CellBounds)
             End If
             ' DBNull cells written by ClearGridOPNO are not Nothing. Their ToString is empty, so
             ' they draw blank.
