@@ -46,7 +46,7 @@ Partial Public Class frmFMEA5
         GroupBox1.Width = Panel22.Width
 
         GridElements.Top = GroupBox1.Top + GroupBox1.Height + 5
-        GridElements.Height = Panel22.Width - GroupBox1.Top + GroupBox1.Height - GridElements.Width - 20
+        GridElements.Height = Panel22.Height - GroupBox1.Top - GroupBox1.Height - 20
         GridElements.Left = 2
         GridElements.Width = Panel22.Width - 4
 
@@ -116,10 +116,10 @@ Partial Public Class frmFMEA5
 
             ' Check to see if the cell is selected, if not draw it normally
             If Me.gridOPNo.CurrentCell IsNot Nothing AndAlso e.RowIndex = Me.gridOPNo.CurrentCell.RowIndex AndAlso e.ColumnIndex = Me.gridOPNo.CurrentCell.ColumnIndex Then
-                e.Graphics.FillRectangle(New SolidBrush(Color.LightBlue), e.CellBounds)
+                e.Graphics.FillRectangle(Brushes.LightBlue, e.CellBounds)
             Else
                 ' Fill the cell with white if not selected
-                e.Graphics.FillRectangle(New SolidBrush(Color.White), e.CellBounds)
+                e.Graphics.FillRectangle(Brushes.White, e.CellBounds)
             End If
 
             ' Draw the cell's value if it exists
@@ -250,7 +250,7 @@ Partial Public Class frmFMEA5
         If e.RowIndex >= 0 Then
 
             cell = gridOPNo.Rows(e.RowIndex).Cells(0)
-            If Not cell.Value Is Nothing Then
+            If Not cell.Value Is Nothing AndAlso Not IsDBNull(cell.Value) Then
 
                 ' Val reads the leading digits of the cell text; text with no leading digits gives
                 ' 0, which counts as no selection.
@@ -371,10 +371,10 @@ Partial Public Class frmFMEA5
 
             ' Check to see if the cell is selected, if not draw it normally
             If Me.GridElements.CurrentCell IsNot Nothing AndAlso e.RowIndex = Me.GridElements.CurrentCell.RowIndex AndAlso e.ColumnIndex = Me.GridElements.CurrentCell.ColumnIndex Then
-                e.Graphics.FillRectangle(New SolidBrush(Color.LightBlue), e.CellBounds)
+                e.Graphics.FillRectangle(Brushes.LightBlue, e.CellBounds)
             Else
                 ' Fill the cell with white if not selected
-                e.Graphics.FillRectangle(New SolidBrush(Color.White), e.CellBounds)
+                e.Graphics.FillRectangle(Brushes.White, e.CellBounds)
             End If
 
             ' Draw the cell's value if it exists
@@ -458,7 +458,7 @@ Partial Public Class frmFMEA5
             ' temp starts empty on each pass, so a type code outside 1 to 5 shows a blank type
             ' cell.
             Dim temp As String = ""
-            Dim h As Byte
+            Dim h As Byte = 0
             If Not IsDBNull(rsElements.Fields("ElementType").Value) Then
                 ' CByte throws for values outside 0 to 255.
                 h = CByte(rsElements.Fields("ElementType").Value)
@@ -570,7 +570,6 @@ Partial Public Class frmFMEA5
             et = Val(rsElements.Fields("ElementType").Value)
         End If
         ' Nothing for a Byte is 0, so a null or zero type leaves the radio buttons as they were.
-        ' Null name or function fields likewise leave the text boxes unchanged.
         If et <> Nothing Then
 
             Select Case et    '     1 = man, 2 = material, 3 = machine, 4 = method, 5 = environment
@@ -589,6 +588,8 @@ Partial Public Class frmFMEA5
         End If
 
 
+        txtEleName.Text = ""
+        txtEleFunction.Text = ""
         If Not IsDBNull(rsElements.Fields("EleName").Value) Then _
              txtEleName.Text = rsElements.Fields("EleName").Value
 
