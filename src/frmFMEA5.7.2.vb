@@ -43,6 +43,7 @@ Partial Public Class frmFMEA5
                     GridElements.Rows(i).Cells(0).Value = rsElements!AutoRecordNo.value
                 End If
                 strElementType = ""
+                ElementType = 0
                 If IsDBNull(rsElements!ElementType.value) = False Then
                     ElementType = rsElements!ElementType.value
                 End If
@@ -147,6 +148,8 @@ Partial Public Class frmFMEA5
                         rbEnv.Checked = True
                 End Select
             End If
+            txtEleName.Text = ""
+            txtEleFunction.Text = ""
             If IsDBNull(rsElements!EleName.value) = False Then
                 txtEleName.Text = rsElements!EleName.value
             End If
