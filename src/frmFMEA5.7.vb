@@ -203,6 +203,8 @@ Partial Public Class frmFMEA5
 
         ' When no row matches, the method returns with the controls just cleared.
         If rsFModes1.RecordCount = 0 Then
+            rsFModes1.Close()
+            CN5.Close()
             Exit Sub
         Else
             rsFModes1.MoveFirst()
@@ -295,7 +297,7 @@ Partial Public Class frmFMEA5
                     Case 2 : Dim charCode As Integer
 
                         ' Use Integer.TryParse to safely convert the string to an integer
-                        If Integer.TryParse(strSymbolType, charCode) Then
+                        If Integer.TryParse(strSymbolType, charCode) AndAlso charCode >= -32768 AndAlso charCode <= 65535 Then
 
                             ' Use ChrW() function to get the character from the character code
                             lblSCMark.Text = ChrW(charCode).ToString
@@ -376,7 +378,7 @@ Partial Public Class frmFMEA5
 
             Case 5 : sS1 = sS1 & "A few parts need to be repaired offline before approval."
                 strSecondS1 = "कुछ भागों को ऑफ़लाइन मरम्मत की आवश्यकता होती है, फिर स्वीकृति मिलती है।"
-                strSecondS2 = "குறிப்பிட்ட சில பாகங்கள் ஒப்புதலுக்கு முன் ஆன்லைன் திருத்தப்பட வேண்டும்."
+                strSecondS2 = "குறிப்பிட்ட சில பாகங்கள் ஒப்புதலுக்கு முன் ஆஃப்லைன் திருத்தப்பட வேண்டும்."
                 strSecondS3 = "ਕੁਝ ਭਾਗਾਂ ਨੂੰ ਮਨਜ਼ੂਰੀ ਤੋਂ ਪਹਿਲਾਂ ਆਫ਼ਲਾਈਨ ਰੀਪੇਅਰ ਕਰਨ ਦੀ ਲੋੜ ਹੁੰਦੀ ਹੈ।"
 
             Case 6 : sS1 = sS1 & "All parts require offline rework before they can be used."
