@@ -60,7 +60,7 @@ Partial Public Class frmFMEA5
             Case 4
                 lblMessage1 = lblMessage1 & "A few parts need to be repaired offline before approval."
                 lblMessage2_1 = "कुछ भागों को ऑफ़लाइन मरम्मत की आवश्यकता होती है, फिर स्वीकृति मिलती है।"
-                lblMessage2_3 = "குறிப்பிட்ட சில பாகங்கள் ஒப்புதலுக்கு முன் ஆன்லைன் திருத்தப்பட வேண்டும்."
+                lblMessage2_3 = "குறிப்பிட்ட சில பாகங்கள் ஒப்புதலுக்கு முன் ஆஃப்லைன் திருத்தப்பட வேண்டும்."
                 lblMessage2_2 = "ਕੁਝ ਭਾਗਾਂ ਨੂੰ ਮਨਜ਼ੂਰੀ ਤੋਂ ਪਹਿਲਾਂ ਆਫ਼ਲਾਈਨ ਰੀਪੇਅਰ ਕਰਨ ਦੀ ਲੋੜ ਹੁੰਦੀ ਹੈ।"
             Case 5
                 lblMessage1 = lblMessage1 & "All parts require offline rework before they can be used."
