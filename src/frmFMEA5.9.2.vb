@@ -131,7 +131,7 @@ Partial Public Class frmFMEA5
                 rsFModes1.MoveLast()
                 SelectedFMRecord1 = rsFModes1.Fields("AutoRecordNo").Value()
 
-                lblMessage2.Text = "One new FM :" & SelectedFM1 & ", for Op NO.: " & SelectedOPNo2 & " and PatId=" & mPartID & " saved successfully."
+                lblMessage2.Text = "One new FM :" & Trim(txtFM.Text) & ", for Op NO.: " & SelectedOPNo2 & " and PatId=" & mPartID & " saved successfully."
             Else
                 lblMessage2.Text = "One FM :(" & Trim(txtFM.Text) & ") for Op NO.: " & SelectedOPNo2 & " and PatId=" & mPartID & " revised and saved successfully."
             End If
@@ -223,6 +223,8 @@ Partial Public Class frmFMEA5
             If rsFModes1.EOF = True Then
                 rsFModes1.Close()
                 CN5.Close()
+                CN6.Close()
+                CN7.Close()
                 Exit Sub
             End If
 
@@ -396,11 +398,8 @@ Partial Public Class frmFMEA5
 
         sBuffer4 &= "</body></html>"
 
-        ' Loading about:blank gives the control a document to open and write the HTML into.
-        wb1.Navigate("about:blank")
-        wb1.Document.OpenNew(True)
-        wb1.Document.Write(sBuffer4)
-        wb1.Refresh()
+        ' DocumentText loads the string as the page; wb1.Document is not ready straight after Navigate.
+        wb1.DocumentText = sBuffer4
     End Sub
     Private Sub cmdCloseRTB_Click(sender As Object, e As EventArgs) Handles cmdCloseRTB.Click
         wb1.Visible = False
@@ -568,14 +567,10 @@ Partial Public Class frmFMEA5
             lstFM1.Items.Clear()
             PopulateLstFM1()
         Else
-            Panel41.Enabled = True
-            Panel44.Enabled = False
-            Panel42.Enabled = False
-            lstFM2.Enabled = False
-            gridCauses.Enabled = False
-
-            CleargridCauses()
-            ClearPanel41()
+            SelectedOPRecord2 = 0
+            Panel31.Enabled = False
+            lstFM1.Items.Clear()
+            lstFM1.Enabled = False
         End If
 
     End Sub
