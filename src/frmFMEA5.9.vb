@@ -163,19 +163,16 @@ Partial Public Class frmFMEA5
     End Sub
 
     ''' <summary>
-    ''' An empty selection disables the cause side of the tab and clears the grid and Panel41. A
-    ''' real selection stores the step and reloads lstFM1 from it.
+    ''' An empty selection forgets the step, disables Panel31 and empties lstFM1, so nothing is
+    ''' saved under the old step. A real selection stores the step and reloads lstFM1 from it.
     ''' </summary>
     Private Sub lstOP2_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstOP2.SelectedIndexChanged
 
         If lstOP2.SelectedIndex = -1 Then
-            Panel41.Enabled = True
-            Panel44.Enabled = False
-            Panel42.Enabled = False
-            lstFM2.Enabled = False
-            gridCauses.Enabled = False
-            CleargridCauses()
-            ClearPanel41()
+            SelectedOPRecord2 = 0
+            Panel31.Enabled = False
+            lstFM1.Items.Clear()
+            lstFM1.Enabled = False
             Exit Sub
         End If
 
@@ -393,15 +390,15 @@ Partial Public Class frmFMEA5
             End If
 
             ' Text shows the stored value as it is. Windings parses the value as an integer and
-            ' shows the character with that code. Non-numeric text, or any other type, blanks the
-            ' label.
+            ' shows the character with that code. Non-numeric text, a code outside ChrW's range, or
+            ' any other type, blanks the label.
             Select Case SCType
                 Case SCSymbol.Text
                     lblSCMark2.Text = SCvalue
                 Case SCSymbol.Windings
                     Dim n As Int32
                     Dim numberparsed As Boolean = Int32.TryParse(SCvalue, n)
-                    If numberparsed Then
+                    If numberparsed AndAlso n >= -32768 AndAlso n <= 65535 Then
                         lblSCMark2.Text = ChrW(n).ToString
                     Else
                         lblSCMark2.Text = ""
@@ -447,6 +444,8 @@ Partial Public Class frmFMEA5
         ' With no causes, a message is shown and the method returns before the grid is enabled.
         If rsFMCauses.RecordCount = 0 Then
             lblMessage3.Text = " No cause(s) in database for FM: " & SelectedFM2
+            rsFMCauses.Close()
+            If CN6.State = ObjectStateEnum.adStateOpen Then CN6.Close()
             Exit Sub
         End If
 
