@@ -71,7 +71,7 @@ Public Class frmMachines
             ' closed before reopening.
             If rsMachines.State() = ADODB.ObjectStateEnum.adStateOpen Then
                 rsMachines.Close()
-                If CN1.State() = ADODB.ObjectStateEnum.adStateFetching Then
+                If CN8.State() = ADODB.ObjectStateEnum.adStateOpen Then
                     CN8.Close()
                 End If
             End If
@@ -192,6 +192,7 @@ Public Class frmMachines
                     rsMachines.Find("AutoRecordNo=" & SelectedMachineRecord)
                     If rsMachines.EOF Then
                         MsgBox("No record")
+                        Close_rsMachines()
                         Exit Sub
                     End If
                 End If
@@ -267,9 +268,14 @@ Public Class frmMachines
 
         '2  '' open record set
         Open_rsMachines()
+        If rsMachines.State() <> ADODB.ObjectStateEnum.adStateOpen Then
+            Close_rsMachines()
+            Exit Sub
+        End If
 
         If rsMachines.RecordCount = 0 Then
             MsgBox("No records in database for deletion.", MsgBoxStyle.Exclamation)
+            Close_rsMachines()
         Else
             '3
             rsMachines.MoveFirst()
