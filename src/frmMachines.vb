@@ -57,7 +57,7 @@ Public Class frmMachines
             ' always starts on a fresh cursor.
             If rsMachines.State = 1 Then
                 rsMachines.Close()
-                If CN1.State = 8 Then CN8.Close() ' if database is supended, close db
+                If CN8.State = 1 Then CN8.Close() ' if the connection is still open, close it
             End If
             Call ConnectCN8()
             ' Cursor type 1 is keyset and lock type 3 is optimistic, which lets RecordCount, Find,
@@ -116,7 +116,7 @@ Public Class frmMachines
 
         Try
 
-            If txtMCName.Text = "" Then
+            If Trim(txtMCName.Text) = "" Then
                 lblStatus.Text = "Pl enter machine name."
                 Exit Sub
 
@@ -135,6 +135,7 @@ Public Class frmMachines
                     rsMachines.Find("AutoRecordNo=" & SelectedMachineRecord)
                     If rsMachines.EOF Then
                         MsgBox("No record", vbOKOnly)
+                        Call Close_rsMachines()
                         Exit Sub
                     End If
 
@@ -171,7 +172,7 @@ Public Class frmMachines
 
             If rsMachines.State = 1 Then
                 rsMachines.Close()
-                If CN3.State = 1 Then CN3.Close()
+                If CN8.State = 1 Then CN8.Close()
             End If
 
             'reload machine list
@@ -191,9 +192,11 @@ Public Class frmMachines
         End If
 
         Call Open_rsMachines()
+        If rsMachines.State <> 1 Then Exit Sub
 
         If rsMachines.RecordCount = 0 Then
             MsgBox("No records in database for deletion.", vbExclamation)
+            Call Close_rsMachines()
 
         Else
 
