@@ -227,12 +227,12 @@ Public Class frmMain
             If Trim(rsOrg.Fields("add1").Value) <> "Replace this text with Your Address (Line1)" Then OrgAdd1 = rsOrg.Fields("add1").Value Else OrgAdd1 = ""
             If Trim(rsOrg.Fields("add2").Value) <> "Replace this text with Your Address (Line2)" Then OrgAdd2 = rsOrg.Fields("add2").Value Else OrgAdd2 = ""
 
+        Catch ex As Exception
+            MsgBox("An error occurred: " & ex.Message, MsgBoxStyle.Exclamation, "Error")
+        Finally
             ' The recordset is closed before its connection.
             If rsOrg.State = ADODB.ObjectStateEnum.adStateOpen Then rsOrg.Close()
             If CN1.State = ADODB.ObjectStateEnum.adStateOpen Then CN1.Close()
-
-        Catch ex As Exception
-            MsgBox("An error occurred: " & ex.Message, MsgBoxStyle.Exclamation, "Error")
         End Try
     End Sub
 
