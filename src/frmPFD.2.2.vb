@@ -280,12 +280,14 @@ Partial Public Class frmPFD
             ' The width and height are reduced by one so the right and bottom border lines fall
             ' inside the filled area.
             gr.DrawRectangle(myPen, re.X, re.Y, re.Width - 1, re.Height - 1)
+            br.Dispose()
             br = New SolidBrush(Drawing.Color.Black)
             gr.DrawString(strTitle, myFont, br, re, sf)
         Else
             br = New SolidBrush(Color.White)
             gr.FillRectangle(br, re)
             gr.DrawRectangle(myPen, re.X, re.Y, re.Width - 1, re.Height - 1)
+            br.Dispose()
             br = New SolidBrush(Color.Black)
             gr.DrawString(strTitle, myFont, br, re, sf)
 
@@ -293,6 +295,8 @@ Partial Public Class frmPFD
 
         myPen.Dispose()
         myFont.Dispose()
+        br.Dispose()
+        sf.Dispose()
 
 
     End Sub
