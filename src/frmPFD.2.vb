@@ -297,18 +297,19 @@ Partial Public Class frmPFD
         ' The selected tab gets a silver fill and the others white; both get centred black Arial
         ' 14 bold text. Width - 1 and Height - 1 keep the 1 px border inside the bounds.
         If TC1.SelectedIndex = e.Index Then
-            myBrush = New SolidBrush(Color.Silver)
+            myBrush = Brushes.Silver
             g.FillRectangle(myBrush, myTabBounds)
             g.DrawRectangle(blackPen, myTabBounds.X, myTabBounds.Y, myTabBounds.Width - 1, myTabBounds.Height - 1)
-            myBrush = New SolidBrush(Color.Black)
+            myBrush = Brushes.Black
             g.DrawString(tabText, vfont, myBrush, myTabBounds, stringFormat)
         Else
-            myBrush = New SolidBrush(Color.White)
+            myBrush = Brushes.White
             g.FillRectangle(myBrush, myTabBounds)
             g.DrawRectangle(blackPen, myTabBounds.X, myTabBounds.Y, myTabBounds.Width - 1, myTabBounds.Height - 1)
-            myBrush = New SolidBrush(Color.Black)
+            myBrush = Brushes.Black
             g.DrawString(tabText, vfont, myBrush, myTabBounds, stringFormat)
         End If
+        stringFormat.Dispose()
         blackPen.Dispose()
         vfont.Dispose()
     End Sub
@@ -415,9 +416,9 @@ Partial Public Class frmPFD
         If e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 Then
             ' Check if the cell is selected and set the BackColor accordingly
             If Not gridParts.CurrentCell Is Nothing AndAlso e.RowIndex = gridParts.CurrentCell.RowIndex AndAlso e.ColumnIndex = gridParts.CurrentCell.ColumnIndex Then
-                e.Graphics.FillRectangle(New SolidBrush(Color.LightBlue), e.CellBounds) ' Selected cell color
+                e.Graphics.FillRectangle(Brushes.LightBlue, e.CellBounds) ' Selected cell color
             Else
-                e.Graphics.FillRectangle(New SolidBrush(Color.White), e.CellBounds) ' Default cell color
+                e.Graphics.FillRectangle(Brushes.White, e.CellBounds) ' Default cell color
             End If
 
             ' Draw the content (text, images, etc.)
