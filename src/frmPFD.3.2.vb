@@ -135,6 +135,10 @@ Partial Public Class frmPFD
             ShowCMDButtons()
             'chooce the PartRecord='same part, check the record count, move to last and return PFDNO to show
             If SelectedPartRecord Then
+                If rsPFDRev.State = ADODB.ObjectStateEnum.adStateOpen Then
+                    rsPFDRev.Close()
+                    If CN3.State = ADODB.ObjectStateEnum.adStateOpen Then CN3.Close()
+                End If
                 ConnectCN3()
                 QueryString = "SELECT * FROM PFDRev WHERE PartIDrecord=" & SelectedPartRecord & " ORDER BY EffDate"
                 rsPFDRev.Open(QueryString, CN3, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
@@ -252,13 +256,16 @@ Partial Public Class frmPFD
             rsPFDRev.Find("AutoRecordNo=" & SelecetdRevID)
             If rsPFDRev.EOF Then
                 MsgBox("No record")
+                Close_rsPFDRev()
                 Exit Sub
             End If
 
             If MsgBox("Do you want to really delete record ?", vbQuestion + vbYesNo, "Confirm Delete") = vbNo Then
+                Close_rsPFDRev()
                 Exit Sub
             End If
             If rsPFDRev.EOF Or rsPFDRev.BOF Then
+                Close_rsPFDRev()
                 Exit Sub
             End If
             rsPFDRev.Delete()
