@@ -21,6 +21,10 @@ Partial Public Class frmPFD
                 Exit Sub
             End If
 
+            If rsPFDRev.State = ADODB.ObjectStateEnum.adStateOpen Then
+                rsPFDRev.Close()
+                If CN3.State = ADODB.ObjectStateEnum.adStateOpen Then CN3.Close()
+            End If
             ConnectCN3()
             QueryString = "SELECT * FROM PFDRev WHERE PartIDrecord=" & SelectedPartRecord & " ORDER BY EffDate"
             rsPFDRev.Open(QueryString, CN3, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
@@ -142,13 +146,20 @@ Partial Public Class frmPFD
 
             If rsPFDRev.EOF Then
                 MsgBox("No record")
+                Close_rsPFDRev()
                 Exit Sub
             End If
 
 
             ' Answering No exits after the row has been found but without deleting it.
-            If MsgBox("Do you want to really delete record ?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "Confirm Delete") = MsgBoxResult.No Then Exit Sub
-            If rsPFDRev.EOF Or rsPFDRev.BOF Then Exit Sub
+            If MsgBox("Do you want to really delete record ?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "Confirm Delete") = MsgBoxResult.No Then
+                Close_rsPFDRev()
+                Exit Sub
+            End If
+            If rsPFDRev.EOF Or rsPFDRev.BOF Then
+                Close_rsPFDRev()
+                Exit Sub
+            End If
 
             rsPFDRev.Delete()
             lblMessage2.Text = "Revision ercord deleetd, after deleting, total Records= " & rsPFDRev.RecordCount
