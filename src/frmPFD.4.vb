@@ -239,13 +239,9 @@ Partial Public Class frmPFD
                 If Not IsDBNull(rsOPNos.Fields("Function").Value) Then .Fields("Function").Value = rsOPNos.Fields("Function").Value
                 .UpdateBatch()
             End With
+            ' The copy's own AutoRecordNo becomes the selected step, so a later Save edits the copy.
+            Me.SelectedOPRecord = CInt(rsOPNoDp.Fields("AutoRecordNo").Value)
             rsOPNoDp.Close()
-            If rsOPNos.State = 1 Then rsOPNos.Close()
-            ' The same QueryString is reopened and the AutoRecordNo of the last row it returns
-            ' becomes the selected step.
-            rsOPNos.Open(QueryString, CN2, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
-            rsOPNos.MoveLast()
-            Me.SelectedOPRecord = CInt(rsOPNos.Fields("AutoRecordNo").Value)
             lblMessage1.Text = "A new record with OP#  " & Trim(txtOpNo.Text) & " Duplicated successfully for Part ID=" & Trim(txtPartID.Text)
             Me.isNewOP = False
             ShowCMDButtons()

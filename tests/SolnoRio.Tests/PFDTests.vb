@@ -108,6 +108,10 @@ Public Class PFDTests
             f.cmdDuplicateOP.PerformClick()
             Assert.Equal({"Turning OD", "Turning OD[Duplicated]"}, Query("02.PFD.mdb", "SELECT OPName FROM ProcessSteps WHERE OPNo = 20 ORDER BY AutoRecordNo"))
             Assert.Equal(4, Column(f.gridOPNo, 1).Count)
+            ' The copy is the chosen step, so a save edits the copy and keeps the original.
+            f.txtOpName.Text = "Turning ID"
+            f.cmdSaveOP.PerformClick()
+            Assert.Equal({"Turning OD", "Turning ID"}, Query("02.PFD.mdb", "SELECT OPName FROM ProcessSteps WHERE OPNo = 20 ORDER BY AutoRecordNo"))
 
             Button(f, "cmdNewOP").PerformClick()
             Assert.Equal("", f.txtOpName.Text & f.txtOpNo.Text & f.txtFn.Text)
