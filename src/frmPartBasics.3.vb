@@ -63,6 +63,7 @@ Partial Public Class frmPartBasics
         If rsParts.EOF Then
             MsgBox("Error: Original Source Part Record (" & lngRecord & ") not found.")
             rsParts.Close()
+            If CN1.State = 1 Then CN1.Close()
             Return 'Abort
         End If
 
@@ -75,7 +76,7 @@ Partial Public Class frmPartBasics
 
         'Now copy the data from rsParts (selected part) into rsCOPY (new part ID)...
         With rsCopy
-            .Fields("PartID").Value = strNewPartID
+            .Fields("PartID").Value = Trim(strNewPartID)
 
             ' Cycle through the rsParts. rsParts is the resultset containing the source part record.
             ' rsCOPY is the empty recordset where the values from the rsParts need to be copied.
@@ -136,6 +137,9 @@ Partial Public Class frmPartBasics
             MsgBox("The parts details already duplicated. There are no operations defined for this part. Terminating process.")
             rsPFD.Close()
             If CN2.State = 1 Then CN2.Close()
+            If rsParts.State = 1 Then rsParts.Close()
+            If CN1.State = 1 Then CN1.Close()
+            FilllstParts()  'To Load the new part record 
             Return 'Abort
         End If
 
