@@ -16,6 +16,7 @@ Partial Public Class frmPartBasics
         ' prints the list of Categories to Excel Worksheet (WS1)
         ' Note: Transpose Records to Excel
         '            put the Caption of the Field name as the 1st Column (in column A or 1)
+        Dim ExcelApp As Microsoft.Office.Interop.Excel.Application = Nothing
         Try
             ' get the record
             ConnectCN1()
@@ -31,7 +32,7 @@ Partial Public Class frmPartBasics
                 If MsgBox("There are " & rsParts.RecordCount & " parts in database. Do you want to continue?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Confirm Excel Export") = MsgBoxResult.No Then Exit Sub
             End If
             ' Connect to Excel
-            Dim ExcelApp As Microsoft.Office.Interop.Excel.Application = New Microsoft.Office.Interop.Excel.ApplicationClass
+            ExcelApp = New Microsoft.Office.Interop.Excel.ApplicationClass
             Dim ExcelWorkbook As Microsoft.Office.Interop.Excel.Workbook = ExcelApp.Workbooks.Add
             Dim ExcelWS1 As Microsoft.Office.Interop.Excel.Worksheet = ExcelWorkbook.Sheets(1) '* set the sheet
 
@@ -117,6 +118,8 @@ Partial Public Class frmPartBasics
             Dim ctr As Integer = 3 ' para sa Excel: row numbering. starts at row 3. leave Row 1 for company title, row 2 for the fields
             ' get the record
 
+            If rsParts.State = 1 Then rsParts.Close()
+            If CN1.State = 1 Then CN1.Close()
             ConnectCN1()
             rsParts.Open("SELECT * FROM PartBasicData", CN1, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
 
@@ -209,8 +212,17 @@ Partial Public Class frmPartBasics
             ExcelWS1 = Nothing
             CloseExcelObjects()
         Catch ex As Exception
-            ' Any failure, including a bad date conversion, only shows its message here.
+            ' Any failure, including a bad date conversion, shows its message here and the hidden Excel is quit.
             Windows.Forms.MessageBox.Show("Error: " & ex.Message)
+            If Not ExcelApp Is Nothing Then
+                ExcelApp.DisplayAlerts = False
+                ExcelApp.Quit()
+                Marshal.ReleaseComObject(ExcelApp)
+                ExcelApp = Nothing
+            End If
+        Finally
+            If rsParts.State = 1 Then rsParts.Close()
+            If CN1.State = 1 Then CN1.Close()
         End Try
     End Sub
 
