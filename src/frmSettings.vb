@@ -241,8 +241,13 @@ Public Class frmSettings
             frmMain.Text = FormText + "; User=" + OrgName
             Close_rsOrg()
         Catch ex As Exception
-            ' An exception here skips Close_rsOrg, and the recordset stays open until the next
-            ' Open_rsOrg call or until Exit.
+            ' An exception here skips Close_rsOrg, so any pending edit is dropped and the recordset
+            ' and connection are closed here.
+            If rsOrg.State = ADODB.ObjectStateEnum.adStateOpen Then
+                If rsOrg.EditMode <> ADODB.EditModeEnum.adEditNone Then rsOrg.CancelUpdate()
+                rsOrg.Close()
+            End If
+            If CN1.State = ADODB.ObjectStateEnum.adStateOpen Then CN1.Close()
             MessageBox.Show("Error: " + ex.Message)
         End Try
     End Sub
