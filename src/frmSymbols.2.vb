@@ -61,7 +61,7 @@ Public Class frmSymbols
         Try
             If rsSymbols.State = ADODB.ObjectStateEnum.adStateOpen Then
                 rsSymbols.Close()
-                If CN1.State = ADODB.ObjectStateEnum.adStateFetching Then CN8.Close()
+                If CN8.State = ADODB.ObjectStateEnum.adStateOpen Then CN8.Close()
             End If
 
             ConnectCN8()
@@ -85,9 +85,12 @@ Public Class frmSymbols
         Try
             Call Open_rsSymbols()
             lblTotalRecords.Text = "Total Symbols in Symbols=" & rsSymbols.RecordCount
-            If rsSymbols.RecordCount = 0 Then Exit Sub
-
             lstSymbols.Items.Clear()
+            If rsSymbols.RecordCount = 0 Then
+                Call Close_rsSymbols()
+                Exit Sub
+            End If
+
             rsSymbols.MoveFirst()
 
             While Not rsSymbols.EOF
@@ -117,6 +120,8 @@ Public Class frmSymbols
                             ' outside that range.
                             displayText &= ChrW(chrWCode)
                         Catch ex As ArgumentException
+                            displayText &= "Invalid ChrW"
+                        Catch ex As InvalidCastException
                             displayText &= "Invalid ChrW"
                         End Try
                     Else
@@ -212,7 +217,11 @@ Public Class frmSymbols
             lblSymbol.Text = sValue
         Else
             SymbolType = 1
-            lblSymbol.Text = ChrW(CInt(Val(sValue)))
+            Try
+                lblSymbol.Text = ChrW(CInt(Val(sValue)))
+            Catch ex As ArgumentException
+                lblSymbol.Text = "Invalid ChrW"
+            End Try
         End If
 
     End Sub
@@ -243,6 +252,10 @@ Public Class frmSymbols
         End If
 
         Call Open_rsSymbols()
+        If rsSymbols.State <> ADODB.ObjectStateEnum.adStateOpen Then
+            Call Close_rsSymbols()
+            Exit Sub
+        End If
 
         If isNewSymbol = False Then
             If rsSymbols.RecordCount > 0 Then
@@ -252,6 +265,7 @@ Public Class frmSymbols
                 rsSymbols.Find("AutoRecordNo=" & SelectedSymbolRecord)
                 If rsSymbols.EOF Then
                     MsgBox("No record")
+                    Call Close_rsSymbols()
                     Exit Sub
                 End If
             End If
@@ -283,7 +297,7 @@ Public Class frmSymbols
 
         If rsSymbols.State = ADODB.ObjectStateEnum.adStateOpen Then
             rsSymbols.Close()
-            If CN3.State = ADODB.ObjectStateEnum.adStateOpen Then CN3.Close()
+            If CN8.State = ADODB.ObjectStateEnum.adStateOpen Then CN8.Close()
         End If
 
         Call FilllstSymbols()
@@ -294,6 +308,10 @@ Public Class frmSymbols
         If MsgBox("Are you sure to delete selected record?", MsgBoxStyle.YesNo) = MsgBoxResult.No Then Exit Sub
 
         Call Open_rsSymbols()
+        If rsSymbols.State <> ADODB.ObjectStateEnum.adStateOpen Then
+            Call Close_rsSymbols()
+            Exit Sub
+        End If
 
         If rsSymbols.RecordCount = 0 Then
             MsgBox("No records in database for deletion.", MsgBoxStyle.Exclamation)
@@ -333,21 +351,21 @@ Public Class frmSymbols
         ' stops the load.
         commonSymbols1.Add(&H2605, "★") ' U+2605 Black Star
         commonSymbols1.Add(&H2606, "☆") ' U+2606 White Star
-        commonSymbols1.Add(&H2666, "◆")
-        commonSymbols1.Add(&H2662, "◇")
+        commonSymbols1.Add(&H25C6, "◆")
+        commonSymbols1.Add(&H25C7, "◇")
         commonSymbols1.Add(&H25B2, "▲")
         commonSymbols1.Add(&H25B3, "△")
         commonSymbols1.Add(&H25BC, "▼")
         commonSymbols1.Add(&H25BD, "▽")
         commonSymbols1.Add(&H25CF, "●")
         commonSymbols1.Add(&H25CB, "○")
-        commonSymbols1.Add(&H25D0, "◘")
-        commonSymbols1.Add(&H25D1, "◙")
-        commonSymbols1.Add(&H25D6, "◎")
+        commonSymbols1.Add(&H25D8, "◘")
+        commonSymbols1.Add(&H25D9, "◙")
+        commonSymbols1.Add(&H25CE, "◎")
 
         'Check and Cross Mark
         commonSymbols1.Add(&H2714, "✔")
-        commonSymbols1.Add(&H2718, "✖")
+        commonSymbols1.Add(&H2716, "✖")
 
         'Circled Latin alphabets also can be found in Window Character Map
         Dim asciiCode As Integer = 65 'Upper Case A
