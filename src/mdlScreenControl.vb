@@ -14,14 +14,14 @@ Module mdlScreenControl
 
     End Sub
     ''' <summary>
-    ''' Makes frm an MDI child of frmMain and sizes it to the saved screen size. Because Left is 5,
-    ''' a 1920-pixel-wide screen gives a form spanning 5 to 1925.
+    ''' Makes frm an MDI child of frmMain and sizes its height to the saved screen size. Because Left is 5,
+    ''' the width is frmMain's client width less 5, so the form ends at the client area's right edge.
     ''' </summary>
     Public Sub ResizeForm(ByRef frm As Form)
         frm.MdiParent = frmMain
         frm.Top = 0
         frm.Left = 5
-        frm.Width = MyScreenW
+        frm.Width = frmMain.ClientSize.Width - frm.Left
         frm.Height = MyScreenH
         frm.ControlBox = False
         frm.FormBorderStyle = Windows.Forms.FormBorderStyle.None
