@@ -31,8 +31,6 @@ Partial Public Class frmCP
         Dim myECNo As String
         Dim myNOte As String
         Dim CPEffDate As Date
-        Dim myEffDate As Date
-        Dim MyRevDate As Date
         Dim MyRevNo As String
         ' This is a Byte, so a Reason value above 255 overflows on assignment.
         Dim myReason As Byte
@@ -64,6 +62,7 @@ Partial Public Class frmCP
         lblMsg2.Text = "Creating excel sheet. Pl wait"
 
         ExcelApp = New Excel.Application
+        Try
         ExcelWorkbook = ExcelApp.Workbooks.Add
         ExcelWS1 = ExcelWorkbook.Sheets(1)
         ' Screen updating, manual calculation and suppressed alerts stay in force until they are
@@ -446,13 +445,14 @@ Partial Public Class frmCP
             End If
             ' AndAlso stops the empty-string test from running on a null RevNo. When RevNo is null
             ' or empty, the "<Rev No>" placeholder is shown with the date.
+            ' A null EffDate leaves the date part empty.
+            Dim EffDateText As String = ""
+            If Not IsDBNull(rsCPRev.Fields("EffDate").Value) Then EffDateText = Format(CDate(rsCPRev.Fields("EffDate").Value), DateForm)
             If Not IsDBNull(rsCPRev.Fields("RevNo").Value) AndAlso rsCPRev.Fields("RevNo").Value <> "" Then
                 MyRevNo = rsCPRev.Fields("RevNo").Value
-                myEffDate = rsCPRev.Fields("EffDate").Value
-                ExcelWS1.Cells(6, HeadCol).Value = MyRevNo & " / " & Format(myEffDate, DateForm)
+                ExcelWS1.Cells(6, HeadCol).Value = MyRevNo & " / " & EffDateText
             Else
-                MyRevDate = rsCPRev.Fields("EffDate").Value
-                ExcelWS1.Cells(6, HeadCol).Value = "<Rev No> / " & Format(MyRevDate, DateForm)
+                ExcelWS1.Cells(6, HeadCol).Value = "<Rev No> / " & EffDateText
             End If
             If Not IsDBNull(rsCPRev.Fields("CustEnggAppDate").Value) Then
                 ExcelWS1.Cells(8, HeadCol).Value = rsCPRev.Fields("CustEnggAppDate").Value
@@ -996,6 +996,19 @@ Partial Public Class frmCP
         CloseExcelObjects(False)
         cmdExit.Visible = True
         Exit Sub
+        Catch ex As Exception
+            ' An export that fails releases the recordsets and connections and quits the hidden Excel.
+            If rsCP.State = 1 Then rsCP.Close()
+            If CN4.State = 1 Then CN4.Close()
+            If rsOPNos.State = 1 Then rsOPNos.Close()
+            If CN2.State = 1 Then CN2.Close()
+            If rsParts.State = 1 Then rsParts.Close()
+            If CN1.State = 1 Then CN1.Close()
+            If rsCPRev.State = 1 Then rsCPRev.Close()
+            If CN3.State = 1 Then CN3.Close()
+            CloseExcelObjects(ExcelApp IsNot Nothing AndAlso Not ExcelApp.Visible)
+            MsgBox("An error occurred: " & ex.Message, MsgBoxStyle.Exclamation, "Error")
+        End Try
 
     End Sub
 
