@@ -147,6 +147,7 @@ Partial Public Class frmFMEA5
         If (TC1.SelectedIndex = e.Index) Then
             myBrush = New SolidBrush(Color.Silver)
             myTabGrp.FillRectangle(myBrush, myRectF)
+            myBrush.Dispose()
 
             ' Width and height are reduced by 1 so the right and bottom border lines fall inside
             ' the rectangle and are not clipped.
@@ -157,6 +158,7 @@ Partial Public Class frmFMEA5
         Else
             myBrush = New SolidBrush(Color.White)
             myTabGrp.FillRectangle(myBrush, myRectF)
+            myBrush.Dispose()
             myTabGrp.DrawRectangle(myPen, myRectF.X, myRectF.Y, myRectF.Width - 1, myRectF.Height - 1)
 
             myBrush = New SolidBrush(Color.Black)
@@ -164,6 +166,8 @@ Partial Public Class frmFMEA5
         End If
         myPen.Dispose()
         myFont.Dispose()
+        myBrush.Dispose()
+        myStringFormat.Dispose()
     End Sub
     ''' <summary>
     ''' Each tab is laid out and reset every time it is selected, so anything left on it from an
