@@ -281,7 +281,7 @@ Partial Public Class frmFMEA5
                 ' edits and deletes then target this row.
                 rsFModes1.MoveLast()
                 SelectedFMRecord1 = rsFModes1.Fields("AutoRecordNo").Value
-                lblMessage2.Text = "One new FM :" & SelectedFM1 & ", for Op NO.: " & SelectedOPNo2 & " and PatId=" & mPartID & " saved successfully."
+                lblMessage2.Text = "One new FM :" & Trim(txtFM.Text) & ", for Op NO.: " & SelectedOPNo2 & " and PatId=" & mPartID & " saved successfully."
             Else
                 lblMessage2.Text = "One FM :(" & Trim(txtFM.Text) & ") for Op NO.: " & SelectedOPNo2 & " and PatId=" & mPartID & " revised and saved successfully."
             End If
@@ -366,6 +366,8 @@ Partial Public Class frmFMEA5
             If rsFModes1.EOF Then
                 rsFModes1.Close()
                 CN5.Close()
+                If CN6.State = 1 Then CN6.Close()
+                If CN7.State = 1 Then CN7.Close()
                 Exit Sub
             End If
             rsFModes1.MoveFirst()
