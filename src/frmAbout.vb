@@ -33,10 +33,10 @@ Public Class frmAbout
     End Sub
 
     Private Sub cmdDeclaimer_Click(sender As System.Object, e As System.EventArgs) Handles cmdDeclaimer.Click
-        ' MyScreenW is a screen width kept elsewhere. A width of 1920 gives 1171.2, which is
-        ' rounded to 1171. Changing Width raises Resize.
-        Me.Width = MyScreenW * 0.61
+        ' The browser is shown first, because changing Width raises Resize, which keeps the wide
+        ' size only while the browser is visible. A MyScreenW of 1920 gives 1171.2, rounded to 1171.
         WB1.Visible = True
+        Me.Width = MyScreenW * 0.61
         ' Places the browser 50 pixels right of the button; with the designer values that is 262 +
         ' 97 + 50 = 409.
         WB1.Left = cmdDeclaimer.Left + cmdDeclaimer.Width + 50
@@ -63,7 +63,7 @@ Public Class frmAbout
     ''' <summary>
     ''' Every size change resets all four bounds to fixed shares of the screen, so position and size
     ''' follow MyScreenH and MyScreenW rather than the size just set. On a 1920 x 1080 screen: Top
-    ''' 216, Left 384, Width 480, Height 540.
+    ''' 216, Left 384, Width 480 (1171 while the disclaimer is shown), Height 540.
     ''' </summary>
     Private Sub frmAbout_Resize(sender As System.Object, e As System.EventArgs) Handles Me.Resize
         Me.Top = MyScreenH / 5
