@@ -117,7 +117,7 @@ Public Class frmCustomers
 
     Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
         Try
-            If txtName.Text = "" Then
+            If Trim(txtName.Text) = "" Then
                 lblStatus.Text = "Pl enter customer name."
                 Exit Sub
             End If
@@ -129,6 +129,7 @@ Public Class frmCustomers
                     rsCustomers.Find("AutoRecordNo=" & SelectedCustomerRecord)
                     If rsCustomers.EOF Then
                         MsgBox("No record")
+                        Close_rsCustomers()
                         Exit Sub
                     End If
                 End If
@@ -164,8 +165,10 @@ Public Class frmCustomers
         If MsgBox("Are you sure to delete selected record?", vbYesNo) = vbNo Then Exit Sub
 
         Open_rsCustomers()
+        If rsCustomers.State <> 1 Then Exit Sub
         If rsCustomers.RecordCount = 0 Then
             MsgBox("No records in database for deletion.", vbExclamation)
+            Close_rsCustomers()
             Exit Sub
         End If
         rsCustomers.MoveFirst()
