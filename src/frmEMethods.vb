@@ -52,7 +52,7 @@ Public Class frmEMethods
 
     Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
         Try
-            If txtName.Text = "" Then
+            If Trim(txtName.Text) = "" Then
                 lblStatus.Text = "Pl enter Evaluation Method."
                 Exit Sub
             End If
@@ -68,6 +68,8 @@ Public Class frmEMethods
                     rsEMethod.Find("AutoRecordNo=" & SelectedEMRecord)
                     If rsEMethod.EOF = True Then
                         MsgBox("No record")
+                        rsEMethod.Close()
+                        If CN8.State = 1 Then CN8.Close()
                         Exit Sub
                     End If
                 End If
@@ -151,6 +153,8 @@ Public Class frmEMethods
 
             If rsEMethod.RecordCount = 0 Then
                 MsgBox("No records in database for deletion.", vbExclamation)
+                rsEMethod.Close()
+                If CN8.State = 1 Then CN8.Close()
                 Exit Sub
             End If
             rsEMethod.MoveFirst()
