@@ -309,14 +309,14 @@ Public Class frmMain
                 OrgAdd2 = ""
             End If
 
-            'Close the CN1 connection at the end of this sub
+        Catch ex As Exception
+            MsgBox("An error occurred: " & ex.Message, vbExclamation, "Error")
+        Finally
+            'Close the CN1 connection at the end of this sub, also after an error
             If rsOrg.State = ADODB.ObjectStateEnum.adStateOpen Then rsOrg.Close()
             ' Both objects are closed only if they are open, so running GetValues again finds them
             ' in a state it can reopen.
             If CN1.State = ADODB.ObjectStateEnum.adStateOpen Then CN1.Close()
-
-        Catch ex As Exception
-            MsgBox("An error occurred: " & ex.Message, vbExclamation, "Error")
         End Try
     End Sub
     ''' <summary>
