@@ -163,12 +163,12 @@ Public Class frmPartBasics
 
         Dim ctrl As Control
         ' Scales every TextBox, DateTimePicker and ComboBox placed directly in Panel2 with integer
-        ' division. Example: refScreenWidth 1366 and MyScreenW 1920 give 140*1366\1920 =
-        ' 191240\1920 = 99. Controls in Panel3 keep their designer size.
+        ' division. Example: refScreenWidth 1366 and MyScreenW 1920 give 140*1920\1366 =
+        ' 268800\1366 = 196. Controls in Panel3 keep their designer size.
         For Each ctrl In Panel2.Controls
             If TypeOf ctrl Is TextBox OrElse TypeOf ctrl Is DateTimePicker OrElse TypeOf ctrl Is ComboBox Then
-                ctrl.Width = (refWidth * refScreenWidth) \ MyScreenW
-                ctrl.Height = (refHeight * refScreenHeight) \ MyScreenH
+                ctrl.Width = (refWidth * MyScreenW) \ refScreenWidth
+                ctrl.Height = (refHeight * MyScreenH) \ refScreenHeight
             End If
         Next
 
@@ -1007,8 +1007,8 @@ Public Class frmPartBasics
         ' STEP 0: PRE-CHECK EXISTENCE OF PART ID
 
         ConnectCN1()
-        ' Rejects an ID already in use. The lookup trims the entry, but the value stored in PartID
-        ' later is the untrimmed input.
+        ' Rejects an ID already in use. The lookup and the value stored in PartID later both use
+        ' the trimmed entry.
         Dim sql = "SELECT * FROM PartBasicData WHERE PartID = '" & Replace(Trim(newPartID), "'", "''") & "'"
         If rsParts.State = 1 Then rsParts.Close()
         rsParts.Open(sql, CN1, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
@@ -1038,6 +1038,7 @@ Public Class frmPartBasics
         If rsParts.EOF Then
             MsgBox("Error: Original Source Part Record (" & sourceRecordID & ") not found.")
             rsParts.Close()
+            If CN1.State = 1 Then CN1.Close()
             Exit Sub
         End If
 
@@ -1050,7 +1051,7 @@ Public Class frmPartBasics
         ' Assign the new unique ID to the new record.
         Dim rs As Recordset = rsTempParts
         With rs
-            .Fields("PartID").Value = newPartID
+            .Fields("PartID").Value = Trim(newPartID)
         End With
 
         ' Loop through fields and copy values. Errors while copying a field are skipped
@@ -1406,6 +1407,7 @@ Public Class frmPartBasics
     ''' before Excel is started.
     ''' </summary>
     Private Sub cmdPrint_Click(sender As Object, e As EventArgs) Handles cmdPrint.Click
+        Dim ExcelApp As Microsoft.Office.Interop.Excel.Application = Nothing
         Try
             ConnectCN1()
             rsParts.Open("SELECT * FROM PartBasicData", CN1, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
@@ -1419,7 +1421,7 @@ Public Class frmPartBasics
                 Exit Sub
             End If
 
-            Dim ExcelApp As New Microsoft.Office.Interop.Excel.Application
+            ExcelApp = New Microsoft.Office.Interop.Excel.Application
             Dim ExcelWorkbook As Microsoft.Office.Interop.Excel.Workbook = ExcelApp.Workbooks.Add()
             Dim ExcelWS1 As Microsoft.Office.Interop.Excel.Worksheet = TryCast(ExcelWorkbook.Sheets(1), Microsoft.Office.Interop.Excel.Worksheet)
             ExcelWS1.Name = "List of Parts"
@@ -1573,6 +1575,15 @@ Public Class frmPartBasics
 
         Catch ex As Exception
             MessageBox.Show("Error: " + ex.Message)
+            ' The hidden Excel started above is quit, so it does not keep running.
+            If Not ExcelApp Is Nothing Then
+                ExcelApp.DisplayAlerts = False
+                ExcelApp.Quit()
+                ReleaseObject(ExcelApp)
+            End If
+        Finally
+            If rsParts.State = 1 Then rsParts.Close()
+            If CN1.State = 1 Then CN1.Close()
         End Try
 
     End Sub
