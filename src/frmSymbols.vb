@@ -76,7 +76,7 @@ Public Class frmSymbols
     ''' <summary>
     ''' Opens the whole table with a keyset cursor and optimistic locking, which gives a usable
     ''' RecordCount and allows Find, AddNew, Delete and UpdateBatch. Errors are only shown in a
-    ''' message box, and callers carry on afterwards.
+    ''' message box; Save and Delete then stop, as the recordset is not open.
     ''' </summary>
     Sub Open_rsSymbols()
         Try
@@ -84,7 +84,7 @@ Public Class frmSymbols
             ' closed first.
             If rsSymbols.State = 1 Then
                 rsSymbols.Close()
-                If CN1.State = 8 Then CN8.Close()
+                If CN8.State = 1 Then CN8.Close()
             End If
             ConnectCN8()
             rsSymbols.Open("select * from SpChr", CN8, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
@@ -105,6 +105,7 @@ Public Class frmSymbols
             lblTotalRecords.Text = "Total Symbols in Symbols=" & rsSymbols.RecordCount
             lstSymbols.Items.Clear()
             If rsSymbols.RecordCount = 0 Then
+                Close_rsSymbols()
                 Exit Sub
             End If
             rsSymbols.MoveFirst()
@@ -142,6 +143,8 @@ Public Class frmSymbols
                             ' shows the "Invalid ChrW" text instead of stopping the loop.
                             DisplayText &= ChrW(code)
                         Catch e As ArgumentException  ' Catching ArgumentException
+                            DisplayText &= "Invalid ChrW"
+                        Catch e As InvalidCastException  ' A typed character instead of a code
                             DisplayText &= "Invalid ChrW"
                         End Try
                     Else
@@ -228,7 +231,11 @@ Public Class frmSymbols
             lblSymbol.Text = SymbolValue
         Else
             SymbolType = 1
-            lblSymbol.Text = ChrW(Val(SymbolValue))
+            Try
+                lblSymbol.Text = ChrW(Val(SymbolValue))
+            Catch ex As ArgumentException
+                lblSymbol.Text = "Invalid ChrW"
+            End Try
         End If
 
     End Sub
@@ -265,6 +272,7 @@ Public Class frmSymbols
             Exit Sub
         End If
         Open_rsSymbols()
+        If rsSymbols.State <> 1 Then Exit Sub
         If isNewSymbol = False Then
             If rsSymbols.RecordCount > 0 Then
                 rsSymbols.MoveFirst()
@@ -273,6 +281,7 @@ Public Class frmSymbols
                 rsSymbols.Find("AutoRecordNo=" & SelectedSymbolRecord)
                 If rsSymbols.EOF Then
                     MsgBox("No record")
+                    Close_rsSymbols()
                     Exit Sub
                 End If
             End If
@@ -300,7 +309,7 @@ Public Class frmSymbols
         ShowCMDButtons()
         If rsSymbols.State = 1 Then
             rsSymbols.Close()
-            If CN3.State = 1 Then CN3.Close()
+            If CN8.State = 1 Then CN8.Close()
         End If
         FilllstSymbols()
 
@@ -317,9 +326,11 @@ Public Class frmSymbols
             Exit Sub
         End If
         Open_rsSymbols()
+        If rsSymbols.State <> 1 Then Exit Sub
 
         If rsSymbols.RecordCount = 0 Then
             MsgBox("No records in database for deletion.", vbExclamation)
+            Close_rsSymbols()
             Exit Sub
         End If
         rsSymbols.MoveFirst()
@@ -351,19 +362,19 @@ Public Class frmSymbols
         Dim commonSymbols As New Dictionary(Of Integer, String) From {
             {&H2605, "★"}, ' Black Star
             {&H2606, "☆"}, ' White Star
-            {&H2666, "◆"}, ' Black Diamond
-            {&H2662, "◇"}, ' White Diamond
+            {&H25C6, "◆"}, ' Black Diamond
+            {&H25C7, "◇"}, ' White Diamond
             {&H25B2, "▲"}, ' Black Up-Pointing Triangle
             {&H25B3, "△"}, ' White Up-Pointing Triangle
             {&H25BC, "▼"}, ' Black Down-Pointing Triangle
             {&H25BD, "▽"}, ' White Down-Pointing Triangle
             {&H25CF, "●"}, ' Black Circle
             {&H25CB, "○"}, ' White Circle
-            {&H25D0, "◘"}, ' Inverse Bullet
-            {&H25D1, "◙"}, ' Inverse White Circle
-            {&H25D6, "◎"}, ' Bullseye
+            {&H25D8, "◘"}, ' Inverse Bullet
+            {&H25D9, "◙"}, ' Inverse White Circle
+            {&H25CE, "◎"}, ' Bullseye
             {&H2714, "✔"}, ' Check Mark
-            {&H2718, "✖"}  ' Multiplication X
+            {&H2716, "✖"}  ' Multiplication X
         }
 
         ' Add additional symbols from A to Z
