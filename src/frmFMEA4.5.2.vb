@@ -145,7 +145,7 @@ Partial Public Class frmFMEA4
             Case 5
                 Msg += "A few parts need to be repaired offline before approval."
                 hindiText = "कुछ भागों को ऑफ़लाइन मरम्मत की आवश्यकता होती है, फिर स्वीकृति मिलती है।"
-                tamilText = "குறிப்பிட்ட சில பாகங்கள் ஒப்புதலுக்கு முன் ஆன்லைன் திருத்தப்பட வேண்டும்."
+                tamilText = "குறிப்பிட்ட சில பாகங்கள் ஒப்புதலுக்கு முன் ஆஃப்லைன் திருத்தப்பட வேண்டும்."
                 punjabiText = "ਕੁਝ ਭਾਗਾਂ ਨੂੰ ਮਨਜ਼ੂਰੀ ਤੋਂ ਪਹਿਲਾਂ ਆਫ਼ਲਾਈਨ ਰੀਪੇਅਰ ਕਰਨ ਦੀ ਲੋੜ ਹੁੰਦੀ ਹੈ।"
             Case 6
                 Msg += "All parts require offline rework before they can be used."
@@ -243,7 +243,11 @@ Partial Public Class frmFMEA4
                     ' written.
                     rsFModes1.MoveFirst()
                     rsFModes1.Find("AutoRecordNo=" & SelectedFMRecord1)
-                    If rsFModes1.EOF Then Exit Sub
+                    If rsFModes1.EOF Then
+                        rsFModes1.Close()
+                        If CN5.State = 1 Then CN5.Close()
+                        Exit Sub
+                    End If
                 End If
             ElseIf isnewFMode Then
                 rsFModes1.AddNew()
@@ -292,7 +296,7 @@ Partial Public Class frmFMEA4
                 rsFModes1.MoveLast()
                 SelectedFMRecord1 = rsFModes1.Fields("AutoRecordNo").Value
 
-                lblMessage2.Text = "One new FM :" & SelectedFM1 & ", for Op NO.: " & SelectedOPNo2 & " and PatId=" & mPartID & " saved successfully."
+                lblMessage2.Text = "One new FM :" & VB.Trim(txtFM.Text) & ", for Op NO.: " & SelectedOPNo2 & " and PatId=" & mPartID & " saved successfully."
             Else
 
                 lblMessage2.Text = "One FM :(" & VB.Trim(txtFM.Text) & ") for Op NO.: " & SelectedOPNo2 & " and PatId=" & mPartID & " revised and saved successfully."
@@ -338,6 +342,7 @@ Partial Public Class frmFMEA4
             If rsFModes1.EOF Then
                 rsFModes1.Close()
                 CN5.Close()
+                If CN6.State = 1 Then CN6.Close()
                 Exit Sub
             End If
 
