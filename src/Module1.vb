@@ -89,6 +89,20 @@ Module Module1
         CN3.Open()
     End Sub
     ''' <summary>
+    ''' Counts a part's rows in a revision table of 03.Revision.mdb (cpRev, fmeaRev5), through
+    ''' the open CN3.
+    ''' </summary>
+    Public Function CountPartRevisions(table As String, partIDRecord As Integer) As Integer
+        Dim cmdCount As New ADODB.Command
+        cmdCount.ActiveConnection = CN3
+        cmdCount.CommandText = "SELECT COUNT(*) FROM " & table & " WHERE PartIDRecord = ?"
+        cmdCount.Parameters.Append(cmdCount.CreateParameter("PartIDRecord", DataTypeEnum.adInteger, ParameterDirectionEnum.adParamInput, 4, partIDRecord))
+        Dim rsCount As New Recordset
+        rsCount.Open(cmdCount)
+        CountPartRevisions = rsCount.Fields(0).Value
+        rsCount.Close()
+    End Function
+    ''' <summary>
     ''' Same pattern for 04.CP.mdb, which holds the CP table cleared by DeleteAnOPRecords.
     ''' </summary>
     Public Sub ConnectCN4()

@@ -377,14 +377,7 @@ Partial Public Class frmCP
             ' batch update.
             rsCPRev.MoveFirst()
             rsCPRev.Delete(ADODB.AffectEnum.adAffectCurrent)
-            Dim cmdCount As New ADODB.Command
-            cmdCount.ActiveConnection = CN3
-            cmdCount.CommandText = "SELECT COUNT(*) FROM cpRev WHERE PartIDRecord = ?"
-            cmdCount.Parameters.Append(cmdCount.CreateParameter("PartIDRecord", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, 4, SelectedPartRecord))
-            Dim rsCount As New ADODB.Recordset
-            rsCount.Open(cmdCount)
-            lblMsg2.Text = "Rrecord deleted sucessfully. Total records= " & rsCount.Fields(0).Value
-            rsCount.Close()
+            lblMsg2.Text = "Rrecord deleted sucessfully. Total records= " & CountPartRevisions("cpRev", SelectedPartRecord)
             isNewRev = True
             ShowCMDButtons()
             ClearPanel3()

@@ -285,14 +285,7 @@ Partial Public Class frmFMEA4
             ' On an optimistic-lock recordset, Delete takes effect at once; no UpdateBatch
             ' follows.
             rsFMEARev.Delete(AffectEnum.adAffectCurrent)
-            Dim cmdCount As New ADODB.Command
-            cmdCount.ActiveConnection = CN3
-            cmdCount.CommandText = "SELECT COUNT(*) FROM fmeaRev5 WHERE PartIDRecord = ?"
-            cmdCount.Parameters.Append(cmdCount.CreateParameter("PartIDRecord", DataTypeEnum.adInteger, ParameterDirectionEnum.adParamInput, 4, SelectedPartRecord))
-            Dim rsCount As New Recordset
-            rsCount.Open(cmdCount)
-            lblMessage3.Text = "Rrecord deleted sucessfully. Total record(s) after deletion= " & rsCount.Fields(0).Value
-            rsCount.Close()
+            lblMessage3.Text = "Rrecord deleted sucessfully. Total record(s) after deletion= " & CountPartRevisions("fmeaRev5", SelectedPartRecord)
             ' SelectedRevRecord still holds the deleted key. Add mode makes a following save
             ' append a row and makes delete refuse, so that key is not used again.
             isNewRev = True

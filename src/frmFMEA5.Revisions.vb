@@ -330,14 +330,7 @@ Partial Public Class frmFMEA5
             End If
             rsFMEARev.MoveFirst()
             rsFMEARev.Delete(ADODB.AffectEnum.adAffectCurrent)
-            Dim cmdCount As New ADODB.Command
-            cmdCount.ActiveConnection = CN3
-            cmdCount.CommandText = "SELECT COUNT(*) FROM fmeaRev5 WHERE PartIDRecord = ?"
-            cmdCount.Parameters.Append(cmdCount.CreateParameter("PartIDRecord", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, 4, SelectedPartRecord))
-            Dim rsCount As New ADODB.Recordset
-            rsCount.Open(cmdCount)
-            lblMessage3.Text = "Rrecord deleted sucessfully. Total record(s) after deletion= " & rsCount.Fields(0).Value
-            rsCount.Close()
+            lblMessage3.Text = "Rrecord deleted sucessfully. Total record(s) after deletion= " & CountPartRevisions("fmeaRev5", SelectedPartRecord)
             ' New mode is set so that a Save after deleting appends a row rather than trying to
             ' edit the deleted id.
             isNewRev = True : ShowCMDButtons()
