@@ -496,11 +496,9 @@ Partial Public Class frmCP
                 rsCPRev.Open(QueryString, CN3, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, -1)
             End If
             ' With no revisions for the part the grid stays cleared, only the message is shown,
-            ' and the recordset and connection are closed before the method exits.
+            ' and the Finally block closes the recordset and connection as the method exits.
             If rsCPRev.RecordCount = 0 Then
                 lblMsg2.Text = "No revison history for this part."
-                If rsCPRev.State = ObjectStateEnum.adStateOpen Then rsCPRev.Close()
-                If CN3.State = ObjectStateEnum.adStateOpen Then CN3.Close()
                 Exit Sub
             End If
             Dim recCount As Integer

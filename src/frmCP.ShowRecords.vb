@@ -163,12 +163,7 @@ Partial Public Class frmCP
 
             ' EOF right after Open means the key matched no row. The user is told, and the method
             ' returns with the earlier values still shown.
-            If rsCPRev.EOF Then
-                If rsCPRev.State = ADODB.ObjectStateEnum.adStateOpen Then rsCPRev.Close()
-                If CN3.State = ADODB.ObjectStateEnum.adStateOpen Then CN3.Close()
-                MsgBox("No record found", MsgBoxStyle.Exclamation)
-                Exit Sub
-            End If
+            If rsCPRev.EOF Then MsgBox("No record found", MsgBoxStyle.Exclamation) : Exit Sub
             rsCPRev.MoveFirst()
             ' Only Panel3 text boxes are blanked. Check boxes, date pickers and the reason combo
             ' box are each set from the row below.
