@@ -135,10 +135,7 @@ Partial Public Class frmPFD
             ShowCMDButtons()
             'chooce the PartRecord='same part, check the record count, move to last and return PFDNO to show
             If SelectedPartRecord Then
-                If rsPFDRev.State = ADODB.ObjectStateEnum.adStateOpen Then
-                    rsPFDRev.Close()
-                    If CN3.State = ADODB.ObjectStateEnum.adStateOpen Then CN3.Close()
-                End If
+                Close_rsPFDRev()
                 ConnectCN3()
                 QueryString = "SELECT * FROM PFDRev WHERE PartIDrecord=" & SelectedPartRecord & " ORDER BY EffDate"
                 rsPFDRev.Open(QueryString, CN3, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
