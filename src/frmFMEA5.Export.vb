@@ -1271,23 +1271,8 @@ Partial Public Class frmFMEA5
         Catch ex As Exception
             ' Every error in the block ends here, including database reads and ChrW or date
             ' conversion.
-            If ExcelApp IsNot Nothing Then
-                Try
-                    ExcelApp.DisplayAlerts = False
-                    ExcelApp.ScreenUpdating = True
-                    If ExcelWorkbook IsNot Nothing Then ExcelWorkbook.Close(False)
-                    ExcelApp.Quit()
-                Catch
-                End Try
-                If ExcelWS1 IsNot Nothing Then ReleaseObject(ExcelWS1)
-                If ExcelWS2 IsNot Nothing Then ReleaseObject(ExcelWS2)
-                If ExcelWorkbook IsNot Nothing Then ReleaseObject(ExcelWorkbook)
-                ReleaseObject(ExcelApp)
-                ExcelWS1 = Nothing
-                ExcelWS2 = Nothing
-                ExcelWorkbook = Nothing
-                ExcelApp = Nothing
-            End If
+            ' The hidden workbook is closed unsaved and Excel quit.
+            CloseExcelObjects(True)
             cmdExit.Visible = True
             MsgBox("Note: Export stopped: " & ex.Message)
         End Try
