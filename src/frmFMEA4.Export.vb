@@ -36,7 +36,6 @@ Partial Public Class frmFMEA4
             End If
             lblC.Text = "Creating new excel workbook. Please wait. 'Exit' button will remain disabled as long as exporting is in progress"
             ExcelApp = New Excel.ApplicationClass
-            ExcelApp = New Excel.ApplicationClass
             ExcelWorkbook = ExcelApp.Workbooks.Add
             ExcelWS1 = TryCast(ExcelWorkbook.Sheets(1), Excel.Worksheet)
             ' Screen updating, automatic calculation and alerts stay off while thousands of cells
