@@ -599,8 +599,8 @@ Public Class frmPartBasics
     End Sub
 
     ''' <summary>
-    ''' Returns to new-record mode and empties the Panel2 boxes. cmbCustomers and the MyCust values
-    ''' are left as they were.
+    ''' Returns to new-record mode and empties the Panel2 boxes. cmbCustomers is left as it was, and
+    ''' the MyCust values are taken from it again, as viewing a part overwrote them.
     ''' </summary>
     Private Sub cmdNew_Click(sender As Object, e As EventArgs) Handles cmdNewPart.Click
 
@@ -610,6 +610,7 @@ Public Class frmPartBasics
 
         ShowCMDButtons()
         ClearBoxes()
+        cmbCustomers_SelectedIndexChanged(cmbCustomers, EventArgs.Empty)
     End Sub
 
     ''' <summary>

@@ -151,6 +151,7 @@ Public Class PartBasicsTests
         FreshFolder()
         AddRow("08.Define.mdb", "Customers", "Name", "Acme", "Location", "Pune", "SCode", "AC-9")
         AddRow("08.Define.mdb", "Customers", "Name", "Bolt", "Location", "Chennai", "SCode", "BT-2")
+        AddRow("01.PartBasics.mdb", "PartBasicData", "PartID", "Q-1", "PartName", "Cover", "Customer", "Acme", "custPlantLocation", "Pune")
         Dim f = OpenChild(Of frmPartBasics)()
         Try
             Assert.Equal({"Select", "Acme", "Bolt"}, f.cmbCustomers.Items.Cast(Of Object)().Select(Function(i) i.ToString()))
@@ -158,8 +159,14 @@ Public Class PartBasicsTests
             FillRequired(f, "P-1")
             f.cmbCustomers.SelectedIndex = 2
             f.cmdSave.PerformClick()
-            Assert.Equal({"Bolt"}, Query("01.PartBasics.mdb", "SELECT Customer FROM PartBasicData"))
-            Assert.Equal({"Chennai"}, Query("01.PartBasics.mdb", "SELECT custPlantLocation FROM PartBasicData"))
+            Assert.Equal({"Bolt"}, Query("01.PartBasics.mdb", "SELECT Customer FROM PartBasicData WHERE PartID = 'P-1'"))
+            Assert.Equal({"Chennai"}, Query("01.PartBasics.mdb", "SELECT custPlantLocation FROM PartBasicData WHERE PartID = 'P-1'"))
+            ' Viewing a part of another customer, then New, still saves the customer the combo shows.
+            f.lstParts.SelectedIndex = f.lstParts.Items.Count - 1
+            f.cmdNewPart.PerformClick()
+            FillRequired(f, "P-2")
+            f.cmdSave.PerformClick()
+            Assert.Equal("Bolt", Query("01.PartBasics.mdb", "SELECT Customer FROM PartBasicData WHERE PartID = 'P-2'").Single())
         Finally
             f.Close()
         End Try
